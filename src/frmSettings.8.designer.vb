@@ -1,0 +1,76 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnOrderFilterRemoveProduct As System.Windows.Forms.Button
+    Friend WithEvents btnOrderFilterAddProduct As System.Windows.Forms.Button
+    Friend WithEvents ListBoxOrderFilterProducts As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents labSettingsTCversion As System.Windows.Forms.Label
+    Friend WithEvents labCompanyLicenseUpdate As System.Windows.Forms.Label
+    Friend WithEvents btnBrowse_InvoiceFilename As System.Windows.Forms.Button
+    Friend WithEvents txtDNote_NumberOfCopies As BLControls_2005.BLNumericBox
+    Friend WithEvents txtGRN_NumberOfCopies As BLControls_2005.BLNumericBox
+    Friend WithEvents txtInvoice_NumberOfCopies As BLControls_2005.BLNumericBox
+    Friend WithEvents txtTCPServerPort As BLControls_2005.BLNumericBox
+    Friend WithEvents txtScreenRefresh As BLControls_2005.BLNumericBox
+    Friend WithEvents txtMaxOrders As BLControls_2005.BLNumericBox
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents PanelCheckForUpdates As System.Windows.Forms.Panel
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+
+    Friend WithEvents TabSerials As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox_SerialSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents txtSerial_ConcatanatedChars As System.Windows.Forms.TextBox
+    Friend WithEvents txtSerialFormat As System.Windows.Forms.TextBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_SerialConcatanatedChars As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_SerialFormat As System.Windows.Forms.CheckBox
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents ComboSOPJourney As System.Windows.Forms.ComboBox
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxMultipleLocations As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboSOPTray As System.Windows.Forms.ComboBox
+    Friend WithEvents Label84 As System.Windows.Forms.Label
+    Friend WithEvents optShowSOPRemaining As System.Windows.Forms.CheckBox
+    Friend WithEvents ComboPOPJourney As System.Windows.Forms.ComboBox
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents optPromptConsignmentBeforeSavingSOP As System.Windows.Forms.CheckBox
+    Friend WithEvents optPromptCourier As System.Windows.Forms.CheckBox
+    Friend WithEvents ComboSOPShowNotes As System.Windows.Forms.ComboBox
+    Friend WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents ComboPOPShowNotes As System.Windows.Forms.ComboBox
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+    Friend WithEvents optPromptConsignmentRef As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents optConsolidatedPickingEnabled As System.Windows.Forms.CheckBox
+    Friend WithEvents optPromptStockMovementRef As System.Windows.Forms.CheckBox
+
+    Friend WithEvents TabEmails As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents gridSalesReps As System.Windows.Forms.DataGridView
+    Friend WithEvents btnEmailsSave As System.Windows.Forms.Button
+    Friend WithEvents GroupBox18 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSMTPport As BLControls_2005.BLNumericBox
+    Friend WithEvents Label89 As System.Windows.Forms.Label
+    Friend WithEvents txtSMTPServer As System.Windows.Forms.TextBox
+    Friend WithEvents Label88 As System.Windows.Forms.Label
+    Friend WithEvents txtSMTPPassword As System.Windows.Forms.TextBox
+    Friend WithEvents txtSMTPUserName As System.Windows.Forms.TextBox
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+    Friend WithEvents optSMTPLogon As System.Windows.Forms.CheckBox
+    Friend WithEvents PanelSMTPCredentials As System.Windows.Forms.Panel
+    Friend WithEvents Label96 As System.Windows.Forms.Label
+    Friend WithEvents comboDespatchEmail_SalesReps_ToCcBcc As System.Windows.Forms.ComboBox
+    Friend WithEvents optSOPUnAllocateRemaining As System.Windows.Forms.CheckBox
+    Friend WithEvents Label102 As System.Windows.Forms.Label
+    Friend WithEvents ComboSufficientStockLevels As System.Windows.Forms.ComboBox
+    Friend WithEvents optPromptConsignmentNumberOfParcels As System.Windows.Forms.CheckBox
+    Friend WithEvents txtDefaultNumberOfParcels As BLControls_2005.BLNumericBox
+    Friend WithEvents Label103 As System.Windows.Forms.Label
+End Class

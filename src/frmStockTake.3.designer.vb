@@ -1,0 +1,4 @@
+Partial Class frmStockTake
+    Inherits System.Windows.Forms.Form
+
+End Class
