@@ -11,8 +11,8 @@ Public Class ClassDESCrypto
         Dim TripleDES As New TripleDESCryptoServiceProvider
         TripleDES.IV = New Byte(7) {}
 
-        Dim crypto As PasswordDeriveBytes = New PasswordDeriveBytes(key, New Byte(-1) {})
-        TripleDES.Key = crypto.CryptDeriveKey("RC2", "MD5", 128, New Byte(7) {})
+        ' The key is the MD5 hash of the key text, as CryptDeriveKey("RC2", "MD5", 128) gives it.
+        TripleDES.Key = MD5.Create().ComputeHash(Encoding.UTF8.GetBytes(key))
 
         Dim InStream As MemoryStream
         InStream = New MemoryStream(value.Length * 2 - 1)
@@ -35,8 +35,8 @@ Public Class ClassDESCrypto
         TripleDES.IV = New Byte(7) {}
         Dim buffer As Byte()
 
-        Dim crypto As PasswordDeriveBytes = New PasswordDeriveBytes(key, New Byte(-1) {})
-        TripleDES.Key = crypto.CryptDeriveKey("RC2", "MD5", 128, New Byte(7) {})
+        ' The key is the MD5 hash of the key text, as CryptDeriveKey("RC2", "MD5", 128) gives it.
+        TripleDES.Key = MD5.Create().ComputeHash(Encoding.UTF8.GetBytes(key))
         buffer = Convert.FromBase64String(value)
 
         Dim ms As MemoryStream

@@ -707,6 +707,15 @@ Partial Public Class ClassMultipleLocations
 
     End Sub
 
+    ''' <summary>
+    ''' Asks the Core Server for the product's totals in Sage; the GETLOCATIONSTOTALS reply reloads
+    ''' the locations and reaches ProcessCompleted_GetLocationsTotals.
+    ''' </summary>
+    Sub Get_SageTotals(ByVal inShowBusy As Boolean)
+        If inShowBusy Then ffrmMain.ShowSQLBusy()
+        ffrmMain.TCPSendRequest("GETLOCATIONSTOTALS", New XElement("GETLOCATIONSTOTALS", New XAttribute("stock_code", CurrentLocations_Stock_Code)).ToString)
+    End Sub
+
     Sub ProcessCompleted_GetLocationsTotals(ByVal inXMLResponse As String)
         Dim xmlDoc As XmlDocument = New XmlDocument()
         ' With no resolver, the parser does not fetch external DTDs or entities named in the

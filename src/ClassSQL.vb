@@ -134,7 +134,7 @@ Public Class ClassSQL
                         cmd.CommandText = "SELECT * FROM OrderRoute_Products WHERE OrderRouteID = " & inOrderRouteID
                         cmd.CommandType = Data.CommandType.Text
 
-                    Case SQLFetchTable.Products
+                    Case SQLFetchTable.ProductProperties
                         cmd.CommandText = "Sage200_Fetch_ProductProperties"
                         cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
 
@@ -1846,8 +1846,8 @@ Public Class ClassSQL
     ''' date".
     ''' </summary>
     Function WriteStockTake(ByVal inAction As SQLAction,
-                            ByVal inListID As Integer,
-                            ByVal inStockTakeID As Integer,
+                   Optional ByVal inListID As Integer = -1,
+                   Optional ByVal inStockTakeID As Integer = -1,
                    Optional ByVal inReviewStatus As StockTakeReviewStatus = StockTakeReviewStatus.NotStarted,
                    Optional ByVal inStockCode As String = "",
                    Optional ByVal inQtyActualReviewed As Double = -1,
@@ -2379,8 +2379,8 @@ Public Class ClassSQL
     ''' failed connection or an exception returns 0.
     ''' </summary>
     Function WriteListBuilder(ByVal inAction As SQLAction, _
-                              ByVal inGroupID As Integer, _
-                              ByVal inGroupName As String, _
+                              Optional ByVal inGroupID As Integer = -1, _
+                              Optional ByVal inGroupName As String = "", _
                               Optional ByVal inListID As Integer = -1, _
                               Optional ByVal inListName As String = "", _
                               Optional ByVal inListType As StockTakeListType = StockTakeListType.Manager, _

@@ -393,6 +393,14 @@ Public Partial Class ClassSerials
         End If
     End Sub
 
+    ''' <summary>
+    ''' Asks the Core Server for the product's Sage and serial totals; the GETSERIALSTOTALS reply
+    ''' reaches ProcessCompleted_GetSerialsTotals.
+    ''' </summary>
+    Public Sub Get_SerialTotals(ByVal inStockCode As String)
+        ffrmMain.TCPSendRequest("GETSERIALSTOTALS", New XElement("GETSERIALSTOTALS", New XAttribute("stock_code", inStockCode)).ToString)
+    End Sub
+
     Public Sub ProcessCompleted_GetSerialsTotals(ByVal inXMLResponse As String)
         Dim objDoc As New Xml.XmlDocument
         Dim objRoot As Xml.XmlNode

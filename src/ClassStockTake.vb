@@ -1701,6 +1701,29 @@ Public Class ClassStockTake
     ''' <summary>
     ''' Writes reviewed serial-number statuses back, then marks the take Complete.
     ''' </summary>
+    ''' <summary>
+    ''' Saves every reviewed line of the take, then marks it Complete when every line was set to
+    ''' pending update, or PartReviewed otherwise. A recounts name turns recount lines into a
+    ''' re-count.
+    ''' </summary>
+    Public Sub SaveStockTakeResults(ByVal inStockTakeID As Integer, ByVal inStockTakeDate As Date, ByVal inRecountsStockTakeName As String)
+        Dim tQtyReviewed As Double
+        Dim tNotes As String
+        Dim tReviewStatus As StockTakeReviewStatus = StockTakeReviewStatus.Complete
+        Dim tSQL As New ClassSQL
+        Cursor.Current = Cursors.WaitCursor
+        For Each SRow As DataRow In dtStockTakeItems.Rows
+            If Not IsDBNull(SRow.Item("Qty_Actual_Reviewed")) Then tQtyReviewed = SRow.Item("Qty_Actual_Reviewed") Else tQtyReviewed = -1
+            If Not IsDBNull(SRow.Item("Notes")) Then tNotes = SRow.Item("Notes") Else tNotes = ""
+            If SRow.Item("Status") <> StockTakeStatus.Adjusted Then tReviewStatus = StockTakeReviewStatus.PartReviewed
+            tSQL.WriteStockTake(SQLAction.StockTake, , inStockTakeID, , SRow.Item("Stock_Code"), tQtyReviewed, If(IsDBNull(SRow.Item("SageAdjustment")), 0, SRow.Item("SageAdjustment")), SRow.Item("Status"), inRecountsStockTakeName, DecodeStockTakeStatusPO(SRow.Item("Status_PO")), inStockTakeDate, tNotes)
+        Next
+        tSQL.WriteStockTake(SQLAction.UpdateReviewStatus, , inStockTakeID, tReviewStatus)
+        PopulateStockTakeHeaders()
+        Cursor.Current = Cursors.Default
+        tSQL = Nothing
+    End Sub
+
     Public Function SaveStockTakeSN(ByVal inStockTakeID As Integer)
         Dim tSQL As New ClassSQL
         Dim tUserFilterID As Integer

@@ -50,6 +50,38 @@ Public Class Declarations
         SearchLocation = 55
         PrintQueue = 56
         AllWarehouses = 57
+        Barcodes_Sage200_AllProducts = Products
+        Barcodes_Sage200_ProductProperties = Barcodes
+        Locations_Sage200_List = Locations
+        Locations_Sage200_Lots = LotsInStock
+        Barcodes_Sage200_Distinct_UnitOfStorage = DistinctUnitOfStorage
+        OrderRoute_Products = OrderRouteProducts
+        User = ValidateLogon
+        Perpetual_AllProducts = AllStockTakeProducts
+        StockTake = StockTakeHeaders
+        StockTake_Review = StockTakeItems
+        StockTake_SN_Review = StockTakeSerials
+        StockTakeLists_BuilderRows = StockListBuilder
+        StockTakeLists_BuilderGroupRows = StockListBuilder_GroupNames
+        StockTakeLists = StockTakeList
+        StockTakePreview_SN = StockTakeSerialsPreview
+        StockTakePreview_LotNo = StockTakeBatchesPreview
+        StockTakeLists_UnCountedProducts_Stock_Cat = Distinct_StockCat
+        StockTakeLists_UnCountedProducts_Dept_Number = Distinct_DeptNumber
+        StockTakeLists_UnCountedProducts_Purchase_Ref = Distinct_PurchaseRef
+        StockTakeLists_UnCountedProducts_Locations = StockTakeReviewLocations
+        SOP_ActiveOrders_All = Priority_AllOrders
+        SOP_ActiveOrders_Awaiting = Priority_AllocatedOrders
+        SOP_ActiveOrders_Delivered = Priority_PartDispatched
+        SOP_ActiveOrders_Routed = Priority_ByOrderRoute
+        Stock_TransitLocation = TransitLocation
+        Stock_TransitLocationList = TransitLocations
+        Locations_KeyLookup = SearchLocation
+        Warehouses = AllWarehouses
+        StockTakeLists_UnCountedProducts_Location = 58
+        Barcodes_TradeCentre_AllProducts = 59
+        Stock_TradeCentre_AllProducts = 60
+        Locations_TradeCentre_AllLocations = 61
     End Enum
 
     ''' <summary>
@@ -63,6 +95,8 @@ Public Class Declarations
         SearchSerials
         EditSerialNumber
         AddSerialPlaceholder
+        AddBarcodes = NewBarcode
+        EditSerial = EditSerialNumber
     End Enum
 
     Public Structure Fforms
@@ -91,6 +125,10 @@ Public Class Declarations
         Perpetual
         SN
         Batches
+        SerialNumber = SN
+        LotNumbers = Batches
+        Batch = Batches
+        Stock = 6
     End Enum
 
     Public Enum BackGroundTasks As Integer
@@ -107,6 +145,9 @@ Public Class Declarations
         InAndOut
         InOnly
         OutOnly
+        PurchInScanOut = InAndOut
+        SalesInScanOut = InOnly
+        SalesOutOnly = OutOnly
     End Enum
 
     ''' <summary>
@@ -168,6 +209,39 @@ Public Class Declarations
         InsertPermittedValue = 80
         DeletePermittedValue = 81
         UpdatePriorities = 82
+        Update_Label = UpdateBarcodeLabel
+        Update_OrderRoute = UpdateCriteria
+        Update_SOPMode = Validate
+        Perpetual_ManagerFinish = FinishPerperualStockTake
+        Perpetual_ManagerRefreshList = ConvertToStockList
+        StockTake_StartReview = StartReview
+        StockTake = StockTakeItem
+        StockTake_Bins = StockTakeBin
+        StockTakeLocationUpdate = StockTakeBin
+        StockTake_ReviewStatus = UpdateReviewStatus
+        Insert_StockTakeList_Stock_Code = SaveRecounts
+        SerialNumberUpdate = StockTakeSN
+        Update_StockTakeListBuilder_Group = InsertGroup
+        Delete_StockTakeList_Group = DeleteGroup
+        UpdateGroupName = RenameGroup
+        UpdateListName = RenameStockList
+        Update_StockTakeList = SaveStockListProperties
+        Delete_StockTakeListStockCode = DeleteStockCodes
+        Insert_Stock_Code = InsertStockCodes
+        Delete_StockTakeList_Stock_Cat = DeleteStockCat
+        Delete_StockTakeList_Dept_Number = DeleteDeptNumber
+        Delete_StockTakeList_Purchase_Ref = DeletePurchaseRef
+        Delete_StockTakeList_SageLocation = DeleteSageLocation
+        Insert_StockTakeList_Stock_Cat = InsertStockCat
+        Insert_StockTakeList_Dept_Number = InsertDeptNumber
+        Insert_StockTakeList_Purchase_Ref = InsertPurchaseRef
+        Insert_StockTakeList_SageLocation = InsertSageLocation
+        Update_StockTakeList_Replenishment = UpdateReplenishmentDetails
+        Update_Location_Priorities = UpdatePriorities
+        Insert_Stock_TransitLocation = AddTransitLocation
+        Delete_Stock_TransitLocation = DeleteTransitLocation
+        Update_Product_StockLocation = UpdateFirstPickingLocation
+        Delete_Product_ReplinishmentLocation = UpdateReplenishmentLocaation
     End Enum
 
     ''' <summary>
@@ -200,6 +274,7 @@ Public Class Declarations
         PartReviewed
         Complete
         BinsReviewed
+        NotCounted = NotStarted
     End Enum
 
     Public Enum StockTakeStatus As Integer
@@ -207,12 +282,20 @@ Public Class Declarations
         InProgress
         Finished
         UserAbandon
+        Reviewed = 1
+        Matched = 2
+        Recount = 3
+        Adjusted = 4
     End Enum
 
     Public Enum StockTakeStatusPO As Integer
         None
         RaisingPO
         Complete
+        Overwrite_Existing = RaisingPO
+        Update_QtyInStock_Remainder = Complete
+        PreparingToRaisePO = RaisingPO
+        Saved = RaisingPO
     End Enum
 
 

@@ -12,6 +12,12 @@ Public Class frmBarcodes
         AddHandler btnBarcodesRetreive.Click, AddressOf btnBarcodesRetreive_Click
     End Sub
 
+    Private Sub btnBarcodesRetreive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim frmGet As New frmGetProducts
+        frmGet.ShowDialog()
+        frmGet.Dispose()
+    End Sub
+
 #Region "DataGridView Events"
 
     Private Sub gridProducts_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridProducts.CellDoubleClick

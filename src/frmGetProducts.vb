@@ -28,6 +28,23 @@ Public Class frmGetProducts
     End Sub
 
 
+    ''' <summary>
+    ''' The reply to CommandID closes this dialog through ffrmGetProducts, so it is set here for
+    ''' every caller.
+    ''' </summary>
+    Private Sub frmGetProducts_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ffrmGetProducts = Me
+        AddHandler FormClosed, AddressOf ffrmMain.ffrmGetProductsClosed
+        If StartWithoutQuestion Then btnStart_Click(sender, e)
+    End Sub
+
+    Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If CommandID = "" Then CommandID = "GETPRODUCTS"
+        btnStartStop.Enabled = False
+        ProgressBar1.Style = ProgressBarStyle.Marquee
+        ffrmMain.TCPSendRequest(CommandID, "<" & CommandID & "></" & CommandID & ">")
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()

@@ -65,14 +65,13 @@ Public Class frmMain
         ffrmMain.ImageList1.Images.Add(My.Resources.image_checkbox_checked)
         ffrmMain.ImageList1.Images.Add(My.Resources.image_checkbox_indeterminate)
 
-        ' Application.Exit does not stop this method, so Exit Sub is needed to skip the rest of
-        ' the load.
+        ' End stops the process at once. Application.Exit here would leave Mono's message loop
+        ' showing the disposed main form.
         If IO.File.Exists(DATAPATH & "\sage200.ini") Then
             ReadINIfile()
 
         Else
-            Application.Exit()
-            Exit Sub
+            End
         End If
 
         ' The connection string is read from the ini file in encrypted form and must be decrypted
@@ -113,6 +112,18 @@ Public Class frmMain
         ffrmSettings.MdiParent = Me
         ffrmSettings.FormBorderStyle = FormBorderStyle.None
         ffrmSettings.Dock = DockStyle.Fill
+
+        'Context menu for the Sales Reps grid
+        Dim contextmenu1 As New ContextMenuStrip()
+        contextmenu1.Items.Add("&Delete Sales Rep", My.Resources.DeleteHS, New EventHandler(AddressOf SalesRepDelete))
+        ffrmSettings.gridSalesReps.ContextMenuStrip = contextmenu1
+        contextmenu1 = Nothing
+
+        'Context menu for the Crystal default printers grid
+        Dim contextmenu2 As New ContextMenuStrip()
+        contextmenu2.Items.Add("&Delete Record", My.Resources.DeleteHS, New EventHandler(AddressOf CrystalDefaultPrinterDelete))
+        ffrmSettings.gridCrystalDefaultPrinters.ContextMenuStrip = contextmenu2
+        contextmenu2 = Nothing
 
         'Check what version of Sage is installed
         lic.PopulateListBox()
@@ -165,8 +176,7 @@ Public Class frmMain
             FF.ShowDialog()
             FF = Nothing
             If CURRENTUSERID = "" Then
-                Application.Exit()
-                Exit Sub
+                End
             End If
         Else
             'Log straight on as Admin
@@ -221,18 +231,6 @@ Public Class frmMain
         ffrmSettings.gridPrintQueue.DataSource = dtPrintQueue.DefaultView
         ffrmSettings.ProgressBarRestartService.Visible = False
         ffrmSettings.lblRestartProgress.Text = ""
-
-        'Context menu for the Sales Reps grid
-        Dim contextmenu1 As New ContextMenuStrip()
-        contextmenu1.Items.Add("&Delete Sales Rep", My.Resources.DeleteHS, New EventHandler(AddressOf SalesRepDelete))
-        ffrmSettings.gridSalesReps.ContextMenuStrip = contextmenu1
-        contextmenu1 = Nothing
-
-        'Context menu for the Crystal default printers grid
-        Dim contextmenu2 As New ContextMenuStrip()
-        contextmenu2.Items.Add("&Delete Record", My.Resources.DeleteHS, New EventHandler(AddressOf CrystalDefaultPrinterDelete))
-        ffrmSettings.gridCrystalDefaultPrinters.ContextMenuStrip = contextmenu2
-        contextmenu2 = Nothing
 
         lblLastBarcode.Text = ""
         lblVersion.Text = "V" & My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.Minor.ToString & "." & My.Application.Info.Version.Build.ToString
@@ -503,6 +501,14 @@ Public Class frmMain
         End Select
     End Sub
 
+    Public Sub ShowSQLBusy()
+        UpdateStatus("BUSY")
+    End Sub
+
+    Public Sub HideSQLBusy()
+        UpdateStatus("IDLE")
+    End Sub
+
     Private Sub btnBarcodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBarcodes.Click
         ChangeForm("Barcodes")
     End Sub
@@ -668,6 +674,17 @@ Public Class frmMain
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Sends one request to the Core Server on its own thread, as the VER request is sent at
+    ''' start; TCPResponse dispatches the reply on inMsgType.
+    ''' </summary>
+    Public Sub TCPSendRequest(ByVal inMsgType As String, ByVal inXMLMsg As String)
+        SendXMLMsgType = inMsgType
+        SendXMLMsg = inXMLMsg
+        Dim tcp As New System.Threading.Thread(AddressOf TCPSend)
+        tcp.Start()
     End Sub
 
     Public Sub TCPResponse(ByVal arguments() As Object)

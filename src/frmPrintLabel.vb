@@ -168,6 +168,22 @@ Public Class frmPrintLabel
         If optSNLabel.Checked Then SetSerialLabel()
     End Sub
 
+    ''' <summary>
+    ''' Sends the label to the Core Server's print queue; the caller stores the chosen template
+    ''' once the dialog closes with OK.
+    ''' </summary>
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ffrmMain.TCPSendRequest("PRINTLABEL", New XElement("PRINTLABEL", _
+            New XAttribute("template", ComboFormatFileName.Text), _
+            New XAttribute("copies", txtCopies.Text), _
+            New XAttribute("stock_code", ThisStockCode), _
+            New XAttribute("barcode", ThisBarcode), _
+            New XAttribute("serial_number", ThisSN), _
+            New XAttribute("printer", CURRENTUSERID_LABELSPRINTER & "")).ToString)
+        DialogResult = DialogResult.OK
+        Close()
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         DialogResult = DialogResult.Cancel
         Close()

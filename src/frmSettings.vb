@@ -107,4 +107,25 @@ Partial Public Class frmSettings
     Public IsLoading As Boolean
 #End Region
 
+    ''' <summary>
+    ''' Core Server replies, shown as frmMain.TCPResponse shows the RESTARTSERVICE reply.
+    ''' </summary>
+    Public Sub LogoffTC2_Complete(ByVal inReply As Object)
+        ShowReplyResponse(inReply, "Log Off TC2")
+    End Sub
+
+    Public Sub LockOrder_Complete(ByVal inReply As Object)
+        ShowReplyResponse(inReply, "Lock Order")
+    End Sub
+
+    Private Sub ShowReplyResponse(ByVal inReply As Object, ByVal inCaption As String)
+        If IsNothing(inReply) Then Exit Sub
+        Try
+            Dim doc As New Xml.XmlDocument
+            doc.LoadXml(inReply)
+            MessageBox.Show(doc.FirstChild.Attributes.Item("response").Value, inCaption, MessageBoxButtons.OK, MessageBoxIcon.None)
+        Catch ex As Exception
+        End Try
+    End Sub
+
 End Class
