@@ -530,6 +530,10 @@ Public Class frmMain
     End Sub
 
 
+    Private Sub btnSerialNumbers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSerialNumbers.Click
+        ChangeForm("Serials")
+    End Sub
+
     Private Sub btnSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSettings.Click
         ChangeForm("Settings")
     End Sub
