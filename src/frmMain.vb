@@ -584,6 +584,15 @@ Public Class frmMain
         End Select
     End Sub
 
+    ''' <summary>
+    ''' Mono's SerialPort reads the scanner but never raises DataReceived, so there this timer
+    ''' raises it whenever bytes are waiting.
+    ''' </summary>
+    Private WithEvents ScannerPoll As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = Type.GetType("Mono.Runtime") IsNot Nothing}
+    Private Sub ScannerPoll_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScannerPoll.Tick
+        If oSerialPort.IsOpen AndAlso oSerialPort.BytesToRead > 0 Then oSerialPort_DataReceived(oSerialPort, Nothing)
+    End Sub
+
     Private Sub oSerialPort_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles oSerialPort.DataReceived
         '----------------------------------------------------------------------------
         ' Handle an incoming scan from the scanner

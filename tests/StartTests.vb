@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports System.IO
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -31,6 +32,40 @@ Public Class StartTests
             Assert.Equal(0, p.ExitCode)
         Finally
             If File.Exists(kept) Then File.Move(kept, IniPath)
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub ScanReachesTheOpenAddBarcodeDialog()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "scanner" & Process.GetCurrentProcess.Id)
+        Directory.CreateDirectory(folder)
+        Dim scanner = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & folder & "/COM7 pty,raw,echo=0,link=" & folder & "/scanner") With {.UseShellExecute = False})
+        Dim keep As String = Environment.CurrentDirectory
+        Try
+            Dim waited = Stopwatch.StartNew
+            Do Until File.Exists(folder & "/scanner") OrElse waited.ElapsedMilliseconds > 5000
+                Threading.Thread.Sleep(50)
+            Loop
+            Environment.CurrentDirectory = folder
+            ffrmMain = New frmMain
+            Dim handle = ffrmMain.Handle
+            ffrmAddBarcode = New frmAddBarcode
+            Module1.ScanMode = Declarations.ScanMode.NewBarcode
+            EnableScanner("7")
+            Using port As New FileStream(folder & "/scanner", FileMode.Open, FileAccess.Write)
+                port.Write(Text.Encoding.ASCII.GetBytes("5012345678900" & vbCr), 0, 14)
+            End Using
+            waited.Restart()
+            Do Until ffrmAddBarcode.txtNewBarcode.Text <> "" OrElse waited.ElapsedMilliseconds > 5000
+                Application.DoEvents()
+            Loop
+            Assert.Equal("5012345678900", ffrmAddBarcode.txtNewBarcode.Text)
+            Assert.Equal("Last barcode=5012345678900", ffrmMain.lblLastBarcode.Text)
+        Finally
+            DisableScanner()
+            Environment.CurrentDirectory = keep
+            scanner.Kill()
         End Try
     End Sub
 
