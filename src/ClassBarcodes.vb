@@ -61,7 +61,7 @@ Public Class ClassBarcodes
         fillerColumn.Name = "filler"
 
         colStockCode.HeaderText = "Product Code"
-        colDesc.HeaderText = "Description"
+        colDesc.HeaderText = "Product Description"
         colUnit.HeaderText = "Unit Of Sale"
         colBarcodeExists.HeaderText = "Barcodes"
         colOuterPack.HeaderText = "Purchase Pack"
@@ -388,6 +388,7 @@ Public Class ClassBarcodes
         If dtProducts.Rows.Count > 0 Then
             CurrentStock_Code = dtProducts.DefaultView.Item(0)("Stock_Code")
             CurrentStock_Item_Desc = dtProducts.DefaultView.Item(0)("Item_Desc")
+            CurrentProductsRowIndex = dtProducts.Rows.IndexOf(dtProducts.DefaultView.Item(0).Row)
         Else
             CurrentStock_Code = ""
             CurrentStock_Item_Desc = ""
@@ -416,6 +417,7 @@ Public Class ClassBarcodes
         contextMenu_products.Items.Add("&Edit Properties", My.Resources.EditTableHS, AddressOf EditProductProperties)
         contextMenu_products.Items.Add("&Print Shelf Label", My.Resources.PrintHS, AddressOf Barcodes_PrintShelfLabel)
         contextMenu_products.Items.Add("&Locations", Nothing, AddressOf ShowLocations)
+        contextMenu_products.Items.Add("&Serial Numbers", Nothing, AddressOf ShowSerialNumbers)
         contextMenu_products.Items.Add("&Refresh", Nothing, AddressOf RefreshProducts)
         ffrmBarcodes.gridProducts.ContextMenuStrip = contextMenu_products
 
@@ -647,6 +649,12 @@ Public Class ClassBarcodes
             If inDeleteAllBarcodes = True Then
             End If
 
+            ' The inserts below run on CONN, which ClassSQL closes after each of its calls, so it
+            ' is opened here for them.
+            Dim objSQL As New ClassSQL
+            objSQL.OpenSQLConnection()
+            objSQL = Nothing
+
             read = IO.File.OpenText(inFilename)
             readLine = read.ReadLine
 
@@ -792,6 +800,9 @@ Public Class ClassBarcodes
 
             read.Close()
 
+            ' Closed before the refresh below, whose fetch opens CONN afresh on another thread.
+            If Not IsNothing(CONN) Then CONN.Close()
+
             'Trigger a refresh of products to get the latest barcode details
             If (ffrmMain.BackgroundWorker1.IsBusy <> True) Then
                 ' RunWorkerAsync throws if the worker is already running, so the refresh is
@@ -806,8 +817,6 @@ Public Class ClassBarcodes
             & "Number of non-duplicate records failed to import: " & intFailCount, "File Import Complete", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         End If
-
-        CONN.Close()
 
         Cursor.Current = Cursors.Default
 
@@ -961,6 +970,7 @@ Public Class ClassBarcodes
         If dvProducts.Count > 0 Then
             CurrentStock_Code = dvProducts.Item(0)("Stock_Code")
             CurrentStock_Item_Desc = dvProducts.Item(0)("Item_Desc")
+            CurrentProductsRowIndex = dtProducts.Rows.IndexOf(dvProducts.Item(0).Row)
         Else
             CurrentStock_Code = ""
             CurrentStock_Item_Desc = ""
@@ -1268,7 +1278,22 @@ Public Class ClassBarcodes
 
     End Sub
 
+    ''' <summary>
+    ''' Offers the units of storage already in use in the barcodes grid's unit column, so that the
+    ''' bound values are shown and can be chosen.
+    ''' </summary>
     Public Sub DisplayUoM()
+
+        Dim objSQL As New ClassSQL
+        Dim colUoS As DataGridViewComboBoxColumn = ffrmBarcodes.gridBarcodes.Columns("colUoS")
+
+        colUoS.Items.Clear()
+        For Each drUoS As DataRow In objSQL.Fetch(Declarations.SQLFetchTable.DistinctUnitOfStorage).Rows
+            colUoS.Items.Add(drUoS("Unit_Of_Storage"))
+        Next
+
+        objSQL = Nothing
+
     End Sub
 
     ''' <summary>

@@ -138,6 +138,10 @@ Public Class ClassSQL
                         cmd.CommandText = "Sage200_Fetch_ProductProperties"
                         cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
 
+                    Case SQLFetchTable.Packs
+                        cmd.CommandText = "Sage200_Fetch_Packs"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+
                     Case SQLFetchTable.User
                         ' In SQL a NULL AccountDisabled does not satisfy "<> 'Y'". A row matches
                         ' only when the PIN is equal and AccountDisabled holds a non-null value

@@ -69,6 +69,7 @@ Public Class frmBarcodes
             ' sorted or filtered order, not the table's row order.
             CurrentStock_Code = dv.Item(e.RowIndex).Item("Stock_Code")
             CurrentStock_Item_Desc = dv.Item(e.RowIndex).Item("Item_Desc")
+            CurrentProductsRowIndex = dtProducts.Rows.IndexOf(dv.Item(e.RowIndex).Row)
             dtBarcodes = SQL.Fetch(SQLFetchTable.Barcodes, CurrentStock_Code, -1, "", -1, -1, "", "", "")
             ffrmBarcodes.gridBarcodes.DataSource = dtBarcodes
             ClassBarcodes.DisplayUoM()

@@ -169,16 +169,34 @@ Public Class frmPrintLabel
     End Sub
 
     ''' <summary>
-    ''' Sends the label to the Core Server's print queue; the caller stores the chosen template
-    ''' once the dialog closes with OK.
+    ''' Sends the label of the ticked option to the Core Server's print queue, the default
+    ''' template resolved; the caller stores the chosen template once the dialog closes with OK.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim strTemplate As String = ComboFormatFileName.Text
+
+        If strTemplate = "[USE DEFAULT LABEL]" Then
+            If optBarcodeLabel.Checked Then
+                strTemplate = DEFAULT_BARCODE_LABEL
+            ElseIf optSNLabel.Checked Then
+                strTemplate = DEFAULT_SERIAL_LABEL
+            Else
+                strTemplate = DEFAULT_SHELF_LABEL
+            End If
+        End If
+
+        If strTemplate = "" Or strTemplate = "[NONE]" Then
+            labPrinting.Text = "No label specified"
+            labPrinting.ForeColor = Color.Red
+            Exit Sub
+        End If
+
         ffrmMain.TCPSendRequest("PRINTLABEL", New XElement("PRINTLABEL", _
-            New XAttribute("template", ComboFormatFileName.Text), _
-            New XAttribute("copies", txtCopies.Text), _
-            New XAttribute("stock_code", ThisStockCode), _
-            New XAttribute("barcode", ThisBarcode), _
-            New XAttribute("serial_number", ThisSN), _
+            New XAttribute("template", strTemplate), _
+            New XAttribute("copies", txtCopies.Value), _
+            New XAttribute("stock_code", ThisStockCode & ""), _
+            New XAttribute("barcode", If(optBarcodeLabel.Checked, ThisBarcode & "", "")), _
+            New XAttribute("serial_number", If(optSNLabel.Checked, ThisSN & "", "")), _
             New XAttribute("printer", CURRENTUSERID_LABELSPRINTER & "")).ToString)
         DialogResult = DialogResult.OK
         Close()
