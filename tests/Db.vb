@@ -1,0 +1,50 @@
+Imports System.IO
+
+''' <summary>
+''' Fresh databases for the tests: the SQL Server stand-in's loader creates one from the program's
+''' scripts (src/Database, in name order) and the ERP's (stubs/Sage200/Sage200.sql), and the
+''' program's connection globals are pointed at it, as frmMain_Load and GetSettings_Sage200 set them.
+''' </summary>
+Public Module Db
+
+    Public ReadOnly Root As String = FindRoot()
+
+    Private Function FindRoot() As String
+        Dim folder As String = Path.GetDirectoryName(GetType(Db).Assembly.Location)
+        Do Until File.Exists(Path.Combine(folder, "BarcodeAdmin.sln"))
+            folder = Path.GetDirectoryName(folder)
+        Loop
+        Return folder
+    End Function
+
+    Public Function ConnectionString(ByVal inDatabase As String) As String
+        Return "Data Source=127.0.0.1,14330;Initial Catalog=" & inDatabase & ";User ID=sa;password=Sql1234!;"
+    End Function
+
+    ''' <summary>
+    ''' The database is the run's own (TESTS_DB), and its settings point at the run's Core Server
+    ''' stand-in (TESTS_CORE_PORT); tests/run sets both.
+    ''' </summary>
+    Public Function Fresh() As String
+        Dim inDatabase As String = If(Environment.GetEnvironmentVariable("TESTS_DB"), "BarcodeAdminTests")
+        Dim scripts As New List(Of String)(Directory.GetFiles(Path.Combine(Root, "src/Database"), "*.sql").OrderBy(Function(f) f))
+        scripts.Add(Path.Combine(Root, "stubs/Sage200/Sage200.sql"))
+        Dim info As New ProcessStartInfo("dotnet", "stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --load " & inDatabase & " " & String.Join(" ", scripts.Select(Function(f) """" & f & """"))) With {.UseShellExecute = False, .WorkingDirectory = Root, .RedirectStandardError = True, .RedirectStandardOutput = True}
+        Using loader = Process.Start(info)
+            Dim errors As String = loader.StandardError.ReadToEnd()
+            loader.WaitForExit()
+            If loader.ExitCode <> 0 Then Throw New Exception("loading the database failed: " & errors)
+        End Using
+        CONNECTION_SQL = ConnectionString(inDatabase)
+        CONN = New SqlClient.SqlConnection(CONNECTION_SQL)
+        CONNECTIONSTRING_SAGE200 = CONNECTION_SQL
+        CONN.Open()
+        Using cmd As New SqlClient.SqlCommand("UPDATE Settings SET TCPPort = @Port WHERE RecType = 'TC'", CONN)
+            cmd.Parameters.AddWithValue("@Port", CInt(If(Environment.GetEnvironmentVariable("TESTS_CORE_PORT"), "8558")))
+            cmd.ExecuteNonQuery()
+        End Using
+        CONN.Close()
+        Return CONNECTION_SQL
+    End Function
+
+End Module
