@@ -767,7 +767,7 @@ Public Class frmMain
                         ' leading XML declaration would make FirstChild the declaration, and any
                         ' failure is swallowed without a message.
                         doc.LoadXml(arguments(0))
-                        RESP = doc.FirstChild.Attributes.Item("response").Value
+                        RESP = doc.FirstChild.Attributes("response").Value
                         MessageBox.Show(RESP, "Restart Windows Service", MessageBoxButtons.OK, MessageBoxIcon.None)
 
                     Catch ex As Exception
@@ -787,7 +787,7 @@ Public Class frmMain
                         node = doc.FirstChild
                         ' The version is read from the "tcversion" attribute of the first node,
                         ' and a parse failure leaves the label unchanged.
-                        TCVersion = node.Attributes.Item("tcversion").Value
+                        TCVersion = node.Attributes("tcversion").Value
                         ffrmSettings.labSettingsTCversion.Text = TCVersion
 
                     Catch ex As Exception

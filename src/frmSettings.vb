@@ -123,7 +123,7 @@ Partial Public Class frmSettings
         Try
             Dim doc As New Xml.XmlDocument
             doc.LoadXml(inReply)
-            MessageBox.Show(doc.FirstChild.Attributes.Item("response").Value, inCaption, MessageBoxButtons.OK, MessageBoxIcon.None)
+            MessageBox.Show(doc.FirstChild.Attributes("response").Value, inCaption, MessageBoxButtons.OK, MessageBoxIcon.None)
         Catch ex As Exception
         End Try
     End Sub

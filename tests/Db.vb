@@ -17,6 +17,20 @@ Public Module Db
         Return folder
     End Function
 
+    ''' <summary>
+    ''' The shared folder as the start command lays it out; the tests that read a report or label
+    ''' template put its blank placeholder there.
+    ''' </summary>
+    Public ReadOnly SharedFolder As String = MakeSharedFolder()
+
+    Private Function MakeSharedFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "barcodeadmin-tests-shared")
+        For Each subFolder In {"Reports", "Labels", "BarTender/Printer001/Formats"}
+            Directory.CreateDirectory(Path.Combine(folder, subFolder))
+        Next
+        Return folder
+    End Function
+
     Public Function ConnectionString(ByVal inDatabase As String) As String
         Return "Data Source=127.0.0.1,14330;Initial Catalog=" & inDatabase & ";User ID=sa;password=Sql1234!;"
     End Function
@@ -39,8 +53,13 @@ Public Module Db
         CONN = New SqlClient.SqlConnection(CONNECTION_SQL)
         CONNECTIONSTRING_SAGE200 = CONNECTION_SQL
         CONN.Open()
-        Using cmd As New SqlClient.SqlCommand("UPDATE Settings SET TCPPort = @Port WHERE RecType = 'TC'", CONN)
+        Using cmd As New SqlClient.SqlCommand("UPDATE Settings_Sage200 SET ConnectionString_Sage200 = @ConnectionString WHERE RecType = 'TC'", CONN)
+            cmd.Parameters.AddWithValue("@ConnectionString", CONNECTION_SQL.Replace("Sql1234!", New ClassDESCrypto().TripleDESEncode("Sql1234!", "YOUR_DECRYPTION_KEY")))
+            cmd.ExecuteNonQuery()
+        End Using
+        Using cmd As New SqlClient.SqlCommand("UPDATE Settings SET TCPPort = @Port, SharedPath = @SharedPath WHERE RecType = 'TC'", CONN)
             cmd.Parameters.AddWithValue("@Port", CInt(If(Environment.GetEnvironmentVariable("TESTS_CORE_PORT"), "8558")))
+            cmd.Parameters.AddWithValue("@SharedPath", SharedFolder)
             cmd.ExecuteNonQuery()
         End Using
         CONN.Close()

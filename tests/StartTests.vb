@@ -69,4 +69,71 @@ Public Class StartTests
         End Try
     End Sub
 
+
+    ''' <summary>
+    ''' Writes sage200.ini as the start command does, the password encrypted by the program's own
+    ''' ClassDESCrypto with the key frmMain names.
+    ''' </summary>
+    Private Sub WriteIni(ByVal inConnection As String)
+        Dim password As String = inConnection.Substring(inConnection.IndexOf("password=") + 9).TrimEnd(";"c)
+        Dim encrypted As String = New ClassDESCrypto().TripleDESEncode(password, "<CONNECTION_KEY>")
+        Directory.CreateDirectory(Path.GetDirectoryName(IniPath))
+        File.WriteAllText(IniPath, "[SAGE 200]" & vbLf & "CONNECTION_SQL=" & inConnection.Replace(password, encrypted) & vbLf)
+    End Sub
+
+    Private Sub WaitFor(ByVal inDone As Func(Of Boolean))
+        Dim waited = Stopwatch.StartNew
+        Do Until inDone() OrElse waited.ElapsedMilliseconds > 15000
+            Application.DoEvents()
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub StartReachesTheBarcodesScreenWithTheCoreServerVersion()
+        WriteIni(Db.Fresh())
+        Dim main As New frmMain
+        Try
+            main.Show()
+            WaitFor(Function() ffrmSettings.labSettingsTCversion.Text <> "" AndAlso dtProducts IsNot Nothing AndAlso ffrmBarcodes.gridProducts.RowCount > 0)
+            Assert.Equal("Demo Company Ltd", SAGECOMPANY)
+            Assert.True(CURRENTUSERID_ISADMIN)
+            Assert.Equal("1.0.0", ffrmSettings.labSettingsTCversion.Text)
+            Assert.True(ffrmBarcodes.Visible)
+            Assert.True(ffrmBarcodes.gridProducts.RowCount > 0)
+        Finally
+            File.Delete(IniPath)
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogonTakesAKnownPinAndEndsAfterThreeWrongOnes()
+        Db.Fresh()
+        Dim sql As New ClassSQL
+        sql.OpenSQLConnection()
+        Using cmd As New SqlClient.SqlCommand("INSERT INTO Users (UserID, PIN, IsAdmin, AccountDisabled) VALUES (@UserID, @PIN, 'Y', 'N')", CONN)
+            cmd.Parameters.AddWithValue("@UserID", "ANNE")
+            cmd.Parameters.AddWithValue("@PIN", "4321")
+            cmd.ExecuteNonQuery()
+        End Using
+        CONN.Close()
+
+        Using logon As New frmLogon
+            logon.Show()
+            logon.txtPIN.Text = "4321"
+            logon.btnOK.PerformClick()
+            Assert.Equal("ANNE", CURRENTUSERID)
+            Assert.True(CURRENTUSERID_ISADMIN)
+        End Using
+        Using logon As New frmLogon
+            logon.Show()
+            For attempt = 1 To 3
+                logon.txtPIN.Text = "9999"
+                logon.btnOK.PerformClick()
+                If attempt < 3 Then Assert.Equal("Invalid PIN number", logon.labLogonError.Text)
+            Next
+            Assert.Equal("", CURRENTUSERID)
+            Assert.False(logon.Visible)
+        End Using
+    End Sub
 End Class
