@@ -530,6 +530,10 @@ Public Class ClassListBuilder
         'fetch properties - ie - list type etc..
         dtEdit = cls_Stock_Take.Fetch(SQLFetchTable.StockTakeList, , , , CurrentListID)
         If dtEdit.Rows.Count > 0 Then
+            dtDistinct_Stock_Cat = Nothing
+            dtDistinct_Dept_Number = Nothing
+            dtDistinct_Purchase_Ref = Nothing
+            dtDistinct_SageLocation = Nothing
             ' Parse ignores case but throws on text that is not a StockTakeListType name.
             CurrentStockTakeListType = [Enum].Parse(GetType(StockTakeListType), CType(dtEdit.Rows(0)("ListType"), String), True)
             Select Case CurrentStockTakeListType
@@ -650,6 +654,11 @@ Public Class ClassListBuilder
             ffrmStockTake.CheckedList_Purchase_Ref.DataSource = dtDistinct_Purchase_Ref
             ffrmStockTake.CheckedList_Purchase_Ref.DisplayMember = "Purchase_Ref"
         End If
+        If IsNothing(dtDistinct_SageLocation) Then
+            dtDistinct_SageLocation = cls_Stock_Take.Fetch(SQLFetchTable.Distinct_SageLocation, , , , CurrentListID)
+            ffrmStockTake.CheckedList_SageLocation.DataSource = dtDistinct_SageLocation
+            ffrmStockTake.CheckedList_SageLocation.DisplayMember = "SageLocation"
+        End If
 
 
         ' With the choice panel hidden, the check boxes are read back into each table's Selected
@@ -684,6 +693,17 @@ Public Class ClassListBuilder
             If Not IsNothing(dtDistinct_Dept_Number) Then
                 For Each row In dtDistinct_Dept_Number.Rows
                     If ffrmStockTake.CheckedList_Dept_Number.GetItemChecked(indexID) = True Then
+                        row("Selected") = 1
+                    Else
+                        row("Selected") = 0
+                    End If
+                    indexID += 1
+                Next
+            End If
+            indexID = 0
+            If Not IsNothing(dtDistinct_SageLocation) Then
+                For Each row In dtDistinct_SageLocation.Rows
+                    If ffrmStockTake.CheckedList_SageLocation.GetItemChecked(indexID) = True Then
                         row("Selected") = 1
                     Else
                         row("Selected") = 0
@@ -726,6 +746,17 @@ Public Class ClassListBuilder
 
                 If dtDistinct_Dept_Number.Rows.Count > 0 Then
                     ffrmStockTake.CheckedList_Dept_Number.SelectedIndex = 0
+                End If
+            End If
+            indexID = 0
+            If Not IsNothing(dtDistinct_SageLocation) Then
+                For Each row In dtDistinct_SageLocation.Rows
+                    ffrmStockTake.CheckedList_SageLocation.SelectedIndex = indexID
+                    ffrmStockTake.CheckedList_SageLocation.SetItemChecked(indexID, row("Selected"))
+                    indexID += 1
+                Next
+                If dtDistinct_SageLocation.Rows.Count > 0 Then
+                    ffrmStockTake.CheckedList_SageLocation.SelectedIndex = 0
                 End If
             End If
         End If
@@ -1077,6 +1108,7 @@ Public Class ClassListBuilder
                 dtDistinct_Stock_Cat = Nothing
                 dtDistinct_Dept_Number = Nothing
                 dtDistinct_Purchase_Ref = Nothing
+                dtDistinct_SageLocation = Nothing
                 StockListSave()
                 ffrmStockTake.SplitContainerPreview.Panel2Collapsed = True
 
@@ -1093,6 +1125,7 @@ Public Class ClassListBuilder
             dtDistinct_Stock_Cat = Nothing
             dtDistinct_Dept_Number = Nothing
             dtDistinct_Purchase_Ref = Nothing
+            dtDistinct_SageLocation = Nothing
 
             Select Case myForm._ListType
                 Case StockTakeListType.Blind, StockTakeListType.Manager
@@ -1176,6 +1209,15 @@ Public Class ClassListBuilder
                 For Each row In dtDistinct_Purchase_Ref.Rows
                     If row("Selected") = 1 Then
                         cls_Stock_Take.WriteListBuilder(SQLAction.InsertPurchaseRef, , , CurrentListID, , , , , , , , , , CType(row("Purchase_Ref"), String))
+                    End If
+                Next
+            End If
+
+            cls_Stock_Take.WriteListBuilder(SQLAction.DeleteSageLocation, , , CurrentListID)
+            If Not IsNothing(dtDistinct_SageLocation) Then
+                For Each row In dtDistinct_SageLocation.Rows
+                    If row("Selected") = 1 Then
+                        cls_Stock_Take.WriteListBuilder(SQLAction.InsertSageLocation, , , CurrentListID, , , , , , , , , CType(row("SageLocation"), String))
                     End If
                 Next
             End If

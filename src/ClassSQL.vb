@@ -197,6 +197,8 @@ Public Class ClassSQL
                         cmd.Parameters.AddWithValue("@ListID", inListID)
 
                     Case SQLFetchTable.StockTakeLists_UnCountedProducts_Location
+                        cmd.CommandText = "Sage200_Select_StockTake_Distinct_SageLocation"
+                        cmd.Parameters.AddWithValue("@ListID", inListID)
 
                     ' The procedure takes status slots named @Status1 to @Status7. This case fills
                     ' all seven. Each value stands for the order status named in the comment

@@ -826,6 +826,7 @@ Public Class ClassStockTake
             Dim tSQL As New ClassSQL
             tSQL.WriteStockTake(SQLAction.ConvertToStockList, theView(CurrencyManagerThing.Position).Item("ListID"), theView(CurrencyManagerThing.Position).Item("StockTakeID"), StockTakeReviewStatus.NotStarted, "", -1, 0, -1, "", StockTakeStatusPO.None)
             tSQL = Nothing
+            ffrmStockTake.ClassListBuilder.PopulateTreeviewListBuilder()
         End If
     End Sub
 
@@ -901,7 +902,8 @@ Public Class ClassStockTake
         theView = CType(CurrencyManagerThing.List, DataView)
         Dim tResult As Integer
         ' A Perpetual take can only be finished while its ReviewStatus is null. When the status is
-        ' set, nothing happens.
+        ' set, or no row is current, nothing happens.
+        If CurrencyManagerThing.Position = -1 Then Exit Sub
         If IsDBNull(theView(CurrencyManagerThing.Position).Item("ReviewStatus")) Then
             tResult = MessageBox.Show("Are you sure you want to finish this Perpetual Stock-Take ?. " & vbCrLf & vbCrLf & _
                                       "A new Perpetual Stock-Take may be started if required.", "Finish Perpetual Stock Take", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -1051,7 +1053,7 @@ Public Class ClassStockTake
                     ' A result above 0 starts a stock-level fetch and the StartReview write. Both
                     ' run before PopulateStockTakeGrid below, so the items fetched there include
                     ' whatever they write. SN lists skip this step entirely.
-                    tResults = tSQL.GetSQLString("Sage_ValidateStockTakeComplete", , , CurrentStockTakeID)
+                    tResults = tSQL.GetSQLString("Sage200_ValidateStockTakeComplete", , , CurrentStockTakeID)
                     If tResults > 0 Then
                         'ADD START TO SAGE Stock Take for Stock Takes
                         tFormGetProducts = New frmGetProducts
@@ -1288,17 +1290,17 @@ Public Class ClassStockTake
     Public Sub Restore_GridStockTakeHeaders_ColumnDefaults()
         ' These keys are reset to their defaults, and the menu is then rebuilt so the restored
         ' widths are applied to the grid.
-        Settings.SetValue("GridStockTakeHeaders_StockTakeID", Settings.GetDefaultValue("GridStockTakeHeaders_StockTakeID"))
-        Settings.SetValue("GridStockTakeHeaders_StockTakeName", Settings.GetDefaultValue("GridStockTakeHeaders_StockTakeName"))
-        Settings.SetValue("GridStockTakeHeaders_UserNotes_1", Settings.GetDefaultValue("GridStockTakeHeaders_UserNotes_1"))
-        Settings.SetValue("GridStockTakeHeaders_UserNotes_2", Settings.GetDefaultValue("GridStockTakeHeaders_UserNotes_2"))
-        Settings.SetValue("GridStockTakeHeaders_UserNotes_3", Settings.GetDefaultValue("GridStockTakeHeaders_UserNotes_3"))
-        Settings.SetValue("GridStockTakeHeaders_CreateSubTotal", Settings.GetDefaultValue("GridStockTakeHeaders_CreateSubTotal"))
-        Settings.SetValue("GridStockTakeHeaders_CountMultipleLocations", Settings.GetDefaultValue("GridStockTakeHeaders_CountMultipleLocations"))
-        Settings.SetValue("GridStockTakeHeaders_ListName", Settings.GetDefaultValue("GridStockTakeHeaders_ListName"))
-        Settings.SetValue("GridStockTakeHeaders_FinishDateTime", Settings.GetDefaultValue("GridStockTakeHeaders_FinishDateTime"))
-        Settings.SetValue("GridStockTakeHeaders_StatusCol1", Settings.GetDefaultValue("GridStockTakeHeaders_StatusCol1"))
-        Settings.SetValue("GridStockTakeHeaders_ReviewStatus", Settings.GetDefaultValue("GridStockTakeHeaders_ReviewStatus"))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_ID, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_ID))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_Description, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_Description))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_User_1, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_User_1))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_User_2, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_User_2))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_User_3, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_User_3))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_Sum, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_Sum))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_CountMultipleLocations, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_CountMultipleLocations))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_Stock_List, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_Stock_List))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_Scanned_Date, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_Scanned_Date))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_Progress, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_Progress))
+        Settings.SetValue(UserPreferences.GridStockTakeHeaders_Reviewed, Settings.GetDefaultValue(UserPreferences.GridStockTakeHeaders_Reviewed))
         PopulateColumnsContextMenu(ffrmStockTake.gridStockTakeHeaders, _
                                   dtStockTakeHeaders, _
                                   ffrmStockTake.ContextMenu_StockTakeHeaders_Columns, _
@@ -1327,17 +1329,22 @@ Public Class ClassStockTake
                     tMenuItem.Name = tColumn.Name
                     tMenuItem.Checked = True
                     tMenuItem.CheckOnClick = True
-                    ' The settings key is the prefix plus the header text with spaces turned into
-                    ' underscores. For example, header "Description" on the review grid gives
-                    ' "GridStockTakeReview_Description", and "Scanned Date" on the headers grid
-                    ' gives "GridStockTakeHeaders_Scanned_Date". Renaming a header therefore
-                    ' changes which stored width it reads and writes.
-                    tMenuItem.Tag = inSettingsPrefix & tColumn.HeaderText.Replace(" ", "_")
+                    ' The settings key is the prefix plus, on the headers grid, the header text
+                    ' with spaces turned into underscores ("Scanned Date" gives
+                    ' "GridStockTakeHeaders_Scanned_Date") and, on the review grid, the data
+                    ' property ("Status Description" gives "GridStockTakeReview_StatusDescription"),
+                    ' as each grid's ColumnWidthChanged and SettingDefaults name them.
+                    If inSettingsPrefix = "GridStockTakeReview_" Then
+                        tMenuItem.Tag = inSettingsPrefix & tColumn.DataPropertyName.Replace(" ", "_")
+                    Else
+                        tMenuItem.Tag = inSettingsPrefix & tColumn.HeaderText.Replace(" ", "_")
+                    End If
                     ' The stored width overrides the width set when the grid was reset.
-                    tColumn.Width = Settings.GetInt(inSettingsPrefix & tColumn.HeaderText.Replace(" ", "_"))
                     ' A stored width of 5 or less, including the 0 written when a column is
-                    ' unticked, means hidden. Any larger width shows the column at that width.
-                    If tColumn.Width > 5 Then
+                    ' unticked, means hidden (a column cannot be narrower than its MinimumWidth).
+                    ' Any larger width shows the column at that width.
+                    If Settings.GetInt(tMenuItem.Tag) > 5 Then
+                        tColumn.Width = Settings.GetInt(tMenuItem.Tag)
                         tMenuItem.Checked = True
                         tColumn.Visible = True
                     Else
@@ -1376,24 +1383,21 @@ Public Class ClassStockTake
                 If tMenuItem.Checked Then
                     ' Ticking a column restores its default width, or 120 when the default is 5 or
                     ' less, and stores the width it ends up with.
-                    ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Width = Settings.GetDefaultValue(tMenuItem.Tag)
+                    If CInt(Settings.GetDefaultValue(tMenuItem.Tag)) > 5 Then ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Width = Settings.GetDefaultValue(tMenuItem.Tag) Else ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Width = 120
                     ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Visible = True
-                    If ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Width <= 5 Then ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Width = 120
                     Settings.SetValue(tMenuItem.Tag, ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Width)
                 Else
-                    ' Unticking stores 0, which PopulateColumnsContextMenu later reads as hidden.
-                    ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Width = 0
+                    ' Unticking hides the column and stores 0, which PopulateColumnsContextMenu
+                    ' later reads as hidden.
                     ffrmStockTake.gridStockTakeHeaders.Columns.Item(tMenuItem.Name).Visible = False
                     Settings.SetValue(tMenuItem.Tag, 0)
                 End If
             Else
                 If tMenuItem.Checked Then
-                    ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Width = Settings.GetDefaultValue(tMenuItem.Tag)
+                    If CInt(Settings.GetDefaultValue(tMenuItem.Tag)) > 5 Then ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Width = Settings.GetDefaultValue(tMenuItem.Tag) Else ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Width = 120
                     ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Visible = True
-                    If ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Width <= 5 Then ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Width = 120
                     Settings.SetValue(tMenuItem.Tag, ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Width)
                 Else
-                    ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Width = 0
                     ffrmStockTake.gridStockTakeReview.Columns.Item(tMenuItem.Name).Visible = False
                     Settings.SetValue(tMenuItem.Tag, 0)
                 End If
@@ -1699,12 +1703,9 @@ Public Class ClassStockTake
     End Sub
 
     ''' <summary>
-    ''' Writes reviewed serial-number statuses back, then marks the take Complete.
-    ''' </summary>
-    ''' <summary>
     ''' Saves every reviewed line of the take, then marks it Complete when every line was set to
-    ''' pending update, or PartReviewed otherwise. A recounts name turns recount lines into a
-    ''' re-count.
+    ''' pending update, matched or was updated before, or PartReviewed otherwise. A recounts name
+    ''' turns recount lines into a re-count.
     ''' </summary>
     Public Sub SaveStockTakeResults(ByVal inStockTakeID As Integer, ByVal inStockTakeDate As Date, ByVal inRecountsStockTakeName As String)
         Dim tQtyReviewed As Double
@@ -1715,7 +1716,7 @@ Public Class ClassStockTake
         For Each SRow As DataRow In dtStockTakeItems.Rows
             If Not IsDBNull(SRow.Item("Qty_Actual_Reviewed")) Then tQtyReviewed = SRow.Item("Qty_Actual_Reviewed") Else tQtyReviewed = -1
             If Not IsDBNull(SRow.Item("Notes")) Then tNotes = SRow.Item("Notes") Else tNotes = ""
-            If SRow.Item("Status") <> StockTakeStatus.Adjusted Then tReviewStatus = StockTakeReviewStatus.PartReviewed
+            If SRow.Item("Status") <> StockTakeStatus.Adjusted And SRow.Item("Status") <> StockTakeStatus.Matched And SRow.Item("Status") <> StockTakeItemStatus.SageUpdated Then tReviewStatus = StockTakeReviewStatus.PartReviewed
             tSQL.WriteStockTake(SQLAction.StockTake, , inStockTakeID, , SRow.Item("Stock_Code"), tQtyReviewed, If(IsDBNull(SRow.Item("SageAdjustment")), 0, SRow.Item("SageAdjustment")), SRow.Item("Status"), inRecountsStockTakeName, DecodeStockTakeStatusPO(SRow.Item("Status_PO")), inStockTakeDate, tNotes)
         Next
         tSQL.WriteStockTake(SQLAction.UpdateReviewStatus, , inStockTakeID, tReviewStatus)
@@ -1724,6 +1725,9 @@ Public Class ClassStockTake
         tSQL = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Writes reviewed serial-number statuses back, then marks the take Complete.
+    ''' </summary>
     Public Function SaveStockTakeSN(ByVal inStockTakeID As Integer)
         Dim tSQL As New ClassSQL
         Dim tUserFilterID As Integer
@@ -1746,6 +1750,7 @@ Public Class ClassStockTake
                     Case 3
 
                     Case 5
+                        tUserFilterID = SRow.Item("Serial_ID")
                         If tUserFilterID > 0 Then
                             If IsDBNull(SRow.Item("ScannedLocationID")) Then SRow.Item("ScannedLocationID") = "ROOT"
                             tSQL.WriteStockTakeSN(SQLAction.SerialNumberUpdate, inStockTakeID, SRow.Item("Stock_Code"), tUserFilterID, SRow.Item("Serial_Number"), 10, Date.Now.Date, tNotes, SRow.Item("ScannedLocationID"))

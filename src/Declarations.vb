@@ -79,6 +79,7 @@ Public Class Declarations
         Locations_KeyLookup = SearchLocation
         Warehouses = AllWarehouses
         StockTakeLists_UnCountedProducts_Location = 58
+        Distinct_SageLocation = StockTakeLists_UnCountedProducts_Location
         Barcodes_TradeCentre_AllProducts = 59
         Stock_TradeCentre_AllProducts = 60
         Locations_TradeCentre_AllLocations = 61
@@ -274,7 +275,9 @@ Public Class Declarations
         PartReviewed
         Complete
         BinsReviewed
-        NotCounted = NotStarted
+        ' Compared with a review line's item Status when the Recounts list is filled
+        ' (frmStockTakeNew): the lines marked for a recount (StockTakeItemStatus.FlaggedRecount).
+        NotCounted = 3
     End Enum
 
     Public Enum StockTakeStatus As Integer

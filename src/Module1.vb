@@ -70,6 +70,7 @@ Module Module1
     Public dtDistinct_Stock_Cat As DataTable
     Public dtDistinct_Dept_Number As DataTable
     Public dtDistinct_Purchase_Ref As DataTable
+    Public dtDistinct_SageLocation As DataTable
 
     Public dtListBuilder As DataTable
 

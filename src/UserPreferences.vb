@@ -52,7 +52,7 @@ Public Class UserPreferences
     Public Const GridStockTakeHeaders_Scanned_Date As String = "GridStockTakeHeaders_Scanned_Date"
     Public Const GridStockTakeHeaders_Progress As String = "GridStockTakeHeaders_Progress"
     Public Const GridStockTakeHeaders_Reviewed As String = "GridStockTakeHeaders_Reviewed"
-    Public Const GridStockTakeHeaders_CountMultipleLocations As String = "GridStockTakeHeaders_CountMultipleLocations"
+    Public Const GridStockTakeHeaders_CountMultipleLocations As String = "GridStockTakeHeaders_Counting"
 
     'Stock Take Review
     Public Const GridStockTakeReview_Stock_Code As String = "GridStockTakeReview_Stock_Code"

@@ -360,6 +360,16 @@ Partial Public Class frmStockTake
         End If
     End Sub
 
+    Private Sub CheckedList_SageLocation_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles CheckedList_SageLocation.ItemCheck
+        If e.NewValue = CheckState.Checked Then
+            dtDistinct_SageLocation.DefaultView(e.Index)("Selected") = 1
+            ClassListBuilder.HighLight_Selected_SageLocation(CType(CheckedList_SageLocation.Items(e.Index), DataRowView).Item("SageLocation"), True)
+        Else
+            dtDistinct_SageLocation.DefaultView(e.Index)("Selected") = 0
+            ClassListBuilder.HighLight_Selected_SageLocation(CType(CheckedList_SageLocation.Items(e.Index), DataRowView).Item("SageLocation"), False)
+        End If
+    End Sub
+
     Private Sub CheckedList_Stock_Cat_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedList_Stock_Cat.SelectedIndexChanged
 
     End Sub

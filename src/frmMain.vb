@@ -731,6 +731,10 @@ Public Class frmMain
                 End If
 
             Case "GETSTOCKLEVELS"
+                If Not IsNothing(ffrmGetProducts) Then
+                    ffrmGetProducts.Close()
+                    ffrmGetProducts = Nothing
+                End If
             Case "STOCKTAKESAVE"
 
             Case "GETSERIALSTOTALS"

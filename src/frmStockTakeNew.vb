@@ -107,7 +107,7 @@ Public Class frmStockTakeNew
             Exit Sub
         End If
         ' A result above zero means the name already exists.
-        If CInt(cSQL.GetSQLString("Sage_ValidateStockTakeName", "", "", -1, "", "", txtStockTakeName.Text, "")) > 0 Then
+        If CInt(cSQL.GetSQLString("Sage200_ValidateStockTakeName", "", "", -1, "", "", txtStockTakeName.Text, "")) > 0 Then
             MessageBox.Show("The name/description of this new stock take is already in use.", "New Stock Take", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -174,7 +174,7 @@ Public Class frmStockTakeNew
         End If
 
         If selectedListType = StockTakeListType.Perpetual Then
-            If CInt(cSQL.GetSQLString("Sage_ValidateNewPerpetualStockTake", "", "", -1, "", "", "", "")) > 0 Then
+            If CInt(cSQL.GetSQLString("Sage200_ValidateNewPerpetualStockTake", "", "", -1, "", "", "", "")) > 0 Then
                 MessageBox.Show("Only 1 perpetual stock-take may active at any time.", "New Stock-Take", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
