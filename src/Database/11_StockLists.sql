@@ -170,7 +170,8 @@ AS
         AllBarcodesAreNonFixed, Perpetual_Random_10)
     VALUES (@ListName, CASE WHEN @GroupID > 0 THEN @GroupID ELSE NULL END, @ListType, @StockCodes, @SortOrder,
         @Perpetual_ExcludePastDays, @AllBarcodesAreNonFixed, @Perpetual_Random_10)
-    RETURN SCOPE_IDENTITY()
+    SET @ListID = SCOPE_IDENTITY()
+    RETURN @ListID
 GO
 
 -- A list and everything chosen for it.
