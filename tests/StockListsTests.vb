@@ -11,6 +11,9 @@ Friend Module StockScreen
     Public Messages As New List(Of String)
 
     Sub OpenStockTakeScreen()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
         Db.Fresh()
         DATAPATH = IO.Path.GetTempPath()
         Settings = New classSettings(SettingDefaults.Values)
@@ -18,6 +21,7 @@ Friend Module StockScreen
         CURRENTUSERID = "TC2"
         ffrmMain = New frmMain
         ffrmStockTake = New frmStockTake
+        ffrmStockTake.BindingContext = ffrmMain.BindingContext ' as the MDI child of frmMain shares it
         ffrmStockTake.TabControl1.Controls.Remove(ffrmStockTake.tabReview)
         ffrmStockTake.btnStockTakeListNew.Enabled = True
         ffrmStockTake.Show()
@@ -169,6 +173,7 @@ Public Class StockListsTests
     <Fact>
     Public Sub ListPropertiesRenameAndDeleteFoldersAndLists()
         OpenStockTakeScreen()
+        ffrmStockTake.TabControl1.SelectedTab = ffrmStockTake.TabListBuilder
         Dim lb As ClassListBuilder = ffrmStockTake.ClassListBuilder
         Dim id As Integer = NewList("Old name", StockTakeListType.Manager, "ALL")
 

@@ -8,7 +8,6 @@ Public Class StockTakesTests
     ''' <summary>The stock-take screen with a counter, ANNE, and the report files in SHAREDPATH.</summary>
     Private Sub Open()
         OpenStockTakeScreen()
-        ffrmStockTake.BindingContext = ffrmMain.BindingContext ' as the MDI child of frmMain shares it
         Q("INSERT INTO Users (UserID, PIN) VALUES ('ANNE', '1')")
         SHAREDPATH = Path.Combine(Path.GetTempPath(), "stocktakes" & Process.GetCurrentProcess.Id)
         Directory.CreateDirectory(Path.Combine(SHAREDPATH, "Reports"))
