@@ -852,6 +852,15 @@ Public Class ClassListBuilder
                 Case StockTakeListType.Empty, StockTakeListType.Perpetual, StockTakeListType.SN, StockTakeListType.Batches
                     ' StockListSave runs first, against the current CurrentListID and cached
                     ' tables. The properties are then written and the tree is rebuilt again.
+                    ' Empty and Perpetual lists carry no selection (as in NewStockList), so the
+                    ' tables, which may hold the list edited last, are cleared first.
+                    If myForm._ListType = StockTakeListType.Empty Or myForm._ListType = StockTakeListType.Perpetual Then
+                        dtListBuilder = Nothing
+                        dtDistinct_Stock_Cat = Nothing
+                        dtDistinct_Dept_Number = Nothing
+                        dtDistinct_Purchase_Ref = Nothing
+                        dtDistinct_SageLocation = Nothing
+                    End If
                     StockListSave()
             End Select
             ' Same positional argument layout as in NewStockList, with the perpetual modulus last.
