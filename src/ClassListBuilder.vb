@@ -144,7 +144,9 @@ Public Class ClassListBuilder
             .RowTemplate.Height = 20
 
             ' Cleared first because this runs on every edit and new list, and the column names
-            ' must stay unique.
+            ' must stay unique. The current cell is let go first: with one left on the rows of the
+            ' list edited before, Mono's grid fails while it clears the columns.
+            .CurrentCell = Nothing
             .Columns.Clear()
             .Columns.Add(dgSelected)
             .Columns.Add(dgStockCode)

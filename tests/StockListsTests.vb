@@ -234,6 +234,7 @@ Public Class StockListsTests
     <Fact>
     Public Sub EachListTypePreviewsItsProducts()
         OpenStockTakeScreen()
+        ffrmStockTake.TabControl1.SelectedTab = ffrmStockTake.TabListBuilder
         Dim all As String = "BOLT-M8 CABLE-2.5 DRILL-18V METER-DIG SCREW-4X40 SEALANT-CLR TOOLKIT"
         Dim cases = {New With {.Type = StockTakeListType.Manager, .Codes = "ALL", .Shown = all},
                      New With {.Type = StockTakeListType.Blind, .Codes = "INDIVIDUAL", .Shown = all},
