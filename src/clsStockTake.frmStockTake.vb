@@ -433,7 +433,7 @@ Partial Public Class frmStockTake
             ' Rows with Status 0 are left out of Select All; they can still be chosen by hand. Row
             ' i of dvStockTake is taken to be grid row i.
             If dvStockTake(i).Item("Status") > 0 Then
-                gridStockTakeSN.Item(0, i).Selected = True
+                gridStockTakeSN.Rows(i).Selected = True
             End If
         Next
         gridStockTakeSN.Invalidate()
@@ -443,7 +443,7 @@ Partial Public Class frmStockTake
 
         Dim i As Integer
         For i = 0 To dvStockTake.Count - 1
-            gridStockTakeSN.Item(0, i).Selected = False
+            gridStockTakeSN.Rows(i).Selected = False
             ' Both the grid selection and the stored Selected flag are cleared, so the green flags
             ' disappear as well.
             dvStockTake(i).Item("Selected") = 0

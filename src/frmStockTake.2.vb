@@ -187,7 +187,7 @@ Partial Public Class frmStockTake
             ' Selects scanned rows, plus flagged rows that already have a reviewed quantity.
             If dvStockTakeLocations(i)("Status") = StockTakeItemStatus.Scanned Or _
                 (dvStockTakeLocations(i)("Status") = StockTakeItemStatus.FlaggedBinUpdate And Not IsDBNull(dvStockTakeLocations(i)("Qty_Actual_Reviewed"))) Then
-                gridStockTakeLocations(0, i).Selected = True
+                gridStockTakeLocations.Rows(i).Selected = True
             End If
         Next
         gridStockTakeLocations.Invalidate()
@@ -200,7 +200,7 @@ Partial Public Class frmStockTake
             If dvStockTakeLocations(i)("Status") = StockTakeItemStatus.Scanned Or dvStockTakeLocations(i)("Status") = StockTakeItemStatus.FlaggedBinUpdate Then
                 ' Flagged rows fall back to Scanned. BinUpdated rows are left as they are.
                 dvStockTakeLocations(i)("Status") = StockTakeItemStatus.Scanned
-                gridStockTakeLocations(0, i).Selected = False
+                gridStockTakeLocations.Rows(i).Selected = False
             End If
         Next
         gridStockTakeLocations.Invalidate()

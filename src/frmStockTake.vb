@@ -83,7 +83,7 @@ Partial Public Class frmStockTake
             ' reviewed quantity, are selected. The grid row at the same index as the view row is
             ' marked, so grid and view order must match.
             If dvStockTake(xrowIndex)("Status") = StockTakeStatus.Matched Or dvStockTake(xrowIndex)("Status") = StockTakeStatus.Reviewed Or dvStockTake(xrowIndex)("Status") = StockTakeStatus.Recount Or (dvStockTake(xrowIndex)("Status") = StockTakeStatus.Adjusted And Not IsDBNull(dvStockTake(xrowIndex)("Qty_Actual_Reviewed"))) Then
-                gridStockTakeReview(0, xrowIndex).Selected = True
+                gridStockTakeReview.Rows(xrowIndex).Selected = True
             End If
         Next xrowIndex
         gridStockTakeReview.Invalidate()
@@ -99,7 +99,7 @@ Partial Public Class frmStockTake
             If dvStockTake(xrowIndex)("Status") = StockTakeStatus.Matched Or dvStockTake(xrowIndex)("Status") = StockTakeStatus.Reviewed Or dvStockTake(xrowIndex)("Status") = StockTakeStatus.Recount Or dvStockTake(xrowIndex)("Status") = StockTakeStatus.Adjusted Then
                 dvStockTake(xrowIndex)("Status") = StockTakeStatus.Reviewed
                 dvStockTake(xrowIndex)("StatusDescription") = ""
-                gridStockTakeReview(0, xrowIndex).Selected = False
+                gridStockTakeReview.Rows(xrowIndex).Selected = False
             End If
         Next xrowIndex
         gridStockTakeReview.Invalidate()

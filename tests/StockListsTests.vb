@@ -20,6 +20,7 @@ Friend Module StockScreen
         Settings.AutoWrite = False
         CURRENTUSERID = "TC2"
         ffrmMain = New frmMain
+        Dim handle As IntPtr = ffrmMain.Handle ' the Core Server's replies are invoked on it
         ffrmStockTake = New frmStockTake
         ffrmStockTake.BindingContext = ffrmMain.BindingContext ' as the MDI child of frmMain shares it
         ffrmStockTake.TabControl1.Controls.Remove(ffrmStockTake.tabReview)

@@ -83,7 +83,7 @@ Public Class StockTakesTests
         Assert.Equal("BOLT-M8 200 0 2 | SCREW-4X40 160 -10 1", String.Join(" | ", dvStockTake.Cast(Of DataRowView).Select(Function(r) r("Stock_Code") & " " & r("Qty_In_Stock_Sage") & " " & r("SageAdjustment") & " " & r("Status"))))
         Raise(ffrmStockTake, "btnStockTakeSelectAll_Click")
         Raise(ffrmStockTake, "btnStockTakeUpdate_Click")
-        Assert.Equal(2, dtStockTakeItems.Select("Status = 4").Length)
+        Assert.Equal("Pending Update Pending Update", String.Join(" ", dvStockTake.Cast(Of DataRowView).Select(Function(r) r("StatusDescription"))))
         Answering(Sub() Raise(ffrmStockTake, "btnStockTakeSave_Click"),
                   Sub(f)
                       Dim s As frmStockTakeSave = CType(f, frmStockTakeSave)
