@@ -152,7 +152,7 @@ Public Class ClassLots
         frmDropDown.StartPosition = FormStartPosition.Manual
         ' The screen position adds up the offsets of the main form, its button table, the lots
         ' form and the stock code box, so the drop-down opens just under that box.
-        frmDropDown.Top = ffrmMain.Top + ffrmMain.TableMainButtons.Height + ffrmLots.Top + My.Forms.frmLots.txtLotsStockCode.Top + ffrmLots.txtLotsStockCode.Height + 36
+        frmDropDown.Top = ffrmMain.Top + ffrmMain.TableMainButtons.Height + ffrmLots.Top + ffrmLots.txtLotsStockCode.Top + ffrmLots.txtLotsStockCode.Height + 36
         frmDropDown.Left = ffrmMain.Left + ffrmLots.txtLotsStockCode.Left + 8
 
         dvLookup = New DataView(dtProducts)

@@ -281,6 +281,15 @@ Public Class ClassSQL
                         cmd.CommandText = "Sage200_Fetch_Warehouses"
                         cmd.CommandType = Data.CommandType.StoredProcedure
 
+                    Case SQLFetchTable.TraceableItems
+                        cmd.CommandText = "Sage200_Fetch_TraceableItems"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+
+                    Case SQLFetchTable.TraceableItemMovements
+                        cmd.CommandText = "Sage200_Fetch_TraceableItemMovements"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                        cmd.Parameters.AddWithValue("@LotNo", inLotNo)
+
                 End Select
 
                 adapter = New SqlClient.SqlDataAdapter(cmd)
@@ -2923,6 +2932,42 @@ Public Class ClassSQL
 
         If bolOpen Then
             Try
+                cmd = New SqlClient.SqlCommand
+                cmd.Connection = CONN
+                cmd.CommandType = Data.CommandType.StoredProcedure
+                cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                cmd.Parameters.AddWithValue("@LotNo", inLotNo)
+
+                Select Case inAction
+
+                    Case SQLAction.Insert
+                        cmd.CommandText = "Sage200_Insert_TraceableItem"
+                        ' A cost price below zero (the default -1) means none was given.
+                        If inCostPrice >= 0 Then cmd.Parameters.AddWithValue("@Last_Cost_Price", inCostPrice) Else cmd.Parameters.AddWithValue("@Last_Cost_Price", DBNull.Value)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.StockCorrectionIn
+                        cmd.CommandText = "Sage200_TraceableItem_StockCorrectionIn"
+                        cmd.Parameters.AddWithValue("@Qty", inQty)
+                        cmd.Parameters.AddWithValue("@Reference", inReference)
+                        If inCostPrice >= 0 Then cmd.Parameters.AddWithValue("@Last_Cost_Price", inCostPrice) Else cmd.Parameters.AddWithValue("@Last_Cost_Price", DBNull.Value)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.UpdateTraceableItem
+                        cmd.CommandText = "Sage200_Update_TraceableItem"
+                        cmd.Parameters.AddWithValue("@Attribute_1", inAttribute1)
+                        ' An empty date box reaches here as Nothing (01/01/0001) and is stored as
+                        ' NULL.
+                        If inAttribute4 <> Nothing Then cmd.Parameters.AddWithValue("@Attribute_4", inAttribute4) Else cmd.Parameters.AddWithValue("@Attribute_4", DBNull.Value)
+                        cmd.Parameters.AddWithValue("@Attribute_7", inAttribute7)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.RenameLotNo
+                        cmd.CommandText = "Sage200_Rename_TraceableItem_LotNo"
+                        cmd.Parameters.AddWithValue("@LotNo_To", inLotNo_To)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                End Select
             Catch ex As Exception
             End Try
         Else

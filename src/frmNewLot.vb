@@ -47,13 +47,17 @@ Public Class frmNewLot
         ' Uppercased and trimmed before the duplicate check so the check and the saved lot number
         ' use the same text.
         txtLotNo.Text = txtLotNo.Text.ToUpper.Trim
+        ' An empty lot number is never written; the dialog stays open as it is.
+        If txtLotNo.Text = "" Then Exit Sub
 
-        isValid = ValidateLotNo(CurrentLocations_Stock_Code, txtLotNo.Text)
+        isValid = ValidateLotNo(CurrentLots_Stock_Code, txtLotNo.Text)
 
         If isValid = True Then
-            Call SQL.WriteTraceableItem(SQLAction.Insert, CurrentLots_Stock_Code, txtLotNo.Text, "", "", Nothing, 0, txtCostPrice.Value, False, 0, "")
-            ' Only a positive opening balance is booked; zero or less adds the lot alone.
-            If txtOBal.Value > 0 Then
+            isValid = SQL.WriteTraceableItem(SQLAction.Insert, CurrentLots_Stock_Code, txtLotNo.Text, "", "", Nothing, 0, txtCostPrice.Value, False, 0, "")
+            ' Only a positive opening balance is booked; zero or less adds the lot alone. When the
+            ' insert wrote nothing (the lot number was added earlier in this dialog, so dtLots does
+            ' not hold it yet), no balance is booked onto that lot.
+            If isValid AndAlso txtOBal.Value > 0 Then
                 Call SQL.WriteTraceableItem(SQLAction.StockCorrectionIn, CurrentLots_Stock_Code, txtLotNo.Text, "", "", Nothing, 0, txtCostPrice.Value, False, txtOBal.Value, "O/BAL")
             End If
             ' Clears the fields; the dialog stays open for another lot.

@@ -356,6 +356,39 @@ JOIN ERP_TraceableItem t ON t.ItemID = i.ItemID AND t.IdentificationNo = x.Ident
 JOIN ERP_StockMovement m ON m.ItemID = i.ItemID AND m.Reference = x.Reference
 GO
 
+-- The program's side of the batch items: lot tracking on, their lots and the goods-in movements
+-- above, and a caption for the lots' first attribute.
+INSERT INTO Products (Stock_Code)
+SELECT Code FROM ERP_StockItem
+WHERE TraceableType = 'BATCH' AND Code NOT IN (SELECT Stock_Code FROM Products)
+GO
+
+UPDATE Products SET TraceableItem_Mode = 'IN + OUT'
+WHERE Stock_Code IN (SELECT Code FROM ERP_StockItem WHERE TraceableType = 'BATCH')
+GO
+
+INSERT INTO TraceableItem (Stock_Code, LotNo, GoodsInQuantity, Qty_In_Stock, Last_Cost_Price)
+SELECT i.Code, t.IdentificationNo, t.QtyInStock, t.QtyInStock, i.CostPrice
+FROM ERP_TraceableItem t
+JOIN ERP_StockItem i ON i.ItemID = t.ItemID
+WHERE i.TraceableType = 'BATCH'
+GO
+
+INSERT INTO TraceableItemMovement (Stock_Code, LotNo, MovementDateTime, Type, Reference, Details,
+                                   Account_Ref, Account_Name, Qty_In, UserID)
+SELECT i.Code, t.IdentificationNo, m.MovementDate, 'Goods In', m.Reference, 'Goods received',
+       s.AccountRef, s.Name, tm.Quantity, m.UserName
+FROM ERP_TraceableMovement tm
+JOIN ERP_TraceableItem t ON t.TraceableItemID = tm.TraceableItemID
+JOIN ERP_StockItem i ON i.ItemID = t.ItemID
+JOIN ERP_StockMovement m ON m.MovementID = tm.MovementID
+LEFT JOIN ERP_Supplier s ON s.SupplierID = m.SupplierID
+WHERE i.TraceableType = 'BATCH'
+GO
+
+UPDATE Settings SET Attribute_1_Label = 'Supplier Batch' WHERE Attribute_1_Label IS NULL
+GO
+
 INSERT INTO ERP_SalesOrderStatus (Status, Name) VALUES
     (0, 'Quote'),
     (1, 'Active'),
