@@ -11,7 +11,7 @@ Public Class LotsTests
 
     Public Sub New()
         Db.Fresh()
-        dtProducts = New ClassSQL().Fetch(SQLFetchTable.Barcodes_Sage200_AllProducts)
+        dtProducts = New ClassSQL().Fetch(SQLFetchTable.Products)
         Attribute_1_Label = "Supplier Batch"
         LOTS_LABEL = "Lot No"
         CurrentLots_Stock_Code = ""
