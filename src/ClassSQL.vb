@@ -2975,7 +2975,8 @@ Public Class ClassSQL
         End If
 
         If Not IsNothing(CONN) Then CONN.Close()
-        Return intRecordsAffected
+        ' A call that wrote no row (ExecuteNonQuery then gives -1) returns False.
+        Return intRecordsAffected > 0
     End Function
 #Region "SALES REPS"
     ''' <summary>
