@@ -120,6 +120,15 @@ Public Class ClassSQL
                         cmd.CommandText = "Sage200_Fetch_LotsInStock"
                         cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
 
+                    Case SQLFetchTable.TraceableItems
+                        cmd.CommandText = "Sage200_Fetch_TraceableItems"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+
+                    Case SQLFetchTable.TraceableItemMovements
+                        cmd.CommandText = "Sage200_Fetch_TraceableItemMovements"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                        cmd.Parameters.AddWithValue("@LotNo", inLotNo)
+
                     Case SQLFetchTable.Barcodes_Sage200_Distinct_UnitOfStorage
                         cmd.CommandText = "Sage200_Select_Barcodes_Distinct_UnitOfStorage"
 
@@ -280,15 +289,6 @@ Public Class ClassSQL
                     Case SQLFetchTable.Warehouses
                         cmd.CommandText = "Sage200_Fetch_Warehouses"
                         cmd.CommandType = Data.CommandType.StoredProcedure
-
-                    Case SQLFetchTable.TraceableItems
-                        cmd.CommandText = "Sage200_Fetch_TraceableItems"
-                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
-
-                    Case SQLFetchTable.TraceableItemMovements
-                        cmd.CommandText = "Sage200_Fetch_TraceableItemMovements"
-                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
-                        cmd.Parameters.AddWithValue("@LotNo", inLotNo)
 
                 End Select
 
