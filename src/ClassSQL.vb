@@ -485,7 +485,8 @@ Public Class ClassSQL
                           Optional ByVal inStockCode As String = "",
                           Optional ByVal inReportName As String = "",
                           Optional ByVal inStockTakeName As String = "",
-                          Optional ByVal inWarehouse As String = "") As String
+                          Optional ByVal inWarehouse As String = "",
+                          Optional ByVal inSerialNumber As String = "") As String
 
         Dim bolOpen As Boolean
         Dim cmd As SqlClient.SqlCommand
@@ -591,6 +592,9 @@ Public Class ClassSQL
                             GetSQLString = cmd.ExecuteScalar()
 
                         Case "ValidateSerialNumber"
+                            cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                            cmd.Parameters.AddWithValue("@Serial_Number", inSerialNumber)
+                            GetSQLString = cmd.ExecuteScalar()
 
                         Case "Admin Label Printer"
                             ' Takes the folder of the lowest UserID among enabled accounts. The

@@ -614,8 +614,8 @@ Public Partial Class ClassSerials
                 ' Returning to stock clears all sales-side fields and the out date, and sets
                 ' In_Stock back to 1.
                 dvGridView(CurrencyManager1.Position)("SOP_Number") = System.DBNull.Value
-                dvGridView(CurrencyManager1.Position)("SOP_Account_Ref") = System.DBNull.Value
-                dvGridView(CurrencyManager1.Position)("SOP_Account_Name") = System.DBNull.Value
+                dvGridView(CurrencyManager1.Position)("CustomerAccountNumber") = System.DBNull.Value
+                dvGridView(CurrencyManager1.Position)("CustomerAccountName") = System.DBNull.Value
                 dvGridView(CurrencyManager1.Position)("Out_DateTime") = System.DBNull.Value
                 dvGridView(CurrencyManager1.Position)("In_Stock") = 1
                 dvGridView(CurrencyManager1.Position).Row.AcceptChanges()
@@ -687,9 +687,9 @@ Public Partial Class ClassSerials
                 objFrmSerialCorrection.ShowDialog()
 
                 If objFrmSerialCorrection.DialogResult = DialogResult.OK Then
-                    ' The reference goes into SOP_Account_Name with a "Ref Out: " prefix, matching
+                    ' The reference goes into CustomerAccountName with a "Ref Out: " prefix, matching
                     ' the prefix used for OUT ONLY placeholders.
-                    dvGridView(CurrencyManager1.Position)("SOP_Account_Name") = "Ref Out: " & objFrmSerialCorrection.txtRef.Text
+                    dvGridView(CurrencyManager1.Position)("CustomerAccountName") = "Ref Out: " & objFrmSerialCorrection.txtRef.Text
                     dvGridView(CurrencyManager1.Position)("In_Stock") = 0
                     dvGridView(CurrencyManager1.Position)("Out_DateTime") = Date.Now
                     ' AcceptChanges clears the row's modified state, so these edits no longer
@@ -853,7 +853,7 @@ Public Partial Class ClassSerials
 
     Public Function ValidateSerialNumber(ByVal inStock_Code As String, ByVal inSerial_Number As String, ByVal inSerial_Mode As SerialMode) As Boolean
         Dim objSQL As New ClassSQL
-        Dim iSerialStatus As Integer
+        Dim iSerialStatus As Integer = Val(objSQL.GetSQLString("ValidateSerialNumber", inStockCode:=inStock_Code, inSerialNumber:=inSerial_Number))
 
         Select Case inSerial_Mode
             Case SerialMode.InAndOut
@@ -1062,7 +1062,7 @@ Public Partial Class ClassSerials
                         If objCell.ColumnIndex = 1 Then
                             ' The location is trimmed and upper-cased, so "  bin a " is stored as
                             ' "BIN A".
-                            dvGridView(objCell.RowIndex)("LocationID") = objFrmSerialCorrection.txtLocation.Text.Trim.ToUpper
+                            dvGridView(objCell.RowIndex)("BinName") = objFrmSerialCorrection.txtLocation.Text.Trim.ToUpper
                             dvGridView(objCell.RowIndex).Row.AcceptChanges()
                         End If
                     Next

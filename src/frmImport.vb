@@ -64,10 +64,19 @@ Public Class frmImport
                 objBarcodes = Nothing
 
             Case CSVFileType.Serials
-                ' Reads the file into rows of the Serials table. Writing them is not done here yet.
+                ' Reads the file into rows of the Serials table and books each serial into Sage
+                ' as the Serials screen books a typed one.
                 Dim objCSV As New ClassCSV
+                Dim sage200 As New ClassSage200SDK
+                Dim iImported As Integer
                 dtImport = objCSV.ReadSerialsCSV(txtFilename.Text.Trim, chkFirstRowIsHeader.Checked)
+                If IsNothing(dtImport) Then Exit Sub
+                For Each drSerial As DataRow In dtImport.Rows
+                    If sage200.InsertSerialNumbers(drSerial("Stock_Code") & "", "WAREHOUSE", "Unspecified", drSerial("In_Ref"), New String() {drSerial("Serial_Number")}) Then iImported += 1
+                Next
                 objCSV = Nothing
+                sage200 = Nothing
+                MessageBox.Show("Number of records read: " & dtImport.Rows.Count & vbNewLine & "Number of records imported: " & iImported, "File Import Complete", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Select
     End Sub
 

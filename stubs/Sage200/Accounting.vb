@@ -1,10 +1,12 @@
 ' Stand-in for the ERP's SDK (Sage.Accounting): the application session and its companies, as ClassSage200SDK.vb calls them.
+Imports System.Data
+Imports Sage.ObjectStore
+
 Namespace Sage.Accounting
 
     ''' <summary>
-    ''' A session with the ERP. Connect fills Companies and Disconnect empties it. Reading the
-    ''' companies from the ERP's tables is not written yet, so for now Companies stays empty and no
-    ''' company can be made active.
+    ''' A session with the ERP. Connect checks the user against the ERP's users and fills Companies
+    ''' from its company table; Disconnect empties it.
     ''' </summary>
     Public Class Application
         Private ReadOnly mCompanies As New Companies
@@ -19,7 +21,12 @@ Namespace Sage.Accounting
 
         Public Sub Connect(ByVal userName As String, ByVal password As String)
             mCompanies.Items.Clear()
-            ' The ERP's companies are added to mCompanies.Items here once the tables are read.
+            If Store.Rows("SELECT UserID FROM ERP_User WHERE UserName = @p0", userName).Rows.Count = 0 Then
+                Throw New UnauthorizedAccessException("Unknown ERP user " & userName)
+            End If
+            For Each row As DataRow In Store.Rows("SELECT Name FROM ERP_Company ORDER BY CompanyID").Rows
+                mCompanies.Items.Add(New Company(CStr(row("Name"))))
+            Next
         End Sub
 
         Public Sub Disconnect()

@@ -2,7 +2,7 @@
 -- stored procedures and the SDK stand-in read and write, with demo data for tries.
 -- Plain SQL Server T-SQL. The ERP's tables live in the program's database; every name starts
 -- with ERP_ so that none clashes with the program's own objects. Load after src/Database/
--- (the last batch names the demo company in the program's Company table).
+-- (the last batches name the demo company and its serial items in the program's tables).
 
 -- Companies of the ERP (the program picks the one whose Name equals Company.CompanyName).
 CREATE TABLE ERP_Company (
@@ -408,4 +408,10 @@ GO
 -- The program works with the demo company.
 INSERT INTO Company (CompanyName)
 SELECT Name FROM ERP_Company WHERE NOT EXISTS (SELECT CompanyName FROM Company)
+GO
+
+-- The program tracks the serial numbers of the demo's serial items, both in and out.
+INSERT INTO Products (Stock_Code, Serial_ScanMode)
+SELECT Code, 'IN + OUT' FROM ERP_StockItem
+WHERE TraceableType = 'SERIAL' AND Code NOT IN (SELECT Stock_Code FROM Products)
 GO
