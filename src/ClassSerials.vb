@@ -347,8 +347,8 @@ Public Partial Class ClassSerials
                 objMenuItem.Checked = True
                 objMenuItem.CheckOnClick = True
                 ' A stored width of 5 or less means the column is hidden. Any larger width shows
-                ' the column and ticks its menu item.
-                objColumn.Width = Settings.GetInt(strSettingsname) 'attempt to check if user width setting exists, if so return it, if not return false
+                ' the column and ticks its menu item. Mono refuses a width under the minimum of 5.
+                objColumn.Width = Math.Max(Settings.GetInt(strSettingsname), 5) 'attempt to check if user width setting exists, if so return it, if not return false
                 If objColumn.Width > 5 Then objMenuItem.Checked = True : objColumn.Visible = True Else objMenuItem.Checked = False : objColumn.Visible = False
                 ffrmSerials.gridSerialsHeadersContextMenu.Items.Add(objMenuItem)
                 AddHandler objMenuItem.Click, AddressOf Column_AddOrRemove
@@ -377,14 +377,14 @@ Public Partial Class ClassSerials
                 ' When a column is re-shown, it takes its default width from settings. If that
                 ' default is 5 or less, it falls back to 120 so the column is actually visible.
                 ' The result is saved so it persists.
-                ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = CType(Settings.GetDefaultValue("GridSerials_" & ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).HeaderText.Replace(" ", "_")), Integer)
+                ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = Math.Max(CType(Settings.GetDefaultValue("GridSerials_" & ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).HeaderText.Replace(" ", "_")), Integer), 5)
                 ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Visible = True
                 If ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width <= 5 Then ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = 120
                 Settings.SetValue("GridSerials_" & ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).HeaderText.Replace(" ", "_"), ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width)
             Else
-                ' A hidden column is stored with width 0, which PopulateColumnsContextMenu reads
-                ' back as hidden.
-                ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = 0
+                ' A hidden column is stored with width 0 (shown at the minimum of 5), which
+                ' PopulateColumnsContextMenu reads back as hidden.
+                ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = 5
                 ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Visible = False
                 Settings.SetValue("GridSerials_" & ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).HeaderText.Replace(" ", "_"), 0)
             End If
