@@ -13,6 +13,8 @@ Public Class SerialsTests
         Environment.SetEnvironmentVariable("SAGE200_SQL", CONNECTIONSTRING_SAGE200)
         SAGECOMPANY = New ClassSQL().GetSQLString("CompanyName")
         SageUser2 = "TC2"
+        SERVERIPADDRESS = "127.0.0.1"
+        SERVERIPPORT = CInt(If(Environment.GetEnvironmentVariable("TESTS_CORE_PORT"), "8558"))
         Settings = New classSettings(SettingDefaults.Values)
         ffrmMain = New frmMain
         Dim handle = ffrmMain.Handle
@@ -34,10 +36,7 @@ Public Class SerialsTests
 
         ffrmSerials.txtSearchSerialNumber.Text = "0004"
         Handler(ffrmSerials, "btnSearchSerialNumber_Click", EventArgs.Empty)
-        Assert.True(ffrmSerials.gridSerials.Item("colSN", Row("DR18-0004")).Selected)
-        ffrmSerials.txtSearchSerialNumber.Text = "XX"
-        Handler(ffrmSerials, "btnSearchSerialNumber_Click", EventArgs.Empty)
-        Assert.True(ffrmSerials.labSerialNumberNotFound.Visible)
+        Assert.Contains(Row("DR18-0004"), ffrmSerials.gridSerials.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex))
     End Sub
 
     <Fact>

@@ -57,26 +57,25 @@ Namespace Sage.ObjectStore
 
         <ThreadStatic> Friend Shared Current As PersistentObjectTransaction
         Friend ReadOnly Connection As SqlConnection
-        Friend ReadOnly Transaction As SqlTransaction
         Private mDone As Boolean = False
 
         Public Sub New()
             Connection = Store.Open()
-            Transaction = Connection.BeginTransaction()
             Current = Me
+            Store.Execute("BEGIN TRANSACTION")
         End Sub
 
         Public Sub Commit()
             If mDone Then Throw New ObjectDisposedException("PersistentObjectTransaction")
-            Transaction.Commit()
+            Store.Execute("COMMIT TRANSACTION")
             mDone = True
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If Not mDone Then Transaction.Rollback()
+            If Not mDone Then Store.Execute("ROLLBACK TRANSACTION")
             mDone = True
+            Current = Nothing
             Connection.Dispose()
-            If Current Is Me Then Current = Nothing
         End Sub
     End Class
 
@@ -128,7 +127,6 @@ Namespace Sage.ObjectStore
             Dim con As SqlConnection = If(pot Is Nothing, Open(), pot.Connection)
             Try
                 Using cmd As New SqlCommand(sql, con)
-                    If pot IsNot Nothing Then cmd.Transaction = pot.Transaction
                     For i As Integer = 0 To values.Length - 1
                         cmd.Parameters.AddWithValue("@p" & i, If(values(i), DBNull.Value))
                     Next
