@@ -347,8 +347,8 @@ Public Partial Class ClassSerials
                 objMenuItem.Checked = True
                 objMenuItem.CheckOnClick = True
                 ' A stored width of 5 or less means the column is hidden. Any larger width shows
-                ' the column and ticks its menu item.
-                objColumn.Width = Settings.GetInt(strSettingsname) 'attempt to check if user width setting exists, if so return it, if not return false
+                ' the column and ticks its menu item. Mono refuses a width under the minimum of 5.
+                objColumn.Width = Math.Max(Settings.GetInt(strSettingsname), 5) 'attempt to check if user width setting exists, if so return it, if not return false
                 If objColumn.Width > 5 Then objMenuItem.Checked = True : objColumn.Visible = True Else objMenuItem.Checked = False : objColumn.Visible = False
                 ffrmSerials.gridSerialsHeadersContextMenu.Items.Add(objMenuItem)
                 AddHandler objMenuItem.Click, AddressOf Column_AddOrRemove
@@ -377,14 +377,14 @@ Public Partial Class ClassSerials
                 ' When a column is re-shown, it takes its default width from settings. If that
                 ' default is 5 or less, it falls back to 120 so the column is actually visible.
                 ' The result is saved so it persists.
-                ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = CType(Settings.GetDefaultValue("GridSerials_" & ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).HeaderText.Replace(" ", "_")), Integer)
+                ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = Math.Max(CType(Settings.GetDefaultValue("GridSerials_" & ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).HeaderText.Replace(" ", "_")), Integer), 5)
                 ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Visible = True
                 If ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width <= 5 Then ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = 120
                 Settings.SetValue("GridSerials_" & ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).HeaderText.Replace(" ", "_"), ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width)
             Else
-                ' A hidden column is stored with width 0, which PopulateColumnsContextMenu reads
-                ' back as hidden.
-                ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = 0
+                ' A hidden column is stored with width 0 (shown at the minimum of 5), which
+                ' PopulateColumnsContextMenu reads back as hidden.
+                ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Width = 5
                 ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).Visible = False
                 Settings.SetValue("GridSerials_" & ffrmSerials.gridSerials.Columns.Item(objMenuItem.Name).HeaderText.Replace(" ", "_"), 0)
             End If
@@ -614,8 +614,8 @@ Public Partial Class ClassSerials
                 ' Returning to stock clears all sales-side fields and the out date, and sets
                 ' In_Stock back to 1.
                 dvGridView(CurrencyManager1.Position)("SOP_Number") = System.DBNull.Value
-                dvGridView(CurrencyManager1.Position)("SOP_Account_Ref") = System.DBNull.Value
-                dvGridView(CurrencyManager1.Position)("SOP_Account_Name") = System.DBNull.Value
+                dvGridView(CurrencyManager1.Position)("CustomerAccountNumber") = System.DBNull.Value
+                dvGridView(CurrencyManager1.Position)("CustomerAccountName") = System.DBNull.Value
                 dvGridView(CurrencyManager1.Position)("Out_DateTime") = System.DBNull.Value
                 dvGridView(CurrencyManager1.Position)("In_Stock") = 1
                 dvGridView(CurrencyManager1.Position).Row.AcceptChanges()
@@ -687,9 +687,9 @@ Public Partial Class ClassSerials
                 objFrmSerialCorrection.ShowDialog()
 
                 If objFrmSerialCorrection.DialogResult = DialogResult.OK Then
-                    ' The reference goes into SOP_Account_Name with a "Ref Out: " prefix, matching
+                    ' The reference goes into CustomerAccountName with a "Ref Out: " prefix, matching
                     ' the prefix used for OUT ONLY placeholders.
-                    dvGridView(CurrencyManager1.Position)("SOP_Account_Name") = "Ref Out: " & objFrmSerialCorrection.txtRef.Text
+                    dvGridView(CurrencyManager1.Position)("CustomerAccountName") = "Ref Out: " & objFrmSerialCorrection.txtRef.Text
                     dvGridView(CurrencyManager1.Position)("In_Stock") = 0
                     dvGridView(CurrencyManager1.Position)("Out_DateTime") = Date.Now
                     ' AcceptChanges clears the row's modified state, so these edits no longer
@@ -853,7 +853,7 @@ Public Partial Class ClassSerials
 
     Public Function ValidateSerialNumber(ByVal inStock_Code As String, ByVal inSerial_Number As String, ByVal inSerial_Mode As SerialMode) As Boolean
         Dim objSQL As New ClassSQL
-        Dim iSerialStatus As Integer
+        Dim iSerialStatus As Integer = Val(objSQL.GetSQLString("ValidateSerialNumber", inStockCode:=inStock_Code, inSerialNumber:=inSerial_Number))
 
         Select Case inSerial_Mode
             Case SerialMode.InAndOut
@@ -1062,7 +1062,7 @@ Public Partial Class ClassSerials
                         If objCell.ColumnIndex = 1 Then
                             ' The location is trimmed and upper-cased, so "  bin a " is stored as
                             ' "BIN A".
-                            dvGridView(objCell.RowIndex)("LocationID") = objFrmSerialCorrection.txtLocation.Text.Trim.ToUpper
+                            dvGridView(objCell.RowIndex)("BinName") = objFrmSerialCorrection.txtLocation.Text.Trim.ToUpper
                             dvGridView(objCell.RowIndex).Row.AcceptChanges()
                         End If
                     Next
