@@ -22,6 +22,7 @@ DO \$\$ BEGIN
   IF NOT EXISTS (SELECT 1 FROM pg_roles WHERE rolname = '$PGU') THEN CREATE ROLE "$PGU" LOGIN CREATEDB; END IF;
 END \$\$;
 ALTER ROLE "$PGU" PASSWORD '$PGP';
+GRANT pg_signal_backend TO "$PGU";
 EOF
 
 DLL="$DIR/bin/Release/net10.0/SqlServer.dll"; STAMP="$DIR/bin/.built"
