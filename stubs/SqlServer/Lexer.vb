@@ -248,7 +248,7 @@ Public Class Parser
                             If head = "INSERT" AndAlso Not srcSeen Then srcSeen = True : Continue For
                             If head = "WITH" AndAlso Not mainSeen Then mainSeen = True : Continue For
                         Case "INSERT", "UPDATE", "DELETE"
-                            If prev = "ON" OrElse prev = "FOR" Then Continue For
+                            If (prev = "ON" AndAlso head <> "SET") OrElse prev = "FOR" Then Continue For
                             If head = "WITH" AndAlso Not mainSeen Then mainSeen = True : Continue For
                         Case "EXEC", "EXECUTE"
                             If head = "INSERT" AndAlso Not srcSeen Then srcSeen = True : Continue For
