@@ -3,7 +3,7 @@ Imports BLControls_2005
 Public Class frmReports
     Private Sub TreeViewReports_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewReports.AfterSelect
         If Not IsNothing(TreeViewReports.SelectedNode) Then
-            If TreeViewReports.SelectedNode.GetType.ToString = "TreeNodeReport" Then
+            If TreeViewReports.SelectedNode.GetType.ToString = "BLControls_2005.TreeNodeReport" Then
                 Dim nodeReport As TreeNodeReport = TreeViewReports.SelectedNode
             End If
         End If
