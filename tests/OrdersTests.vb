@@ -19,10 +19,13 @@ Public Class OrdersTests
         Settings = New classSettings(SettingDefaults.Values)
         CURRENTUSERID_SOPMODE = "DESPATCH"
         If ffrmOrdersToGo IsNot Nothing Then ffrmOrdersToGo.Dispose()
-        ffrmOrdersToGo = Nothing
         If ffrmMain Is Nothing Then ffrmMain = New frmMain
         ffrmSettings = New frmSettings
-        ffrmMain.ChangeForm("OrdersToGo")
+        ' As frmMain.ChangeForm does, but not as an MDI child: the main form is never shown here,
+        ' and the children of a hidden MDI parent are not visible.
+        ffrmOrdersToGo = New frmOrdersToGo
+        Call New ClassSOPOrders().Initialise()
+        ffrmOrdersToGo.Show()
     End Sub
 
     Private Shared Function NewFolder() As String
@@ -59,14 +62,6 @@ Public Class OrdersTests
         grid.EditingControl.Text = text
         Return grid.EndEdit()
     End Function
-
-    ''' <summary>
-    ''' Clicks a button of a screen: the screens are MDI children of a main form that is never
-    ''' shown, so they are not visible and PerformClick would do nothing.
-    ''' </summary>
-    Friend Shared Sub Click(ByVal button As Button)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button, {EventArgs.Empty})
-    End Sub
 
     <Fact>
     Public Sub FiltersListTheOrdersOfTheirStatusesOrRoute_AndTheLastOneIsRestored()
@@ -115,17 +110,17 @@ Public Class OrdersTests
         Dim grid As DataGridView = ffrmOrdersToGo.gridPriorityOrders
 
         ffrmOrdersToGo.txtPriorityOrderSearch.Text = "home"
-        Click(ffrmOrdersToGo.btnSearchPriorityOrders)
-        Assert.Equal("SO-1003", grid.SelectedRows(0).Cells("colOrder").Value)
+        ffrmOrdersToGo.btnSearchPriorityOrders.PerformClick()
+        Assert.Equal("SO-1003", grid.SelectedCells(0).Value)
         Assert.False(ffrmOrdersToGo.labOrderNumberNotFound.Visible)
 
         ffrmOrdersToGo.txtPriorityOrderSearch.Text = "1006"
-        Click(ffrmOrdersToGo.btnSearchPriorityOrders)
-        Assert.Equal("SO-1006", grid.SelectedRows(0).Cells("colOrder").Value)
+        ffrmOrdersToGo.btnSearchPriorityOrders.PerformClick()
+        Assert.Equal("SO-1006", grid.SelectedCells(0).Value)
 
         ffrmOrdersToGo.txtPriorityOrderSearch.Text = "SO-9999"
-        Click(ffrmOrdersToGo.btnSearchPriorityOrders)
-        Assert.Equal(0, grid.SelectedRows.Count)
+        ffrmOrdersToGo.btnSearchPriorityOrders.PerformClick()
+        Assert.Equal(0, grid.SelectedCells.Count)
         Assert.True(ffrmOrdersToGo.labOrderNumberNotFound.Visible)
     End Sub
 
@@ -139,7 +134,7 @@ Public Class OrdersTests
         Assert.False(EditPriority("SO-1003", "soon"))
         ffrmOrdersToGo.gridPriorityOrders.CancelEdit()
 
-        Click(ffrmOrdersToGo.btnPriorityRefresh)
+        ffrmOrdersToGo.btnPriorityRefresh.PerformClick()
         Assert.Equal("5", Priority("SO-1002"))
         Assert.Equal("1", Priority("SO-1003"))
     End Sub

@@ -20,9 +20,11 @@ Public Class ReportsTests
             If Array.IndexOf(missing, f) < 0 Then File.WriteAllText(Path.Combine(SHAREDPATH, "Reports", f), "")
         Next
         If ffrmReports IsNot Nothing Then ffrmReports.Dispose()
-        ffrmReports = Nothing
-        If ffrmMain Is Nothing Then ffrmMain = New frmMain
-        ffrmMain.ChangeForm("Reports")
+        ' As frmMain.ChangeForm does, but not as an MDI child: the main form is never shown here,
+        ' and the children of a hidden MDI parent are not visible.
+        ffrmReports = New frmReports
+        Call New ClassReports().InitialiseReportsTree()
+        ffrmReports.Show()
     End Sub
 
     ''' <summary>Expands the folders on the way and selects the node at the end of the path.</summary>
@@ -101,7 +103,7 @@ Public Class ReportsTests
     Public Sub RunAsksForTheParametersAndPreviewsTheReportWithThem_AnEmptyOneAsNull()
         OpenScreen()
         SelectNode("Sales Orders", "Orders on a Route")
-        Dim messages = Answering({"1", ""}, Sub() OrdersTests.Click(ffrmReports.btnReportsRun))
+        Dim messages = Answering({"1", ""}, Sub() ffrmReports.btnReportsRun.PerformClick())
         Assert.Empty(messages)
         Dim shown As String = Viewer()
         Assert.StartsWith("Orders on a Route" & vbLf, shown)
@@ -112,13 +114,13 @@ Public Class ReportsTests
     Public Sub ReportWhoseFileIsMissingShowsTheErrorAndNoViewer_PrintingWritesTheSpool()
         OpenScreen("Report Products.rpt")
         SelectNode("Stock", "Products")
-        Dim messages = Answering({}, Sub() OrdersTests.Click(ffrmReports.btnReportsRun))
+        Dim messages = Answering({}, Sub() ffrmReports.btnReportsRun.PerformClick())
         Assert.Equal({"Report"}, messages)
         Assert.Null(Viewer())
 
         ' An EXCEL report is previewed like the others.
         SelectNode("Stock", "Warehouses")
-        Answering({}, Sub() OrdersTests.Click(ffrmReports.btnReportsRun))
+        Answering({}, Sub() ffrmReports.btnReportsRun.PerformClick())
         Assert.StartsWith("Warehouses" & vbLf, Viewer())
 
         Dim spool As String = Path.Combine(SHAREDPATH, "spool.txt")
