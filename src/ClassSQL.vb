@@ -1496,7 +1496,7 @@ Public Class ClassSQL
     ''' <summary>
     ''' Saves one order route and then rewrites its product filter list. Returns the procedure's
     ''' return value, or 0 when the connection fails or the save throws. The product rewrite uses
-    ''' inOrderRouteID, not the returned value.
+    ''' the returned value, so a new route's products are kept under its new ID.
     ''' </summary>
     Function SaveOrderRoute(ByVal inOrderRouteID As Integer) As Integer
         Dim bolOpen As Boolean
@@ -1591,6 +1591,7 @@ Public Class ClassSQL
 
                 Dim iRecordsAffected = cmd.ExecuteNonQuery
                 SaveOrderRoute = cmd.Parameters("@RETURN_VALUE").Value
+                inOrderRouteID = SaveOrderRoute
 
                 ' A row count other than exactly 1 is reported to the user. The return value has
                 ' already been captured above either way.
@@ -1684,6 +1685,35 @@ Public Class ClassSQL
 
         If Not IsNothing(CONN) Then CONN.Close()
     End Sub
+
+    ''' <summary>
+    ''' Deletes one user. Returns True when a row was deleted.
+    ''' </summary>
+    Function DeleteUser(ByVal inUserID As String) As Boolean
+        Dim bolOpen As Boolean
+        Dim cmd As SqlClient.SqlCommand
+        Dim intRecordsAffected As Integer
+        '----------------------------------
+        Cursor.Current = Cursors.WaitCursor
+        bolOpen = OpenSQLConnection()
+
+        If bolOpen Then
+            Try
+                cmd = New SqlClient.SqlCommand
+                cmd.Connection = CONN
+                cmd.CommandText = "DELETE FROM Users WHERE UserID = @UserID"
+                cmd.CommandType = Data.CommandType.Text
+                cmd.Parameters.AddWithValue("@UserID", inUserID)
+                intRecordsAffected = cmd.ExecuteNonQuery
+            Catch ex As Exception
+            End Try
+        Else
+            ' no sql connection
+        End If
+
+        If Not IsNothing(CONN) Then CONN.Close()
+        If intRecordsAffected > 0 Then Return True Else Return False
+    End Function
 
     ''' <summary>
     ''' Deletes a route, updates its criteria and sort order, or runs the routed SOP procedure in

@@ -1017,10 +1017,10 @@ Public Class ClassSupport
         Ofd.InitialDirectory = SHAREDPATH + "\Reports"
 
         If Ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Only the name after the last backslash is kept, so C:\Shared\Reports\DNote.rpt
+            ' Only the file name is kept (on Windows and on Mono), so C:\Shared\Reports\DNote.rpt
             ' becomes DNote.rpt. The reprint methods rebuild the path as SHAREDPATH\Reports\ plus
             ' a bare name, so the file must sit in that folder.
-            ffrmSettings.txtDNote_Filename.Text = Ofd.FileName.Substring(Ofd.FileName.LastIndexOf("\") + 1)
+            ffrmSettings.txtDNote_Filename.Text = IO.Path.GetFileName(Ofd.FileName)
         Else
 
         End If
@@ -1037,7 +1037,7 @@ Public Class ClassSupport
         If Ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' Only the bare file name is kept. The full path is rebuilt from SHAREDPATH\Reports\
             ' when the invoice is printed.
-            ffrmSettings.txtInvoice_Filename.Text = Ofd.FileName.Substring(Ofd.FileName.LastIndexOf("\") + 1)
+            ffrmSettings.txtInvoice_Filename.Text = IO.Path.GetFileName(Ofd.FileName)
         Else
 
         End If
@@ -1054,7 +1054,7 @@ Public Class ClassSupport
         If Ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' Only the bare file name is kept. The full path is rebuilt from SHAREDPATH\Reports\
             ' when the GRN is printed.
-            ffrmSettings.txtGRN_Filename.Text = Ofd.FileName.Substring(Ofd.FileName.LastIndexOf("\") + 1)
+            ffrmSettings.txtGRN_Filename.Text = IO.Path.GetFileName(Ofd.FileName)
         Else
 
         End If

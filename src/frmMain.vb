@@ -767,7 +767,7 @@ Public Class frmMain
                         ' leading XML declaration would make FirstChild the declaration, and any
                         ' failure is swallowed without a message.
                         doc.LoadXml(arguments(0))
-                        RESP = doc.FirstChild.Attributes.Item("response").Value
+                        RESP = doc.FirstChild.Attributes("response").Value
                         MessageBox.Show(RESP, "Restart Windows Service", MessageBoxButtons.OK, MessageBoxIcon.None)
 
                     Catch ex As Exception
