@@ -120,6 +120,15 @@ Public Class ClassSQL
                         cmd.CommandText = "Sage200_Fetch_LotsInStock"
                         cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
 
+                    Case SQLFetchTable.TraceableItems
+                        cmd.CommandText = "Sage200_Fetch_TraceableItems"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+
+                    Case SQLFetchTable.TraceableItemMovements
+                        cmd.CommandText = "Sage200_Fetch_TraceableItemMovements"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                        cmd.Parameters.AddWithValue("@LotNo", inLotNo)
+
                     Case SQLFetchTable.Barcodes_Sage200_Distinct_UnitOfStorage
                         cmd.CommandText = "Sage200_Select_Barcodes_Distinct_UnitOfStorage"
 
@@ -136,6 +145,10 @@ Public Class ClassSQL
 
                     Case SQLFetchTable.ProductProperties
                         cmd.CommandText = "Sage200_Fetch_ProductProperties"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+
+                    Case SQLFetchTable.Packs
+                        cmd.CommandText = "Sage200_Fetch_Packs"
                         cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
 
                     Case SQLFetchTable.User
@@ -197,6 +210,8 @@ Public Class ClassSQL
                         cmd.Parameters.AddWithValue("@ListID", inListID)
 
                     Case SQLFetchTable.StockTakeLists_UnCountedProducts_Location
+                        cmd.CommandText = "Sage200_Select_StockTake_Distinct_SageLocation"
+                        cmd.Parameters.AddWithValue("@ListID", inListID)
 
                     ' The procedure takes status slots named @Status1 to @Status7. This case fills
                     ' all seven. Each value stands for the order status named in the comment
@@ -485,7 +500,8 @@ Public Class ClassSQL
                           Optional ByVal inStockCode As String = "",
                           Optional ByVal inReportName As String = "",
                           Optional ByVal inStockTakeName As String = "",
-                          Optional ByVal inWarehouse As String = "") As String
+                          Optional ByVal inWarehouse As String = "",
+                          Optional ByVal inSerialNumber As String = "") As String
 
         Dim bolOpen As Boolean
         Dim cmd As SqlClient.SqlCommand
@@ -591,6 +607,9 @@ Public Class ClassSQL
                             GetSQLString = cmd.ExecuteScalar()
 
                         Case "ValidateSerialNumber"
+                            cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                            cmd.Parameters.AddWithValue("@Serial_Number", inSerialNumber)
+                            GetSQLString = cmd.ExecuteScalar()
 
                         Case "Admin Label Printer"
                             ' Takes the folder of the lowest UserID among enabled accounts. The
@@ -2953,6 +2972,42 @@ Public Class ClassSQL
 
         If bolOpen Then
             Try
+                cmd = New SqlClient.SqlCommand
+                cmd.Connection = CONN
+                cmd.CommandType = Data.CommandType.StoredProcedure
+                cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                cmd.Parameters.AddWithValue("@LotNo", inLotNo)
+
+                Select Case inAction
+
+                    Case SQLAction.Insert
+                        cmd.CommandText = "Sage200_Insert_TraceableItem"
+                        ' A cost price below zero (the default -1) means none was given.
+                        If inCostPrice >= 0 Then cmd.Parameters.AddWithValue("@Last_Cost_Price", inCostPrice) Else cmd.Parameters.AddWithValue("@Last_Cost_Price", DBNull.Value)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.StockCorrectionIn
+                        cmd.CommandText = "Sage200_TraceableItem_StockCorrectionIn"
+                        cmd.Parameters.AddWithValue("@Qty", inQty)
+                        cmd.Parameters.AddWithValue("@Reference", inReference)
+                        If inCostPrice >= 0 Then cmd.Parameters.AddWithValue("@Last_Cost_Price", inCostPrice) Else cmd.Parameters.AddWithValue("@Last_Cost_Price", DBNull.Value)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.UpdateTraceableItem
+                        cmd.CommandText = "Sage200_Update_TraceableItem"
+                        cmd.Parameters.AddWithValue("@Attribute_1", inAttribute1)
+                        ' An empty date box reaches here as Nothing (01/01/0001) and is stored as
+                        ' NULL.
+                        If inAttribute4 <> Nothing Then cmd.Parameters.AddWithValue("@Attribute_4", inAttribute4) Else cmd.Parameters.AddWithValue("@Attribute_4", DBNull.Value)
+                        cmd.Parameters.AddWithValue("@Attribute_7", inAttribute7)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.RenameLotNo
+                        cmd.CommandText = "Sage200_Rename_TraceableItem_LotNo"
+                        cmd.Parameters.AddWithValue("@LotNo_To", inLotNo_To)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                End Select
             Catch ex As Exception
             End Try
         Else
@@ -2960,7 +3015,8 @@ Public Class ClassSQL
         End If
 
         If Not IsNothing(CONN) Then CONN.Close()
-        Return intRecordsAffected
+        ' A call that wrote no row (ExecuteNonQuery then gives -1) returns False.
+        Return intRecordsAffected > 0
     End Function
 #Region "SALES REPS"
     ''' <summary>
