@@ -8,12 +8,8 @@ Imports System.Reflection
 ''' </summary>
 Public Class SettingsTests
 
-    Private ReadOnly SharedFolder As String = Path.Combine(Path.GetTempPath(), "settings-shared")
-
     Public Sub New()
         Db.Fresh()
-        Directory.CreateDirectory(Path.Combine(SharedFolder, "Reports"))
-        Directory.CreateDirectory(Path.Combine(SharedFolder, "Labels"))
         File.WriteAllText(Path.Combine(SharedFolder, "Labels", "SERIAL.RPT"), "")
         File.WriteAllText(Path.Combine(SharedFolder, "Reports", "DNote.rpt"), "")
         SHAREDPATH = SharedFolder
