@@ -144,7 +144,9 @@ Public Class ClassListBuilder
             .RowTemplate.Height = 20
 
             ' Cleared first because this runs on every edit and new list, and the column names
-            ' must stay unique.
+            ' must stay unique. The current cell is let go first: with one left on the rows of the
+            ' list edited before, Mono's grid fails while it clears the columns.
+            .CurrentCell = Nothing
             .Columns.Clear()
             .Columns.Add(dgSelected)
             .Columns.Add(dgStockCode)
@@ -530,6 +532,10 @@ Public Class ClassListBuilder
         'fetch properties - ie - list type etc..
         dtEdit = cls_Stock_Take.Fetch(SQLFetchTable.StockTakeList, , , , CurrentListID)
         If dtEdit.Rows.Count > 0 Then
+            dtDistinct_Stock_Cat = Nothing
+            dtDistinct_Dept_Number = Nothing
+            dtDistinct_Purchase_Ref = Nothing
+            dtDistinct_SageLocation = Nothing
             ' Parse ignores case but throws on text that is not a StockTakeListType name.
             CurrentStockTakeListType = [Enum].Parse(GetType(StockTakeListType), CType(dtEdit.Rows(0)("ListType"), String), True)
             Select Case CurrentStockTakeListType
@@ -650,6 +656,11 @@ Public Class ClassListBuilder
             ffrmStockTake.CheckedList_Purchase_Ref.DataSource = dtDistinct_Purchase_Ref
             ffrmStockTake.CheckedList_Purchase_Ref.DisplayMember = "Purchase_Ref"
         End If
+        If IsNothing(dtDistinct_SageLocation) Then
+            dtDistinct_SageLocation = cls_Stock_Take.Fetch(SQLFetchTable.Distinct_SageLocation, , , , CurrentListID)
+            ffrmStockTake.CheckedList_SageLocation.DataSource = dtDistinct_SageLocation
+            ffrmStockTake.CheckedList_SageLocation.DisplayMember = "SageLocation"
+        End If
 
 
         ' With the choice panel hidden, the check boxes are read back into each table's Selected
@@ -684,6 +695,17 @@ Public Class ClassListBuilder
             If Not IsNothing(dtDistinct_Dept_Number) Then
                 For Each row In dtDistinct_Dept_Number.Rows
                     If ffrmStockTake.CheckedList_Dept_Number.GetItemChecked(indexID) = True Then
+                        row("Selected") = 1
+                    Else
+                        row("Selected") = 0
+                    End If
+                    indexID += 1
+                Next
+            End If
+            indexID = 0
+            If Not IsNothing(dtDistinct_SageLocation) Then
+                For Each row In dtDistinct_SageLocation.Rows
+                    If ffrmStockTake.CheckedList_SageLocation.GetItemChecked(indexID) = True Then
                         row("Selected") = 1
                     Else
                         row("Selected") = 0
@@ -726,6 +748,17 @@ Public Class ClassListBuilder
 
                 If dtDistinct_Dept_Number.Rows.Count > 0 Then
                     ffrmStockTake.CheckedList_Dept_Number.SelectedIndex = 0
+                End If
+            End If
+            indexID = 0
+            If Not IsNothing(dtDistinct_SageLocation) Then
+                For Each row In dtDistinct_SageLocation.Rows
+                    ffrmStockTake.CheckedList_SageLocation.SelectedIndex = indexID
+                    ffrmStockTake.CheckedList_SageLocation.SetItemChecked(indexID, row("Selected"))
+                    indexID += 1
+                Next
+                If dtDistinct_SageLocation.Rows.Count > 0 Then
+                    ffrmStockTake.CheckedList_SageLocation.SelectedIndex = 0
                 End If
             End If
         End If
@@ -821,6 +854,15 @@ Public Class ClassListBuilder
                 Case StockTakeListType.Empty, StockTakeListType.Perpetual, StockTakeListType.SN, StockTakeListType.Batches
                     ' StockListSave runs first, against the current CurrentListID and cached
                     ' tables. The properties are then written and the tree is rebuilt again.
+                    ' Empty and Perpetual lists carry no selection (as in NewStockList), so the
+                    ' tables, which may hold the list edited last, are cleared first.
+                    If myForm._ListType = StockTakeListType.Empty Or myForm._ListType = StockTakeListType.Perpetual Then
+                        dtListBuilder = Nothing
+                        dtDistinct_Stock_Cat = Nothing
+                        dtDistinct_Dept_Number = Nothing
+                        dtDistinct_Purchase_Ref = Nothing
+                        dtDistinct_SageLocation = Nothing
+                    End If
                     StockListSave()
             End Select
             ' Same positional argument layout as in NewStockList, with the perpetual modulus last.
@@ -1077,6 +1119,7 @@ Public Class ClassListBuilder
                 dtDistinct_Stock_Cat = Nothing
                 dtDistinct_Dept_Number = Nothing
                 dtDistinct_Purchase_Ref = Nothing
+                dtDistinct_SageLocation = Nothing
                 StockListSave()
                 ffrmStockTake.SplitContainerPreview.Panel2Collapsed = True
 
@@ -1093,6 +1136,7 @@ Public Class ClassListBuilder
             dtDistinct_Stock_Cat = Nothing
             dtDistinct_Dept_Number = Nothing
             dtDistinct_Purchase_Ref = Nothing
+            dtDistinct_SageLocation = Nothing
 
             Select Case myForm._ListType
                 Case StockTakeListType.Blind, StockTakeListType.Manager
@@ -1176,6 +1220,15 @@ Public Class ClassListBuilder
                 For Each row In dtDistinct_Purchase_Ref.Rows
                     If row("Selected") = 1 Then
                         cls_Stock_Take.WriteListBuilder(SQLAction.InsertPurchaseRef, , , CurrentListID, , , , , , , , , , CType(row("Purchase_Ref"), String))
+                    End If
+                Next
+            End If
+
+            cls_Stock_Take.WriteListBuilder(SQLAction.DeleteSageLocation, , , CurrentListID)
+            If Not IsNothing(dtDistinct_SageLocation) Then
+                For Each row In dtDistinct_SageLocation.Rows
+                    If row("Selected") = 1 Then
+                        cls_Stock_Take.WriteListBuilder(SQLAction.InsertSageLocation, , , CurrentListID, , , , , , , , , CType(row("SageLocation"), String))
                     End If
                 Next
             End If

@@ -360,6 +360,16 @@ Partial Public Class frmStockTake
         End If
     End Sub
 
+    Private Sub CheckedList_SageLocation_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles CheckedList_SageLocation.ItemCheck
+        If e.NewValue = CheckState.Checked Then
+            dtDistinct_SageLocation.DefaultView(e.Index)("Selected") = 1
+            ClassListBuilder.HighLight_Selected_SageLocation(CType(CheckedList_SageLocation.Items(e.Index), DataRowView).Item("SageLocation"), True)
+        Else
+            dtDistinct_SageLocation.DefaultView(e.Index)("Selected") = 0
+            ClassListBuilder.HighLight_Selected_SageLocation(CType(CheckedList_SageLocation.Items(e.Index), DataRowView).Item("SageLocation"), False)
+        End If
+    End Sub
+
     Private Sub CheckedList_Stock_Cat_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedList_Stock_Cat.SelectedIndexChanged
 
     End Sub
@@ -423,7 +433,7 @@ Partial Public Class frmStockTake
             ' Rows with Status 0 are left out of Select All; they can still be chosen by hand. Row
             ' i of dvStockTake is taken to be grid row i.
             If dvStockTake(i).Item("Status") > 0 Then
-                gridStockTakeSN.Item(0, i).Selected = True
+                gridStockTakeSN.Rows(i).Selected = True
             End If
         Next
         gridStockTakeSN.Invalidate()
@@ -433,7 +443,7 @@ Partial Public Class frmStockTake
 
         Dim i As Integer
         For i = 0 To dvStockTake.Count - 1
-            gridStockTakeSN.Item(0, i).Selected = False
+            gridStockTakeSN.Rows(i).Selected = False
             ' Both the grid selection and the stored Selected flag are cleared, so the green flags
             ' disappear as well.
             dvStockTake(i).Item("Selected") = 0
