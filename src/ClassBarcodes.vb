@@ -1193,7 +1193,8 @@ Public Class ClassBarcodes
                 newToolStripItem.CheckOnClick = True
 
                 'Restore the column width from the configuration settings
-                column.Width = Settings.GetInt("GridProducts_" & column.HeaderText.Replace(" ", "_"))
+                ' Mono refuses a width below MinimumWidth, which .NET raises to MinimumWidth.
+                column.Width = Math.Max(column.MinimumWidth, Settings.GetInt("GridProducts_" & column.HeaderText.Replace(" ", "_")))
                 ' A stored width of 5 or less means the column is hidden. Hiding stores 0.
                 If column.Width > 5 Then
                     newToolStripItem.Checked = True
@@ -1229,7 +1230,7 @@ Public Class ClassBarcodes
             If menuItem.Text <> "Product Code" Then
                 If menuItem.Checked Then
                     'restore a previously hidden column
-                    ffrmBarcodes.gridProducts.Columns(menuItem.Name).Width = Settings.GetDefaultValue("GridProducts_" & ffrmBarcodes.gridProducts.Columns(menuItem.Name).HeaderText.Replace(" ", "_"))
+                    ffrmBarcodes.gridProducts.Columns(menuItem.Name).Width = Math.Max(ffrmBarcodes.gridProducts.Columns(menuItem.Name).MinimumWidth, CInt(Settings.GetDefaultValue("GridProducts_" & ffrmBarcodes.gridProducts.Columns(menuItem.Name).HeaderText.Replace(" ", "_"))))
                     ffrmBarcodes.gridProducts.Columns(menuItem.Name).Visible = True
 
                     ' A default width of 5 or less would leave the column looking hidden, so 120
@@ -1242,7 +1243,7 @@ Public Class ClassBarcodes
                     Settings.SetValue("GridProducts_" & ffrmBarcodes.gridProducts.Columns(menuItem.Name).HeaderText.Replace(" ", "_"), ffrmBarcodes.gridProducts.Columns(menuItem.Name).Width)
                 Else
                     'hide a column
-                    ffrmBarcodes.gridProducts.Columns(menuItem.Name).Width = 0
+                    ffrmBarcodes.gridProducts.Columns(menuItem.Name).Width = ffrmBarcodes.gridProducts.Columns(menuItem.Name).MinimumWidth
                     ' Storing width 0 keeps the column hidden the next time
                     ' PopulateColumnsContextMenu runs.
                     ffrmBarcodes.gridProducts.Columns(menuItem.Name).Visible = False
