@@ -170,25 +170,21 @@ Public Class frmPrintLabel
 
     ''' <summary>
     ''' Sends the label of the ticked option to the Core Server's print queue, the default
-    ''' template resolved; the caller stores the chosen template once the dialog closes with OK.
+    ''' template resolved where one is set; the caller stores the chosen template once the dialog closes with OK.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim strTemplate As String = ComboFormatFileName.Text
 
         If strTemplate = "[USE DEFAULT LABEL]" Then
+            Dim strDefault As String
             If optBarcodeLabel.Checked Then
-                strTemplate = DEFAULT_BARCODE_LABEL
+                strDefault = DEFAULT_BARCODE_LABEL
             ElseIf optSNLabel.Checked Then
-                strTemplate = DEFAULT_SERIAL_LABEL
+                strDefault = DEFAULT_SERIAL_LABEL
             Else
-                strTemplate = DEFAULT_SHELF_LABEL
+                strDefault = DEFAULT_SHELF_LABEL
             End If
-        End If
-
-        If strTemplate = "" Or strTemplate = "[NONE]" Then
-            labPrinting.Text = "No label specified"
-            labPrinting.ForeColor = Color.Red
-            Exit Sub
+            If strDefault <> "" Then strTemplate = strDefault
         End If
 
         ffrmMain.TCPSendRequest("PRINTLABEL", New XElement("PRINTLABEL", _
