@@ -269,6 +269,11 @@ Public Class ClassSQL
                     Case SQLFetchTable.Stock_TransitLocationList
                         cmd.CommandText = "Sage200_Fetch_Stock_TransitLocationList"
 
+                    Case SQLFetchTable.StockActivity
+                        cmd.CommandText = "Sage200_Fetch_StockActivity"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                        cmd.Parameters.AddWithValue("@LocationID", inLocationID)
+
                     Case SQLFetchTable.Locations_KeyLookup
                         cmd.CommandText = "Sage200_Search_Location"
                         cmd.Parameters.AddWithValue("@Warehouse", inWarehouse)
@@ -2884,6 +2889,52 @@ Public Class ClassSQL
                             cmd.Parameters.AddWithValue("@ReplenishmentLocation", DBNull.Value)
                         End If
 
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.StockCorrectionIn, SQLAction.StockCorrectionOut
+                        cmd = New SqlClient.SqlCommand
+                        cmd.Connection = CONN
+                        cmd.CommandType = Data.CommandType.StoredProcedure
+                        cmd.CommandText = "Sage200_Update_Stock"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                        cmd.Parameters.AddWithValue("@LocationID", inLocationID)
+                        cmd.Parameters.AddWithValue("@Type", IIf(inAction = SQLAction.StockCorrectionIn, "ZI", "ZO"))
+                        cmd.Parameters.AddWithValue("@Qty", inQty)
+                        cmd.Parameters.AddWithValue("@Reference", inRef)
+                        cmd.Parameters.AddWithValue("@Details", inDetails)
+                        cmd.Parameters.AddWithValue("@UserID", CURRENTUSERID)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.StockMovement
+                        cmd = New SqlClient.SqlCommand
+                        cmd.Connection = CONN
+                        cmd.CommandType = Data.CommandType.StoredProcedure
+                        cmd.CommandText = "Sage200_Update_Stock_Movement"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                        cmd.Parameters.AddWithValue("@LocationID", inLocationID)
+                        cmd.Parameters.AddWithValue("@LocationID_MoveTo", inLocationID_MoveTo)
+                        cmd.Parameters.AddWithValue("@Qty", inQty)
+                        cmd.Parameters.AddWithValue("@Reference", inRef)
+                        cmd.Parameters.AddWithValue("@Details", inDetails)
+                        cmd.Parameters.AddWithValue("@UserID", CURRENTUSERID)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.DeleteLocation
+                        cmd = New SqlClient.SqlCommand
+                        cmd.Connection = CONN
+                        cmd.CommandType = Data.CommandType.StoredProcedure
+                        cmd.CommandText = "Sage200_Delete_Stock_Location"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                        cmd.Parameters.AddWithValue("@LocationID", inLocationID)
+                        intRecordsAffected = cmd.ExecuteNonQuery
+
+                    Case SQLAction.DeleteActivity
+                        cmd = New SqlClient.SqlCommand
+                        cmd.Connection = CONN
+                        cmd.CommandType = Data.CommandType.StoredProcedure
+                        cmd.CommandText = "Sage200_Delete_StockActivity"
+                        cmd.Parameters.AddWithValue("@Stock_Code", inStockCode)
+                        cmd.Parameters.AddWithValue("@LocationID", inLocationID)
                         intRecordsAffected = cmd.ExecuteNonQuery
 
                 End Select
