@@ -736,37 +736,37 @@ Partial Public Class ClassMultipleLocations
             xmlDoc.LoadXml(inXMLResponse)
 
             node = xmlDoc.FirstChild
-            If Not IsNothing(node.Attributes.Item("item_type")) Then
+            If Not IsNothing(node.Attributes("item_type")) Then
 
                 ' Set for any response that carries item_type, including non-stock items. Those
                 ' items have both quantities zeroed below, and ShowDiffImage is not called for
                 ' them.
                 CurrentLocations_HasSageTotal = True
 
-                If node.Attributes.Item("item_type").Value = "0" Then
+                If node.Attributes("item_type").Value = "0" Then
 
                     ffrmLocations.PanelTotals.Visible = True
                     ffrmLocations.lblLocationNonStockItem.Visible = False
 
-                    If Not IsNothing(node.Attributes.Item("qty_in_stock_sage")) Then
+                    If Not IsNothing(node.Attributes("qty_in_stock_sage")) Then
                         ' TriState.False for leading digit, parentheses and grouping means 1234.5
                         ' at 2 places shows as "1234.50" and 0.5 as ".50".
-                        ffrmLocations.labTotalQtySage.Text = FormatNumber(node.Attributes.Item("qty_in_stock_sage").Value.ToString, QTYDECIMALPLACES, TriState.False, TriState.False, TriState.False)
+                        ffrmLocations.labTotalQtySage.Text = FormatNumber(node.Attributes("qty_in_stock_sage").Value.ToString, QTYDECIMALPLACES, TriState.False, TriState.False, TriState.False)
                     End If
 
-                    If Not IsNothing(node.Attributes.Item("sagelocation")) Then
-                        ffrmLocations.labSageLocation.Text = node.Attributes.Item("sagelocation").Value.ToString
+                    If Not IsNothing(node.Attributes("sagelocation")) Then
+                        ffrmLocations.labSageLocation.Text = node.Attributes("sagelocation").Value.ToString
                     End If
 
-                    If Not IsNothing(node.Attributes.Item("qty_pending_sageupdate")) Then
-                        ffrmLocations.labQtyPendingSageUpdate.Text = FormatNumber(node.Attributes.Item("qty_pending_sageupdate").Value.ToString, QTYDECIMALPLACES, TriState.False, TriState.False, TriState.False)
+                    If Not IsNothing(node.Attributes("qty_pending_sageupdate")) Then
+                        ffrmLocations.labQtyPendingSageUpdate.Text = FormatNumber(node.Attributes("qty_pending_sageupdate").Value.ToString, QTYDECIMALPLACES, TriState.False, TriState.False, TriState.False)
                     End If
 
                     ffrmLocations.labTotalQtySage.Visible = True
                     ffrmLocations.labTotalQtySage_Header.Visible = True
 
-                    CurrentLocations_Qty_In_Sage = CDbl(node.Attributes.Item("qty_in_stock_sage").Value)
-                    CurrentLocations_QtyPending_SageUpdate = CDbl(node.Attributes.Item("qty_pending_sageupdate").Value)
+                    CurrentLocations_Qty_In_Sage = CDbl(node.Attributes("qty_in_stock_sage").Value)
+                    CurrentLocations_QtyPending_SageUpdate = CDbl(node.Attributes("qty_pending_sageupdate").Value)
 
                     ' Must run after both quantities above are stored, because the Surplus and
                     ' Unspecified rows are worked out from them.
