@@ -44,6 +44,7 @@ Public Module Db
         Dim scripts As New List(Of String)(Directory.GetFiles(Path.Combine(Root, "src/Database"), "*.sql").OrderBy(Function(f) f))
         scripts.Add(Path.Combine(Root, "stubs/Sage200/Sage200.sql"))
         Dim info As New ProcessStartInfo("dotnet", "stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --load " & inDatabase & " " & String.Join(" ", scripts.Select(Function(f) """" & f & """"))) With {.UseShellExecute = False, .WorkingDirectory = Root, .RedirectStandardError = True, .RedirectStandardOutput = True}
+        SqlClient.SqlConnection.ClearAllPools()
         Using loader = Process.Start(info)
             Dim errors As String = loader.StandardError.ReadToEnd()
             loader.WaitForExit()

@@ -463,6 +463,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub NewRouteKeepsItsTwoProductsUnderItsNewId()
+        Scalar("DELETE FROM OrderRoute")
         Dim f = Start()
         NewRoute(f)
         Dim id = Scalar("SELECT OrderRouteID FROM OrderRoute WHERE Description = 'North'")
@@ -474,6 +475,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub RouteIsListedEditedCheckedAndDeleted()
+        Scalar("DELETE FROM OrderRoute")
         Dim f = Start()
         NewRoute(f)
         Assert.Equal(1, f.listOrderRoutes.Items.Count)
@@ -494,6 +496,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub RouteWithoutADescriptionIsRefused()
+        Scalar("DELETE FROM OrderRoute")
         Dim f = Start()
         Click(f.btnOrderRoutNew)
         Assert.Contains("description", Answer(Sub() Click(f.btnOrderRouteSave)).Single)

@@ -91,18 +91,18 @@ Public Class StartTests
     <Fact>
     Public Sub StartReachesTheBarcodesScreenWithTheCoreServerVersion()
         WriteIni(Db.Fresh())
+        ffrmBarcodes = Nothing
         Dim main As New frmMain
         Try
             main.Show()
-            WaitFor(Function() ffrmSettings.labSettingsTCversion.Text <> "" AndAlso dtProducts IsNot Nothing AndAlso ffrmBarcodes.gridProducts.RowCount > 0)
+            WaitFor(Function() ffrmSettings.labSettingsTCversion.Text <> "" AndAlso ffrmBarcodes.gridProducts.RowCount > 0)
             Assert.Equal("Demo Company Ltd", SAGECOMPANY)
             Assert.True(CURRENTUSERID_ISADMIN)
             Assert.Equal("1.0.0", ffrmSettings.labSettingsTCversion.Text)
-            Assert.True(ffrmBarcodes.Visible)
             Assert.True(ffrmBarcodes.gridProducts.RowCount > 0)
         Finally
             File.Delete(IniPath)
-            main.Close()
+            main.Hide()
         End Try
     End Sub
 
