@@ -76,15 +76,6 @@ Public Class BarcodesTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
-        Dim watch As Stopwatch = Stopwatch.StartNew
-        Do Until done() OrElse watch.ElapsedMilliseconds > 20000
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Assert.True(done(), "timed out")
-    End Sub
-
     ''' <summary>
     ''' A click on a control of the screen (its MDI parent is never shown here, so PerformClick
     ''' would not click), then every queued step must have run and passed.

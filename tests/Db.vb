@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 
 ''' <summary>
 ''' Fresh databases for the tests: the SQL Server stand-in's loader creates one from the program's
@@ -30,6 +31,19 @@ Public Module Db
         Next
         Return folder
     End Function
+
+    ''' <summary>
+    ''' Pumps the test thread's messages (Invoke, timers, the background worker's completion) until
+    ''' done holds, for 20 seconds at most.
+    ''' </summary>
+    Public Sub WaitFor(ByVal done As Func(Of Boolean))
+        Dim waited = Stopwatch.StartNew
+        Do Until done() OrElse waited.ElapsedMilliseconds > 20000
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Assert.True(done(), "timed out")
+    End Sub
 
     Public Function ConnectionString(ByVal inDatabase As String) As String
         Return "Data Source=127.0.0.1,14330;Initial Catalog=" & inDatabase & ";User ID=sa;password=Sql1234!;"

@@ -86,12 +86,7 @@ Public Class LocationsTests
     Private Sub AwaitTotals(ByVal action As Action)
         ffrmLocations.labTotalQtySage.Text = ""
         action()
-        Dim waited = Stopwatch.StartNew
-        Do While ffrmLocations.labTotalQtySage.Text = "" AndAlso waited.ElapsedMilliseconds < 10000
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Assert.NotEqual("", ffrmLocations.labTotalQtySage.Text)
+        WaitFor(Function() ffrmLocations.labTotalQtySage.Text <> "")
     End Sub
 
     Private Sub Open(ByVal stockCode As String)

@@ -55,11 +55,11 @@ Public Class SerialsTests
         grid.BeginEdit(True)
         grid.EditingControl.Text = "DR18-0100"
         Assert.True(grid.EndEdit())
-        Pump(Function() SendXMLMsgType = "")
+        WaitFor(Function() SendXMLMsgType = "")
         Assert.Equal("6", ffrmSerials.labSerialsTotalQtySage.Text)
 
         Handler(ffrmSerials, "btnSerialRefresh_Click", EventArgs.Empty)
-        Pump(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso grid.DataSource Is dtSerials AndAlso SendXMLMsgType = "")
+        WaitFor(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso grid.DataSource Is dtSerials AndAlso SendXMLMsgType = "")
         Assert.Equal(7, grid.Rows.Count)
         Assert.Equal("1", dtSerials.DefaultView(Row("DR18-0100"))("In_Stock").ToString)
         Assert.Equal("Unspecified", Cell("DR18-0100", "colLocationID"))
@@ -149,7 +149,7 @@ Public Class SerialsTests
                                    End Sub)
         Call New ClassSerials().Serials_PrintLabel(Nothing, EventArgs.Empty)
         Assert.Equal("MM-1002", shown)
-        Pump(Function() CInt(New ClassSQL().GetSQLTable_DataTable("SELECT COUNT(*) FROM PrintQueue WHERE Value LIKE '%serial_number=MM-1002%'", CommandType.Text).Rows(0)(0)) = 1)
+        WaitFor(Function() CInt(New ClassSQL().GetSQLTable_DataTable("SELECT COUNT(*) FROM PrintQueue WHERE Value LIKE '%serial_number=MM-1002%'", CommandType.Text).Rows(0)(0)) = 1)
     End Sub
 
     <Fact>
@@ -204,7 +204,7 @@ Public Class SerialsTests
     Private Shared Sub ShowSerials(ByVal stockCode As String)
         ffrmSerials.txtSerialsSelectStockCode.Text = stockCode
         Handler(ffrmSerials, "txtSerialsSelectStockCode_KeyPress", New KeyPressEventArgs(ChrW(Keys.Return)))
-        Pump(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso ffrmSerials.gridSerials.DataSource Is dtSerials AndAlso SendXMLMsgType = "")
+        WaitFor(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso ffrmSerials.gridSerials.DataSource Is dtSerials AndAlso SendXMLMsgType = "")
     End Sub
 
     Private Shared Function Row(ByVal serial As String) As Integer
@@ -237,15 +237,6 @@ Public Class SerialsTests
                                    act(f)
                                End Sub
         timer.Start()
-    End Sub
-
-    Private Shared Sub Pump(ByVal done As Func(Of Boolean))
-        Dim waited = Stopwatch.StartNew
-        Do Until done() OrElse waited.ElapsedMilliseconds > 20000
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Assert.True(done(), "timed out")
     End Sub
 
 End Class

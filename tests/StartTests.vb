@@ -56,10 +56,7 @@ Public Class StartTests
             Using port As New FileStream(folder & "/scanner", FileMode.Open, FileAccess.Write)
                 port.Write(Text.Encoding.ASCII.GetBytes("5012345678900" & vbCr), 0, 14)
             End Using
-            waited.Restart()
-            Do Until ffrmAddBarcode.txtNewBarcode.Text <> "" OrElse waited.ElapsedMilliseconds > 5000
-                Application.DoEvents()
-            Loop
+            WaitFor(Function() ffrmAddBarcode.txtNewBarcode.Text <> "")
             Assert.Equal("5012345678900", ffrmAddBarcode.txtNewBarcode.Text)
             Assert.Equal("Last barcode=5012345678900", ffrmMain.lblLastBarcode.Text)
         Finally
@@ -79,13 +76,6 @@ Public Class StartTests
         Dim encrypted As String = New ClassDESCrypto().TripleDESEncode(password, "<CONNECTION_KEY>")
         Directory.CreateDirectory(Path.GetDirectoryName(IniPath))
         File.WriteAllText(IniPath, "[SAGE 200]" & vbLf & "CONNECTION_SQL=" & inConnection.Replace(password, encrypted) & vbLf)
-    End Sub
-
-    Private Sub WaitFor(ByVal inDone As Func(Of Boolean))
-        Dim waited = Stopwatch.StartNew
-        Do Until inDone() OrElse waited.ElapsedMilliseconds > 15000
-            Application.DoEvents()
-        Loop
     End Sub
 
     <Fact>
