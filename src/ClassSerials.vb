@@ -966,17 +966,22 @@ Public Partial Class ClassSerials
     ''' blnPlaceHolderReplaced is set when a placeholder is filled.
     ''' </summary>
     Public Function Placeholder_Replace(ByVal inSerialNumber As String) As Boolean
-        Dim Item As DataRowView
+        Dim i As Integer
         Dim blnPlaceHolderReplaced As Boolean = False
 
         'Trim serial number down to 30 characters (form prevents typing exceedingly long values)
         inSerialNumber = Mid(Trim(inSerialNumber), 1, 30)
 
         ' Fills only the first placeholder in the current DefaultView order, so each scan consumes
-        ' one placeholder. When none remain, no row changes.
-        For Each Item In dtSerials.DefaultView
-            If Item.Item("Serial_Number") = "<<Serial>>" Then
-                Item.Item("Serial_Number") = inSerialNumber
+        ' one placeholder. When none remain, no row changes. The serial is entered in the
+        ' placeholder's S/N cell (grid row i is DefaultView row i), so the cell's validation books
+        ' it in Sage as a typed serial is.
+        For i = 0 To dtSerials.DefaultView.Count - 1
+            If dtSerials.DefaultView.Item(i).Item("Serial_Number") = "<<Serial>>" Then
+                ffrmSerials.gridSerials.CurrentCell = ffrmSerials.gridSerials.Item("colSN", i)
+                ffrmSerials.gridSerials.BeginEdit(True)
+                ffrmSerials.gridSerials.EditingControl.Text = inSerialNumber
+                ffrmSerials.gridSerials.EndEdit()
                 blnPlaceHolderReplaced = True
                 Exit For
             End If

@@ -649,6 +649,10 @@ Public Class frmMain
                     [myClass] = Nothing
                 Case ScanMode.SearchSerials
                     ffrmSerials.txtSearchSerialNumber.Text = inBarcode
+                Case ScanMode.AddSerialPlaceholder
+                    Dim [myClass] As New ClassSerials
+                    [myClass].Placeholder_Replace(inBarcode)
+                    [myClass] = Nothing
             End Select
 
         End If

@@ -59,6 +59,8 @@ Public Class frmReportParams
         ' controls.
         Dim lngCount2 As Integer
         Me.TableLayoutPanel2.RowCount = 1
+        ' The designer's two row styles go, so row n is the nth input's fixed row.
+        Me.TableLayoutPanel2.RowStyles.Clear()
         Me.TableLayoutPanel2.GrowStyle = TableLayoutPanelGrowStyle.AddRows
         For lngCount As Integer = 0 To _params.Length - 1
             If _params(lngCount).ParameterName.ToUpper <> "@VERSREQUEST" Then

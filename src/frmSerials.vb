@@ -206,9 +206,10 @@ Partial Public Class frmSerials
 
                             ' Call Sage SDK routine in ClassSage200SDK to insert SN and have the traceable item created....
                             Dim SageInsertSerialNumber As New ClassSage200SDK
-                            ' The serial is written to Sage with a fixed warehouse, bin and
-                            ' reference; the row's selector fields are not passed.
-                            bValid = SageInsertSerialNumber.InsertSerialNumbers(CurrentSerials_Stock_Code, "WAREHOUSE", "Unspecified", "TEST", New String() {CStr(e.FormattedValue)})
+                            ' The serial is written to Sage with a fixed warehouse and bin and
+                            ' the reference typed in Add S/N's; the row's selector fields are
+                            ' not passed.
+                            bValid = SageInsertSerialNumber.InsertSerialNumbers(CurrentSerials_Stock_Code, "WAREHOUSE", "Unspecified", ReferenceIn, New String() {CStr(e.FormattedValue)})
                             If bValid Then
                                 oDV(currentMember.Position)("TraceableItemID") = 0
                             End If

@@ -281,8 +281,8 @@ Public Class BarcodesTests
     End Sub
 
     <Fact>
-    Public Sub ImportFileAddsItsBarcodesAndCountsTheLineThatFails()
-        Call New ClassSQL().WriteBarcodes(SQLAction.Insert, "I3", "BOLT-M8", 1, "Y", "", "U")
+    Public Sub ImportFileAddsItsBarcodesButNotOneAnotherProductHolds()
+        Call New ClassSQL().WriteBarcodes(SQLAction.Insert, "I3", "TOOLKIT", 1, "Y", "", "U")
         Dim csv As String = DATAPATH & "/import.csv"
         File.WriteAllLines(csv, {"""I1"",""BOLT-M8"",6,""N"",""BOX""", "I2,bolt-m8", "I3,BOLT-M8"})
         InDialog(Of frmImport)(Sub(f)
@@ -293,11 +293,11 @@ Public Class BarcodesTests
         Press(ffrmBarcodes.btnImport)
 
         Assert.Equal("Number of records read: 3" & vbNewLine & "Number of records imported: 2" & vbNewLine _
-            & "Number of duplicate barcodes rejected: 0" & vbNewLine & "Number of non-duplicate records failed to import: 1", Messages.Single)
-        WaitFor(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso dtProducts.Select("Stock_Code = 'BOLT-M8'")(0)("BarcodesExist") = 3)
+            & "Number of duplicate barcodes rejected: 0" & vbNewLine & "Number of non-duplicate records failed to import: 0", Messages.Single)
+        WaitFor(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso dtProducts.Select("Stock_Code = 'BOLT-M8'")(0)("BarcodesExist") = 2)
         Assert.Equal(6.0, Scalar("SELECT Qty_Default FROM Barcodes WHERE Barcode = 'I1' AND Qty_Set = 'N' AND Unit_Of_Storage = 'BOX'"))
         Assert.Equal("BOLT-M8", Scalar("SELECT Stock_Code FROM Barcodes WHERE Barcode = 'I2'"))
-        Assert.Equal(3, dtBarcodes.Rows.Count)
+        Assert.Equal(2, dtBarcodes.Rows.Count)
     End Sub
 
     <Fact>

@@ -47,15 +47,17 @@ Public Class ReportsTests
     ''' <summary>
     ''' Runs action while a timer answers the modal windows it opens, as a user would: the
     ''' parameters form gets answers in order and OK; a message box is noted (by its title) and
-    ''' closed. Anything still open after 20 seconds is closed, so the test never hangs.
+    ''' closed. Anything still open after 20 seconds is closed, so the test never hangs. shown, if
+    ''' given, first sees the parameters form as laid out.
     ''' </summary>
-    Private Shared Function Answering(ByVal answers() As String, ByVal action As Action) As List(Of String)
+    Private Shared Function Answering(ByVal answers() As String, ByVal action As Action, Optional ByVal shown As Action(Of frmReportParams) = Nothing) As List(Of String)
         Dim messages As New List(Of String)
         Dim waited = Stopwatch.StartNew
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                                    If TypeOf f Is frmReportParams AndAlso f.Visible Then
+                                       If shown IsNot Nothing Then shown(f)
                                        For i As Integer = 0 To answers.Length - 1
                                            f.Controls.Find("PARAM" & i, True)(0).Text = answers(i)
                                        Next
@@ -108,6 +110,16 @@ Public Class ReportsTests
         Dim shown As String = Viewer()
         Assert.StartsWith("Orders on a Route" & vbLf, shown)
         Assert.Contains("Report Orders on a Route.rpt" & vbLf & "@OrderRouteID=1" & vbLf & "@SOPMode=", shown)
+    End Sub
+
+    <Fact>
+    Public Sub ManyParametersEachGetARowAndReachTheViewer()
+        OpenScreen()
+        SelectNode("Sales Orders", "Sales Orders by Status")
+        Dim heights() As Integer = Nothing
+        Answering({"1", "2", "3", "4", "5", "6", "7"}, Sub() ffrmReports.btnReportsRun.PerformClick(), Sub(f) heights = f.TableLayoutPanel2.GetRowHeights())
+        Assert.Equal({42, 42, 42, 42, 42, 42, 42}, heights.Take(7))
+        Assert.Contains("@Status1=1" & vbLf & "@Status2=2" & vbLf & "@Status3=3" & vbLf & "@Status4=4" & vbLf & "@Status5=5" & vbLf & "@Status6=6" & vbLf & "@Status7=7", Viewer())
     End Sub
 
     <Fact>

@@ -40,9 +40,10 @@ Public Class SerialsTests
     End Sub
 
     <Fact>
-    Public Sub AddedSerialIsBookedAndListedAfterRefresh()
+    Public Sub AddedSerialsTypedOrScannedAreBookedWithTheirReference()
         ShowSerials("DRILL-18V")
         OnDialog(Of frmAddSerial)(Sub(f)
+                                      f.txtQty.Value = 2
                                       f.txtRef.Text = "PO-9"
                                       f.btnOK.PerformClick()
                                   End Sub)
@@ -57,12 +58,17 @@ Public Class SerialsTests
         Assert.True(grid.EndEdit())
         WaitFor(Function() SendXMLMsgType = "")
         Assert.Equal("6", ffrmSerials.labSerialsTotalQtySage.Text)
+        ffrmMain.GetType.GetMethod("SearchBarcode", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ffrmMain, {"DR18-0101"})
+        WaitFor(Function() SendXMLMsgType = "")
+        Assert.Equal("7", ffrmSerials.labSerialsTotalQtySage.Text)
 
         Handler(ffrmSerials, "btnSerialRefresh_Click", EventArgs.Empty)
         WaitFor(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso grid.DataSource Is dtSerials AndAlso SendXMLMsgType = "")
-        Assert.Equal(7, grid.Rows.Count)
+        Assert.Equal(8, grid.Rows.Count)
         Assert.Equal("1", dtSerials.DefaultView(Row("DR18-0100"))("In_Stock").ToString)
         Assert.Equal("Unspecified", Cell("DR18-0100", "colLocationID"))
+        Assert.Equal("PO-9", Cell("DR18-0100", "colPOP"))
+        Assert.Equal("PO-9", Cell("DR18-0101", "colPOP"))
     End Sub
 
     <Fact>

@@ -65,7 +65,7 @@ GO
 
 -- Adds one barcode to an ERP stock item. Row counts stay on: the CSV import counts a line as
 -- imported when a row was added, so a stock code the ERP does not hold adds none, and a barcode
--- the product already has fails on the key.
+-- that a product already holds adds none (the Add Barcode dialog refuses it too).
 CREATE PROCEDURE Sage200_Insert_Barcode
     @Barcode nvarchar(30),
     @Stock_Code nvarchar(30),
@@ -77,6 +77,7 @@ AS
     INSERT INTO Barcodes (Barcode, Stock_Code, Qty_Default, Qty_Set, Unit_Of_Storage, Source)
     SELECT @Barcode, Code, @Qty_Default, @Qty_Set, @Unit_Of_Storage, @Source
     FROM ERP_StockItem WHERE Code = @Stock_Code
+        AND NOT EXISTS (SELECT Barcode FROM Barcodes WHERE Barcode = @Barcode)
 GO
 
 -- Updates a barcode's default quantity, fixed flag, unit of storage and source (never its product).
