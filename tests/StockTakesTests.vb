@@ -103,12 +103,10 @@ Public Class StockTakesTests
         ShownReport.Close()
         Dim spool As String = If(Environment.GetEnvironmentVariable("CRYSTAL_SPOOL"), Path.Combine(Path.GetTempPath(), "crystal-spool.txt"))
         Dim before As Integer = If(File.Exists(spool), File.ReadAllLines(spool).Length, 0)
-        ' Mono without a print system offers no printer in the print dialog, so Print Report prints
-        ' nothing here; the report goes to a named printer as Print Report sends it to the chosen one.
+        ' The print dialog offers the printer stand-in's one queue, Spool, that tests/run sets up.
         Answering(Sub() ffrmStockTake.ClassStockTake.StockListHeaders_Print(Nothing, EventArgs.Empty), Sub(f) f.DialogResult = DialogResult.OK)
-        Answering(Sub() Call New ClassReports().PrintReport("Report Stock Take Review.rpt", "Stock Take Review", "Spool printer", {New SqlClient.SqlParameter("@StockTakeID", id), New SqlClient.SqlParameter("@ListID", 1)}))
         Assert.Contains("Sent to printer", Messages.Single)
-        Assert.Contains("Report Stock Take Review.rpt", File.ReadAllLines(spool).Skip(before).Single)
+        Assert.Contains("Report Stock Take Review.rpt" & vbTab & "Spool" & vbTab, File.ReadAllLines(spool).Skip(before).Single)
 
         ' J60 Delete (confirmed, as the take has been reviewed).
         Answering(Sub() ffrmStockTake.ClassStockTake.StockListHeaders_Delete(Nothing, EventArgs.Empty))
