@@ -267,7 +267,9 @@ Public Partial Class ClassSerials
             .MultiSelect = True
             .SelectionMode = DataGridViewSelectionMode.CellSelect
             .DefaultCellStyle.WrapMode = DataGridViewTriState.True
-            .RowTemplate.Height = 20
+            ' Mono draws no text in a cell whose line does not fit the cell less 4 px, so under Mono
+            ' the rows are a pixel taller for the S/N column's larger fonts.
+            .RowTemplate.Height = If(Type.GetType("Mono.Runtime") Is Nothing, 20, 21)
 
             ' Existing columns are cleared first, so calling this again rebuilds the grid rather
             ' than adding duplicate columns.

@@ -1035,6 +1035,19 @@ Module Module1
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Mono shows a grid's own menu on a right-click anywhere in it, and a column header's
+    ''' ContextMenuStrip never. Called from a grid's MouseUp, after Mono has shown the grid's menu,
+    ''' this shows the header's menu in its place, as .NET does.
+    ''' </summary>
+    Public Sub ShowColumnHeaderMenu(ByVal inGrid As DataGridView, ByVal e As MouseEventArgs)
+        Dim hit As DataGridView.HitTestInfo = inGrid.HitTest(e.X, e.Y)
+        If Type.GetType("Mono.Runtime") IsNot Nothing And e.Button = MouseButtons.Right And hit.Type = DataGridViewHitTestType.ColumnHeader Then
+            If inGrid.ContextMenuStrip IsNot Nothing Then inGrid.ContextMenuStrip.Close()
+            inGrid.Columns(hit.ColumnIndex).HeaderCell.ContextMenuStrip.Show(inGrid, e.Location)
+        End If
+    End Sub
+
     Public Function ConvertToString(ByVal inValue As Object) As String
         'Converts a database value into a String, a DBNull value becomes an empty string
         If IsDBNull(inValue) = False Then

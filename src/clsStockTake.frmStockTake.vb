@@ -99,6 +99,10 @@ Partial Public Class frmStockTake
         ' In Stock" is saved as "GridStockTakeReview_Qty_In_Stock".
         Settings.SetValue("GridStockTakeReview_" & e.Column.DataPropertyName.Replace(" ", "_"), e.Column.Width)
     End Sub
+
+    Private Sub gridStockTakeReview_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles gridStockTakeReview.MouseUp
+        ShowColumnHeaderMenu(gridStockTakeReview, e)
+    End Sub
     ''' <summary>
     ''' An empty handler stops the grid showing its default error dialog for bad cell values.
     ''' </summary>
@@ -534,6 +538,7 @@ Partial Public Class frmStockTake
             End If
 
         End If
+        ShowColumnHeaderMenu(gridStockTakeHeaders, e)
     End Sub
 
     Private Sub gridStockTakeReview_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridStockTakeReview.CellContentClick

@@ -55,6 +55,10 @@ Public Class frmBarcodes
         End If
     End Sub
 
+    Private Sub gridProducts_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles gridProducts.MouseUp
+        ShowColumnHeaderMenu(gridProducts, e)
+    End Sub
+
     Private Sub gridProducts_RowEnter(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridProducts.RowEnter
         Dim cm As CurrencyManager = DirectCast(ffrmMain.BindingContext(gridProducts.DataSource, gridProducts.DataMember), CurrencyManager)
         Dim dv As DataView = DirectCast(cm.List(), DataView)

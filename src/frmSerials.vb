@@ -112,11 +112,12 @@ Partial Public Class frmSerials
 
     ''' <summary>
     ''' The settings key comes from the header text with spaces replaced by underscores, e.g.
-    ''' "Serial Number" becomes "GridSerials_Serial_Number".
+    ''' "Date In" becomes "GridSerials_Date_In"; "S/N" is kept as "GridSerials_Serial_Number", the
+    ''' name PopulateColumnsContextMenu reads.
     ''' </summary>
     Private Sub gridSerials_ColumnWidthChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles gridSerials.ColumnWidthChanged
         ' Persist the Column size
-        Settings.SetValue("GridSerials_" + e.Column.HeaderText.Replace(" ", "_"), e.Column.Width)
+        Settings.SetValue("GridSerials_" + e.Column.HeaderText.Replace(" ", "_").Replace("S/N", "Serial_Number"), e.Column.Width)
     End Sub
 
     Private Sub btnSerialAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSerialAdd.Click
@@ -322,6 +323,10 @@ Partial Public Class frmSerials
                 Me.gridSerials.CurrentCell = Me.gridSerials.Item(1, RowNum)
             End If
         End If
+    End Sub
+
+    Private Sub gridSerials_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles gridSerials.MouseUp
+        ShowColumnHeaderMenu(gridSerials, e)
     End Sub
 
     Public gridSerialsHeadersContextMenu As New ContextMenuStrip

@@ -113,6 +113,7 @@ Public Class BarcodesTests
     <Fact>
     Public Sub ProductsLoadAndRefreshWithTheSelectedProductsBarcodes()
         Assert.Equal(8, ffrmBarcodes.gridProducts.RowCount)
+        Assert.DoesNotContain(0, Enumerable.Range(0, 8).Select(Function(i) Ink(ffrmBarcodes.gridProducts, "colStockCode", i)))
         Assert.Equal("BOLT-M8", CurrentStock_Code)
 
         Dim objSQL As New ClassSQL
@@ -321,6 +322,9 @@ Public Class BarcodesTests
         Assert.Equal(441, grid.Columns("colDesc").Width)
         Assert.False(grid.Columns("colBarcodeLabel").Visible)
 
+        RightClick(grid, "colUnit", -1)
+        Assert.True(ffrmBarcodes.gridProductsHeadersContextMenu.Visible)
+        Assert.False(grid.ContextMenuStrip.Visible)
         Dim menu As ToolStripItemCollection = ffrmBarcodes.gridProductsHeadersContextMenu.Items
         DirectCast(menu("colDesc"), ToolStripMenuItem).PerformClick()
         Assert.False(grid.Columns("colDesc").Visible)

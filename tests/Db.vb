@@ -1,4 +1,6 @@
+Imports System.Drawing
 Imports System.IO
+Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -44,6 +46,27 @@ Public Module Db
         Loop
         Assert.True(done(), "timed out")
     End Sub
+
+    ''' <summary>
+    ''' A right-click on a grid's cell (row -1: its column header) through the grid's own handling of
+    ''' the mouse's messages, the menus it opens left open.
+    ''' </summary>
+    Public Sub RightClick(ByVal grid As DataGridView, ByVal column As String, ByVal row As Integer)
+        Dim r As Rectangle = grid.GetCellDisplayRectangle(grid.Columns(column).Index, row, False)
+        Dim at As New IntPtr(r.X + r.Width \ 2 Or (r.Y + r.Height \ 2) << 16)
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        wndProc.Invoke(grid, {Message.Create(grid.Handle, &H204, New IntPtr(2), at)}) ' WM_RBUTTONDOWN
+        wndProc.Invoke(grid, {Message.Create(grid.Handle, &H205, IntPtr.Zero, at)}) ' WM_RBUTTONUP
+    End Sub
+
+    ''' <summary>The pixels of a cell, as its grid paints it, that differ from the cell's background.</summary>
+    Public Function Ink(ByVal grid As DataGridView, ByVal column As String, ByVal row As Integer) As Integer
+        Dim r As Rectangle = grid.GetCellDisplayRectangle(grid.Columns(column).Index, row, False)
+        Using b As New Bitmap(grid.Width, grid.Height)
+            grid.DrawToBitmap(b, New Rectangle(Point.Empty, grid.Size))
+            Return (From x In Enumerable.Range(r.X + 2, r.Width - 4), y In Enumerable.Range(r.Y + 2, r.Height - 4) Where b.GetPixel(x, y) <> b.GetPixel(r.X + 1, r.Y + 1)).Count
+        End Using
+    End Function
 
     Public Function ConnectionString(ByVal inDatabase As String) As String
         Return "Data Source=127.0.0.1,14330;Initial Catalog=" & inDatabase & ";User ID=sa;password=Sql1234!;"

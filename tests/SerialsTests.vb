@@ -169,13 +169,21 @@ Public Class SerialsTests
     End Sub
 
     <Fact>
-    Public Sub GridColumnsCanBeHiddenAndShown()
+    Public Sub SerialsAreReadableAndTheirColumnsCanBeHiddenShownAndSized()
+        ShowSerials("METER-DIG")
+        Dim grid As DataGridView = ffrmSerials.gridSerials
+        Assert.True(Ink(grid, "colSN", Row("MM-1001")) > 0 AndAlso Ink(grid, "colSN", Row("MM-1002")) > 0)
+        RightClick(grid, "colNotes", -1)
+        Assert.True(ffrmSerials.gridSerialsHeadersContextMenu.Visible)
         Dim item As ToolStripMenuItem = ffrmSerials.gridSerialsHeadersContextMenu.Items.OfType(Of ToolStripMenuItem).First(Function(m) m.Name = "colNotes")
         item.PerformClick()
         Assert.False(ffrmSerials.gridSerials.Columns("colNotes").Visible)
         Assert.Equal(0, Settings.GetInt("GridSerials_Notes"))
         item.PerformClick()
         Assert.True(ffrmSerials.gridSerials.Columns("colNotes").Visible)
+        grid.Columns("colSN").Width = 150
+        Call New ClassSerials().Initalise()
+        Assert.Equal(150, grid.Columns("colSN").Width)
     End Sub
 
     <Fact>

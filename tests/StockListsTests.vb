@@ -287,6 +287,8 @@ Public Class StockListsTests
         Assert.False(grid.Columns("colCountMultipleLocations").Visible)
         Assert.Equal(200, grid.Columns("colName").Width)
         Dim menu As ContextMenuStrip = ffrmStockTake.ContextMenu_StockTakeHeaders_Columns
+        RightClick(grid, "colName", -1)
+        Assert.True(menu.Visible)
         Dim item As ToolStripMenuItem = CType(menu.Items("colName"), ToolStripMenuItem)
         item.Checked = False
         ffrmStockTake.ClassStockTake.Column_AddOrRemove(item, EventArgs.Empty)

@@ -249,4 +249,19 @@ Public Class StockTakesTests
         Assert.Equal("TOOLKIT", Q("SELECT Stock_Code FROM StockTakeList_Stock_Code WHERE ListID = " & CInt(list.Tag)))
     End Sub
 
+    <Fact>
+    Public Sub ListedStockTakesAreReadableAndEachOffersItsOwnActions()
+        Open()
+        NewStockTake("Serials", NewList("Serials", StockTakeListType.SN, "ALL"))
+        NewStockTake("Rolling", NewList("Rolling", StockTakeListType.Perpetual, ""))
+        Raise(ffrmStockTake, "btnStockTakeHeadersRefresh_Click")
+        Dim grid As DataGridView = ffrmStockTake.gridStockTakeHeaders
+        Assert.True(Ink(grid, "colName", 0) > 0 AndAlso Ink(grid, "colName", 1) > 0)
+        For Each take In {"Serials miDelete", "Rolling miDelete miFinish"}
+            RightClick(grid, "colName", grid.Rows.Cast(Of DataGridViewRow).First(Function(r) take.StartsWith(r.Cells("colName").Value & " ")).Index)
+            Assert.Equal(take, grid.CurrentRow.Cells("colName").Value & " " & String.Join(" ", grid.ContextMenuStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Available).Select(Function(i) i.Name)))
+            grid.ContextMenuStrip.Close()
+        Next
+    End Sub
+
 End Class
