@@ -337,9 +337,9 @@ Public Class frmDropDown
                 ffrmSettings.ListBoxOrderFilterProducts.Items.Add(dvGrid(cmGrid.Position).Item("Stock_Code").ToString())
             End If
 
-            ' Hide keeps this instance and its grid alive for the caller to show again. It is only
-            ' reached when a row was current.
-            Me.Hide()
+            ' Setting DialogResult ends the modal dialog (hidden, not disposed, as Hide did); under
+            ' Mono Hide left the owner disabled. It is only reached when a row was current.
+            Me.DialogResult = DialogResult.OK
 
         End If
 
