@@ -868,7 +868,12 @@ Public Class ClassSupport
                 If Not IsDBNull(row("PrinterName_DNote")) Then
                     If row("PrinterName_DNote").ToString <> "" Then
                         Dim oPrintDNote As New Drawing.Printing.PrintDocument()
-                        oPrintDNote.PrinterSettings.PrinterName = row("PrinterName_DNote").ToString
+                        ' Under Mono a name the machine lacks is kept and then throws while its
+                        ' settings load; IsValid below answers False for it, as under .NET.
+                        Try
+                            oPrintDNote.PrinterSettings.PrinterName = row("PrinterName_DNote").ToString
+                        Catch ex As NullReferenceException
+                        End Try
                         ' IsValid is false when the name does not match an installed printer.
                         ' Empty or NULL printer names skip this check.
                         If oPrintDNote.PrinterSettings.IsValid Then

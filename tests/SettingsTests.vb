@@ -265,6 +265,15 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub UnknownDNotePrinterIsPromptedForAndClearedOnNo()
+        Dim f = Start()
+        AddUser(f, "JANE", "4321")
+        dtUsers.Rows(0)("PrinterName_DNote") = "No Such Printer"
+        Assert.Contains("is not a valid printer", Answer(Sub() Click(f.btnUserSave), "No").Single)
+        Assert.Equal("", Scalar("SELECT PrinterName_DNote FROM Users WHERE UserID = 'JANE'"))
+    End Sub
+
+    <Fact>
     Public Sub UserIsDeletedButNotTheOneLoggedOn()
         Dim f = Start()
         AddUser(f, "JANE", "4321")
