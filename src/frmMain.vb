@@ -265,8 +265,12 @@ Public Class frmMain
         cmCurrent = CType(ffrmMain.BindingContext(ffrmSettings.gridSalesReps.DataSource, ffrmSettings.gridSalesReps.DataMember), CurrencyManager)
         dvCurrent = CType(cmCurrent.List, DataView)
 
-        ' Position is -1 when the grid has no current row, and nothing is deleted then.
+        ' Position is -1 when the grid has no current row, and nothing is deleted then. Under Mono
+        ' the right-click began an edit of the row's cell: it is cancelled and the grid leaves the
+        ' row first, so that the edit is not written onto the next row and no stale cell is left.
         If (cmCurrent.Position > -1) Then
+            ffrmSettings.gridSalesReps.CancelEdit()
+            ffrmSettings.gridSalesReps.CurrentCell = Nothing
             dvCurrent.Item(cmCurrent.Position).Delete()
         End If
     End Sub
@@ -279,6 +283,8 @@ Public Class frmMain
         dvCurrent = CType(cmCurrent.List, DataView)
 
         If (cmCurrent.Position > -1) Then
+            ffrmSettings.gridCrystalDefaultPrinters.CancelEdit()
+            ffrmSettings.gridCrystalDefaultPrinters.CurrentCell = Nothing
             dvCurrent.Item(cmCurrent.Position).Delete()
         End If
     End Sub

@@ -17,10 +17,14 @@ Public Class SettingsTests
         CURRENTUSERID_ISADMIN = True
     End Sub
 
-    ''' <summary>The settings form as frmMain_Load creates and fills it.</summary>
-    Private Shared Function Start() As frmSettings
+    ''' <summary>
+    ''' The settings form as frmMain_Load creates and fills it; with the main form given, it shares
+    ''' the main form's binding context as its MDI child does.
+    ''' </summary>
+    Private Shared Function Start(Optional ByVal inMain As frmMain = Nothing) As frmSettings
         Dim q As New ClassSQL
         ffrmSettings = New frmSettings
+        If inMain IsNot Nothing Then ffrmSettings.BindingContext = inMain.BindingContext
         SAGECOMPANY = q.GetSQLString("CompanyName")
         Dim lic As New ClassLicense
         lic.PopulateListBox()
@@ -326,6 +330,40 @@ Public Class SettingsTests
         Assert.Equal("587", f.txtSMTPport.Text)
         Assert.True(f.optSMTPLogon.Checked)
         Assert.Equal("pw", f.txtSMTPPassword.Text)
+    End Sub
+
+    ''' <summary>Presses and releases a mouse button on a grid row's first cell.</summary>
+    Private Shared Sub Press(ByVal grid As DataGridView, ByVal row As Integer, ByVal button As MouseButtons)
+        Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(0, row, False)
+        Raise(grid, "OnMouseDown", New MouseEventArgs(button, 1, cell.X + 5, cell.Y + 5, 0))
+        Raise(grid, "OnMouseUp", New MouseEventArgs(button, 1, cell.X + 5, cell.Y + 5, 0))
+    End Sub
+
+    ''' <summary>
+    ''' A row is clicked, then right-clicked (under Mono that begins an edit of the clicked cell) and
+    ''' deleted from the grid's menu, then another row is clicked.
+    ''' </summary>
+    Private Shared Sub DeleteFromMenu(ByVal tab As TabPage, ByVal grid As DataGridView, ByVal row As Integer, ByVal delete As EventHandler)
+        ffrmSettings.Show()
+        ffrmSettings.TabControl1.SelectedTab = tab
+        Press(grid, row, MouseButtons.Left)
+        Press(grid, row, MouseButtons.Right)
+        delete(Nothing, EventArgs.Empty)
+        Press(grid, 0, MouseButtons.Left)
+    End Sub
+
+    <Fact>
+    Public Sub RowDeletedFromTheGridMenuLeavesTheOthersAlone()
+        Scalar("INSERT INTO SalesReps (Name, EmailAddress) VALUES ('Ann', 'ann@x'), ('Bob', 'bob@x'), ('Cy', 'cy@x')")
+        Scalar("INSERT INTO CrystalDefaultPrinters (ReportName, DefaultPrinter) VALUES ('DNote.rpt', 'P1'), ('GRN.rpt', 'P2')")
+        ffrmMain = New frmMain
+        Dim f = Start(ffrmMain)
+        DeleteFromMenu(f.TabEmails, f.gridSalesReps, 1, AddressOf ffrmMain.SalesRepDelete)
+        Answer(Sub() Click(f.btnEmailsSave))
+        Assert.Equal("Ann|ann@x,Cy|cy@x", String.Join(",", dtSalesReps.Rows.Cast(Of DataRow).Select(Function(r) r("Name") & "|" & r("EmailAddress"))))
+        DeleteFromMenu(f.TabPrinting, f.gridCrystalDefaultPrinters, 1, AddressOf ffrmMain.CrystalDefaultPrinterDelete)
+        Click(f.btnSaveCrystalDefaultPrinters)
+        Assert.Equal("DNote.rpt", Scalar("SELECT ReportName FROM CrystalDefaultPrinters"))
     End Sub
 
     <Fact>
