@@ -22,6 +22,17 @@ Public Class StartTests
         Assert.Equal(16, Global.BarcodeAdmin_Sage200.My.Resources.Resources.image_folder_icon.Width)
     End Sub
 
+    ''' <summary>
+    ''' Under Mono a dialog left undisposed can throw in its finalizer, some time after it was used
+    ''' (its owner's layout meets a font already finalized), which ends the whole program unless
+    ''' its config keeps such a throw to the finalizer thread, as the test runner's does.
+    ''' </summary>
+    <Fact>
+    Public Sub ProgramConfigKeepsADialogsFinalizerFromEndingIt()
+        Dim config = XDocument.Load(GetType(frmMain).Assembly.Location & ".config")
+        Assert.Equal("1", config.Root.Element("runtime")?.Element("legacyUnhandledExceptionPolicy")?.Attribute("enabled")?.Value)
+    End Sub
+
     <Fact>
     Public Sub ProgramWithoutIniCreatesItsMainFormAndExitsQuietly()
         Dim kept As String = IniPath & ".test"
