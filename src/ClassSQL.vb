@@ -324,6 +324,20 @@ Public Class ClassSQL
                 Column.AllowDBNull = True
                 dt.Columns.Add(Column)
 
+                ' The users grid ticks Admin and Disabled. Mono's check-box cells show and give only
+                ' Booleans (not a TrueValue/FalseValue), so both are held as Booleans, their "Y"/"N"
+                ' kept under IsAdminYN and AccountDisabledYN; WriteUsers stores them as "Y"/"N" again.
+                If inAction = SQLFetchTable.Users Then
+                    For Each name As String In {"IsAdmin", "AccountDisabled"}
+                        dt.Columns(name).ColumnName &= "YN"
+                        dt.Columns.Add(name, GetType(Boolean)).DefaultValue = False
+                        For Each row As DataRow In dt.Rows
+                            row(name) = ConvertToBoolean(row(name & "YN"))
+                        Next
+                    Next
+                    dt.AcceptChanges()
+                End If
+
             Else
                 'NO CONNECTION
             End If
@@ -1684,7 +1698,7 @@ Public Class ClassSQL
 
                     cmd.Parameters.AddWithValue("@UserID", dr("UserID"))
                     cmd.Parameters.AddWithValue("@PIN", dr("PIN"))
-                    cmd.Parameters.AddWithValue("@AccountDisabled", dr("AccountDisabled"))
+                    cmd.Parameters.AddWithValue("@AccountDisabled", If(dr("AccountDisabled"), "Y", "N"))
                     cmd.Parameters.AddWithValue("@SOPMode", dr("SOPMode"))
                     cmd.Parameters.AddWithValue("@PrinterName_DNote", dr("PrinterName_DNote"))
                     cmd.Parameters.AddWithValue("@BarTenderLabels_FolderName", dr("BarTenderLabels_FolderName"))
@@ -1693,7 +1707,7 @@ Public Class ClassSQL
 
                     ' Admins are stored as "Y" and everyone else as NULL. The AdminCount query in
                     ' GetSQLString relies on this with "IsAdmin IS NOT NULL".
-                    If ConvertToBoolean(dr("IsAdmin")) Then
+                    If dr("IsAdmin") Then
                         cmd.Parameters.AddWithValue("@IsAdmin", "Y")
                     Else
                         cmd.Parameters.AddWithValue("@IsAdmin", DBNull.Value)

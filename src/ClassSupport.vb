@@ -401,13 +401,10 @@ Public Class ClassSupport
 
         ' *** Format ColumnCheckBoxes
         colAdmin.ThreeState = False
-        ' An unticked Admin box stores DBNull in IsAdmin, while an unticked Disabled box stores
-        ' "N". Code reading IsAdmin therefore sees NULL, not "N", for non-admins.
-        colAdmin.TrueValue = "Y"
-        colAdmin.FalseValue = DBNull.Value
+        ' Both ticks are Booleans in dtUsers (see ClassSQL.Fetch, Users), as Mono's check-box cells
+        ' need. WriteUsers stores an unticked Admin as NULL in IsAdmin and an unticked Disabled as
+        ' "N", so code reading IsAdmin sees NULL, not "N", for non-admins.
         colDisabled.ThreeState = False
-        colDisabled.TrueValue = "Y"
-        colDisabled.FalseValue = "N"
 
         ' *** Populate Combobox
         colSOPMode.DataSource = New String() {"ALLOCATE", "PREALLOC", "DESPATCH"}

@@ -269,7 +269,6 @@ Partial Public Class frmSettings
         Dim newRow As DataRow = dtUsers.NewRow
         newRow("UserID") = strUserID
         newRow("PIN") = strPIN
-        newRow("AccountDisabled") = "N"
         newRow("SOPMode") = "DESPATCH"
         dtUsers.Rows.Add(newRow)
 

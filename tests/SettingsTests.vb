@@ -269,6 +269,27 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub UserTickedDisabledCannotLogOnAndATickedAdminIsStoredAndShownTicked()
+        Dim f = Start()
+        AddUser(f, "ANN", "1111")
+        AddUser(f, "JANE", "4321")
+        f.Show()
+        f.TabControl1.SelectedTab = f.TabUsers
+        Press(f.gridUsers, 0, MouseButtons.Left, "colAdmin")
+        Press(f.gridUsers, 1, MouseButtons.Left, "colDisabled")
+        Click(f.btnUserSave)
+        Assert.Equal("Y", Scalar("SELECT IsAdmin FROM Users WHERE UserID = 'ANN'").ToString)
+        Assert.Equal("Y", Scalar("SELECT AccountDisabled FROM Users WHERE UserID = 'JANE'"))
+        ' The save shows the users read back; Mono ticks a box only for a Boolean True.
+        Assert.Equal(True, f.gridUsers.Rows(0).Cells("colAdmin").Value)
+        Assert.Equal(True, f.gridUsers.Rows(1).Cells("colDisabled").Value)
+        Dim logon As New frmLogon
+        logon.txtPIN.Text = "4321"
+        Click(logon.btnOK)
+        Assert.Equal("", CURRENTUSERID)
+    End Sub
+
+    <Fact>
     Public Sub UnknownDNotePrinterIsPromptedForAndClearedOnNo()
         Dim f = Start()
         AddUser(f, "JANE", "4321")
@@ -332,11 +353,13 @@ Public Class SettingsTests
         Assert.Equal("pw", f.txtSMTPPassword.Text)
     End Sub
 
-    ''' <summary>Presses and releases a mouse button on a grid row's first cell.</summary>
-    Private Shared Sub Press(ByVal grid As DataGridView, ByVal row As Integer, ByVal button As MouseButtons)
-        Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(0, row, False)
-        Raise(grid, "OnMouseDown", New MouseEventArgs(button, 1, cell.X + 5, cell.Y + 5, 0))
-        Raise(grid, "OnMouseUp", New MouseEventArgs(button, 1, cell.X + 5, cell.Y + 5, 0))
+    ''' <summary>Presses and releases a mouse button in the middle of a grid's cell.</summary>
+    Private Shared Sub Press(ByVal grid As DataGridView, ByVal row As Integer, ByVal button As MouseButtons, Optional ByVal column As String = Nothing)
+        Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(If(column Is Nothing, 0, grid.Columns(column).Index), row, False)
+        Dim e As New MouseEventArgs(button, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        For Each onEvent In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            Raise(grid, onEvent, e)
+        Next
     End Sub
 
     ''' <summary>
