@@ -220,9 +220,12 @@ Public Class frmMain
         dtSalesReps = sqlCon.Fetch(SQLFetchTable.SalesReps)
         dtCrystalDefaultPrinters = sqlCon.Fetch(SQLFetchTable.CrystalDefaultPrinters)
         ' The keys let rows be found by Name and ReportName, and adding a second row with the same
-        ' key raises a ConstraintException.
+        ' key raises a ConstraintException. Under Mono a click on a grid's empty new row first
+        ' commits a blank row, so the keys take one blank; the writes skip blank rows.
         dtSalesReps.PrimaryKey = {dtSalesReps.Columns("Name")}
         dtCrystalDefaultPrinters.PrimaryKey = {dtCrystalDefaultPrinters.Columns("ReportName")}
+        dtSalesReps.Columns("Name").AllowDBNull = True
+        dtCrystalDefaultPrinters.Columns("ReportName").AllowDBNull = True
         dtPrintQueue = sqlCon.Fetch(SQLFetchTable.PrintQueue)
 
         ffrmSettings.gridUsers.DataSource = dtUsers.DefaultView

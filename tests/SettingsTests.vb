@@ -389,6 +389,39 @@ Public Class SettingsTests
         Assert.Equal("DNote.rpt", Scalar("SELECT ReportName FROM CrystalDefaultPrinters"))
     End Sub
 
+    ''' <summary>
+    ''' Clicks the empty grid's new row, fills the row the click opened and clicks the row above it,
+    ''' as a user adds the first sales rep or default printer.
+    ''' </summary>
+    Private Shared Sub AddRow(ByVal tab As TabPage, ByVal grid As DataGridView, ByVal ParamArray values() As String)
+        ffrmSettings.TabControl1.SelectedTab = tab
+        Press(grid, grid.NewRowIndex, MouseButtons.Left)
+        For i As Integer = 0 To values.Length - 1
+            grid.Rows(grid.CurrentCell.RowIndex).Cells(i).Value = values(i)
+        Next
+        Press(grid, grid.CurrentCell.RowIndex - 1, MouseButtons.Left)
+    End Sub
+
+    <Fact>
+    Public Sub FirstSalesRepAndDefaultPrinterAreAddedInTheirGrids()
+        StartTests.WriteIni(CONNECTION_SQL)
+        Dim main As New frmMain
+        Try
+            main.Show()
+            WaitFor(Function() ffrmBarcodes IsNot Nothing AndAlso ffrmBarcodes.gridProducts.RowCount > 0)
+            main.ChangeForm("Settings")
+            AddRow(ffrmSettings.TabEmails, ffrmSettings.gridSalesReps, "Ann", "ann@x")
+            Answer(Sub() Click(ffrmSettings.btnEmailsSave))
+            Assert.Equal("ann@x", Scalar("SELECT EmailAddress FROM SalesReps WHERE Name = 'Ann'"))
+            AddRow(ffrmSettings.TabPrinting, ffrmSettings.gridCrystalDefaultPrinters, "DNote.rpt", "P1")
+            Click(ffrmSettings.btnSaveCrystalDefaultPrinters)
+            Assert.Equal("P1", Scalar("SELECT DefaultPrinter FROM CrystalDefaultPrinters WHERE ReportName = 'DNote.rpt'"))
+        Finally
+            IO.File.Delete(StartTests.IniPath)
+            main.Hide()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub CompanyKeyTakesHexOnlyAndAWrongKeyIsRefused()
         Dim f = Start()

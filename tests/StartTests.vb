@@ -82,7 +82,7 @@ Public Class StartTests
     ''' Writes sage200.ini as the start command does, the password encrypted by the program's own
     ''' ClassDESCrypto with the key frmMain names.
     ''' </summary>
-    Private Sub WriteIni(ByVal inConnection As String)
+    Friend Shared Sub WriteIni(ByVal inConnection As String)
         Dim password As String = inConnection.Substring(inConnection.IndexOf("password=") + 9).TrimEnd(";"c)
         Dim encrypted As String = New ClassDESCrypto().TripleDESEncode(password, "<CONNECTION_KEY>")
         Directory.CreateDirectory(Path.GetDirectoryName(IniPath))
