@@ -405,6 +405,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub FirstSalesRepAndDefaultPrinterAreAddedInTheirGrids()
         StartTests.WriteIni(CONNECTION_SQL)
+        ffrmBarcodes = Nothing
         Dim main As New frmMain
         Try
             main.Show()
