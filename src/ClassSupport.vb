@@ -401,13 +401,10 @@ Public Class ClassSupport
 
         ' *** Format ColumnCheckBoxes
         colAdmin.ThreeState = False
-        ' An unticked Admin box stores DBNull in IsAdmin, while an unticked Disabled box stores
-        ' "N". Code reading IsAdmin therefore sees NULL, not "N", for non-admins.
-        colAdmin.TrueValue = "Y"
-        colAdmin.FalseValue = DBNull.Value
+        ' Both ticks are Booleans in dtUsers (see ClassSQL.Fetch, Users), as Mono's check-box cells
+        ' need. WriteUsers stores an unticked Admin as NULL in IsAdmin and an unticked Disabled as
+        ' "N", so code reading IsAdmin sees NULL, not "N", for non-admins.
         colDisabled.ThreeState = False
-        colDisabled.TrueValue = "Y"
-        colDisabled.FalseValue = "N"
 
         ' *** Populate Combobox
         colSOPMode.DataSource = New String() {"ALLOCATE", "PREALLOC", "DESPATCH"}
@@ -868,7 +865,12 @@ Public Class ClassSupport
                 If Not IsDBNull(row("PrinterName_DNote")) Then
                     If row("PrinterName_DNote").ToString <> "" Then
                         Dim oPrintDNote As New Drawing.Printing.PrintDocument()
-                        oPrintDNote.PrinterSettings.PrinterName = row("PrinterName_DNote").ToString
+                        ' Under Mono a name the machine lacks is kept and then throws while its
+                        ' settings load; IsValid below answers False for it, as under .NET.
+                        Try
+                            oPrintDNote.PrinterSettings.PrinterName = row("PrinterName_DNote").ToString
+                        Catch ex As NullReferenceException
+                        End Try
                         ' IsValid is false when the name does not match an installed printer.
                         ' Empty or NULL printer names skip this check.
                         If oPrintDNote.PrinterSettings.IsValid Then

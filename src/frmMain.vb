@@ -220,9 +220,12 @@ Public Class frmMain
         dtSalesReps = sqlCon.Fetch(SQLFetchTable.SalesReps)
         dtCrystalDefaultPrinters = sqlCon.Fetch(SQLFetchTable.CrystalDefaultPrinters)
         ' The keys let rows be found by Name and ReportName, and adding a second row with the same
-        ' key raises a ConstraintException.
+        ' key raises a ConstraintException. Under Mono a click on a grid's empty new row first
+        ' commits a blank row, so the keys take one blank; the writes skip blank rows.
         dtSalesReps.PrimaryKey = {dtSalesReps.Columns("Name")}
         dtCrystalDefaultPrinters.PrimaryKey = {dtCrystalDefaultPrinters.Columns("ReportName")}
+        dtSalesReps.Columns("Name").AllowDBNull = True
+        dtCrystalDefaultPrinters.Columns("ReportName").AllowDBNull = True
         dtPrintQueue = sqlCon.Fetch(SQLFetchTable.PrintQueue)
 
         ffrmSettings.gridUsers.DataSource = dtUsers.DefaultView
@@ -265,8 +268,12 @@ Public Class frmMain
         cmCurrent = CType(ffrmMain.BindingContext(ffrmSettings.gridSalesReps.DataSource, ffrmSettings.gridSalesReps.DataMember), CurrencyManager)
         dvCurrent = CType(cmCurrent.List, DataView)
 
-        ' Position is -1 when the grid has no current row, and nothing is deleted then.
+        ' Position is -1 when the grid has no current row, and nothing is deleted then. Under Mono
+        ' the right-click began an edit of the row's cell: it is cancelled and the grid leaves the
+        ' row first, so that the edit is not written onto the next row and no stale cell is left.
         If (cmCurrent.Position > -1) Then
+            ffrmSettings.gridSalesReps.CancelEdit()
+            ffrmSettings.gridSalesReps.CurrentCell = Nothing
             dvCurrent.Item(cmCurrent.Position).Delete()
         End If
     End Sub
@@ -279,6 +286,8 @@ Public Class frmMain
         dvCurrent = CType(cmCurrent.List, DataView)
 
         If (cmCurrent.Position > -1) Then
+            ffrmSettings.gridCrystalDefaultPrinters.CancelEdit()
+            ffrmSettings.gridCrystalDefaultPrinters.CurrentCell = Nothing
             dvCurrent.Item(cmCurrent.Position).Delete()
         End If
     End Sub

@@ -17,10 +17,14 @@ Public Class SettingsTests
         CURRENTUSERID_ISADMIN = True
     End Sub
 
-    ''' <summary>The settings form as frmMain_Load creates and fills it.</summary>
-    Private Shared Function Start() As frmSettings
+    ''' <summary>
+    ''' The settings form as frmMain_Load creates and fills it; with the main form given, it shares
+    ''' the main form's binding context as its MDI child does.
+    ''' </summary>
+    Private Shared Function Start(Optional ByVal inMain As frmMain = Nothing) As frmSettings
         Dim q As New ClassSQL
         ffrmSettings = New frmSettings
+        If inMain IsNot Nothing Then ffrmSettings.BindingContext = inMain.BindingContext
         SAGECOMPANY = q.GetSQLString("CompanyName")
         Dim lic As New ClassLicense
         lic.PopulateListBox()
@@ -265,6 +269,36 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub UserTickedDisabledCannotLogOnAndATickedAdminIsStoredAndShownTicked()
+        Dim f = Start()
+        AddUser(f, "ANN", "1111")
+        AddUser(f, "JANE", "4321")
+        f.Show()
+        f.TabControl1.SelectedTab = f.TabUsers
+        Press(f.gridUsers, 0, MouseButtons.Left, "colAdmin")
+        Press(f.gridUsers, 1, MouseButtons.Left, "colDisabled")
+        Click(f.btnUserSave)
+        Assert.Equal("Y", Scalar("SELECT IsAdmin FROM Users WHERE UserID = 'ANN'").ToString)
+        Assert.Equal("Y", Scalar("SELECT AccountDisabled FROM Users WHERE UserID = 'JANE'"))
+        ' The save shows the users read back; Mono ticks a box only for a Boolean True.
+        Assert.Equal(True, f.gridUsers.Rows(0).Cells("colAdmin").Value)
+        Assert.Equal(True, f.gridUsers.Rows(1).Cells("colDisabled").Value)
+        Dim logon As New frmLogon
+        logon.txtPIN.Text = "4321"
+        Click(logon.btnOK)
+        Assert.Equal("", CURRENTUSERID)
+    End Sub
+
+    <Fact>
+    Public Sub UnknownDNotePrinterIsPromptedForAndClearedOnNo()
+        Dim f = Start()
+        AddUser(f, "JANE", "4321")
+        dtUsers.Rows(0)("PrinterName_DNote") = "No Such Printer"
+        Assert.Contains("is not a valid printer", Answer(Sub() Click(f.btnUserSave), "No").Single)
+        Assert.Equal("", Scalar("SELECT PrinterName_DNote FROM Users WHERE UserID = 'JANE'"))
+    End Sub
+
+    <Fact>
     Public Sub UserIsDeletedButNotTheOneLoggedOn()
         Dim f = Start()
         AddUser(f, "JANE", "4321")
@@ -317,6 +351,76 @@ Public Class SettingsTests
         Assert.Equal("587", f.txtSMTPport.Text)
         Assert.True(f.optSMTPLogon.Checked)
         Assert.Equal("pw", f.txtSMTPPassword.Text)
+    End Sub
+
+    ''' <summary>Presses and releases a mouse button in the middle of a grid's cell.</summary>
+    Private Shared Sub Press(ByVal grid As DataGridView, ByVal row As Integer, ByVal button As MouseButtons, Optional ByVal column As String = Nothing)
+        Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(If(column Is Nothing, 0, grid.Columns(column).Index), row, False)
+        Dim e As New MouseEventArgs(button, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        For Each onEvent In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            Raise(grid, onEvent, e)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A row is clicked, then right-clicked (under Mono that begins an edit of the clicked cell) and
+    ''' deleted from the grid's menu, then another row is clicked.
+    ''' </summary>
+    Private Shared Sub DeleteFromMenu(ByVal tab As TabPage, ByVal grid As DataGridView, ByVal row As Integer, ByVal delete As EventHandler)
+        ffrmSettings.Show()
+        ffrmSettings.TabControl1.SelectedTab = tab
+        Press(grid, row, MouseButtons.Left)
+        Press(grid, row, MouseButtons.Right)
+        delete(Nothing, EventArgs.Empty)
+        Press(grid, 0, MouseButtons.Left)
+    End Sub
+
+    <Fact>
+    Public Sub RowDeletedFromTheGridMenuLeavesTheOthersAlone()
+        Scalar("INSERT INTO SalesReps (Name, EmailAddress) VALUES ('Ann', 'ann@x'), ('Bob', 'bob@x'), ('Cy', 'cy@x')")
+        Scalar("INSERT INTO CrystalDefaultPrinters (ReportName, DefaultPrinter) VALUES ('DNote.rpt', 'P1'), ('GRN.rpt', 'P2')")
+        ffrmMain = New frmMain
+        Dim f = Start(ffrmMain)
+        DeleteFromMenu(f.TabEmails, f.gridSalesReps, 1, AddressOf ffrmMain.SalesRepDelete)
+        Answer(Sub() Click(f.btnEmailsSave))
+        Assert.Equal("Ann|ann@x,Cy|cy@x", String.Join(",", dtSalesReps.Rows.Cast(Of DataRow).Select(Function(r) r("Name") & "|" & r("EmailAddress"))))
+        DeleteFromMenu(f.TabPrinting, f.gridCrystalDefaultPrinters, 1, AddressOf ffrmMain.CrystalDefaultPrinterDelete)
+        Click(f.btnSaveCrystalDefaultPrinters)
+        Assert.Equal("DNote.rpt", Scalar("SELECT ReportName FROM CrystalDefaultPrinters"))
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the empty grid's new row, fills the row the click opened and clicks the row above it,
+    ''' as a user adds the first sales rep or default printer.
+    ''' </summary>
+    Private Shared Sub AddRow(ByVal tab As TabPage, ByVal grid As DataGridView, ByVal ParamArray values() As String)
+        ffrmSettings.TabControl1.SelectedTab = tab
+        Press(grid, grid.NewRowIndex, MouseButtons.Left)
+        For i As Integer = 0 To values.Length - 1
+            grid.Rows(grid.CurrentCell.RowIndex).Cells(i).Value = values(i)
+        Next
+        Press(grid, grid.CurrentCell.RowIndex - 1, MouseButtons.Left)
+    End Sub
+
+    <Fact>
+    Public Sub FirstSalesRepAndDefaultPrinterAreAddedInTheirGrids()
+        StartTests.WriteIni(CONNECTION_SQL)
+        ffrmBarcodes = Nothing
+        Dim main As New frmMain
+        Try
+            main.Show()
+            WaitFor(Function() ffrmBarcodes IsNot Nothing AndAlso ffrmBarcodes.gridProducts.RowCount > 0)
+            main.ChangeForm("Settings")
+            AddRow(ffrmSettings.TabEmails, ffrmSettings.gridSalesReps, "Ann", "ann@x")
+            Answer(Sub() Click(ffrmSettings.btnEmailsSave))
+            Assert.Equal("ann@x", Scalar("SELECT EmailAddress FROM SalesReps WHERE Name = 'Ann'"))
+            AddRow(ffrmSettings.TabPrinting, ffrmSettings.gridCrystalDefaultPrinters, "DNote.rpt", "P1")
+            Click(ffrmSettings.btnSaveCrystalDefaultPrinters)
+            Assert.Equal("P1", Scalar("SELECT DefaultPrinter FROM CrystalDefaultPrinters WHERE ReportName = 'DNote.rpt'"))
+        Finally
+            IO.File.Delete(StartTests.IniPath)
+            main.Hide()
+        End Try
     End Sub
 
     <Fact>
@@ -465,7 +569,9 @@ Public Class SettingsTests
     Public Sub NewRouteKeepsItsTwoProductsUnderItsNewId()
         Scalar("DELETE FROM OrderRoute")
         Dim f = Start()
+        f.Show()
         NewRoute(f)
+        Assert.True(f.Enabled, "the settings screen stays disabled after Add Product")
         Dim id = Scalar("SELECT OrderRouteID FROM OrderRoute WHERE Description = 'North'")
         Assert.Equal(CurrentOrderRouteID, id)
         Assert.Equal(2, Scalar("SELECT COUNT(*) FROM OrderRoute_Products WHERE OrderRouteID = " & id))
