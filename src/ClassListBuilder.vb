@@ -460,7 +460,8 @@ Public Class ClassListBuilder
         cls_Stock_Take.WriteListBuilder(SQLAction.DeleteGroup, ffrmStockTake.TreeViewListBuilder.SelectedNode.Tag)
         cls_Stock_Take = Nothing
 
-        ffrmStockTake.TreeViewListBuilder.Nodes.Remove(ffrmStockTake.TreeViewListBuilder.SelectedNode)
+        ' The node removes itself from its folder; Mono's root Nodes.Remove only finds top nodes.
+        ffrmStockTake.TreeViewListBuilder.SelectedNode.Remove()
     End Sub
 
     Public Sub StockListBuilder_RenameFolder(ByVal sender As Object, ByVal e As EventArgs)

@@ -86,8 +86,9 @@ Partial Public Class frmStockTake
 
                 Case "colQtyReview"
                     ' An empty entry is accepted so a reviewed quantity can be cleared; any other
-                    ' non-numeric text cancels validation and keeps the user in the cell.
-                    If Not (IsNumeric(e.FormattedValue) Or e.FormattedValue = "") Then
+                    ' non-numeric text cancels validation and keeps the user in the cell. Mono
+                    ' passes the parsed number, not the text, which CStr turns back into text.
+                    If Not (IsNumeric(e.FormattedValue) Or CStr(e.FormattedValue) = "") Then
                         e.Cancel = True
                     End If
             End Select
@@ -267,7 +268,7 @@ Partial Public Class frmStockTake
 
             End If
         Else
-            TreeViewListBuilder.ContextMenu = Nothing
+            TreeViewListBuilder.ContextMenuStrip = Nothing
         End If
     End Sub
     Private Sub gridStockTakePreview_CellFormatting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridStockTakePreview.CellFormatting
@@ -304,6 +305,17 @@ Partial Public Class frmStockTake
         ' The highlight depends on several columns, so the whole row is repainted, not just the
         ' changed cell.
         gridStockTakePreview.InvalidateRow(e.RowIndex)
+    End Sub
+
+    Private Sub gridStockTakePreview_CellBeginEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles gridStockTakePreview.CellBeginEdit
+        ' Mono's tick box takes the bound 1 for neither ticked nor not: its edit starts unticked,
+        ' a click always ticks and leaving the cell stores 0. Under Mono the edit is started from
+        ' the bound value, as .NET starts it.
+        Dim cell As DataGridViewCheckBoxCell = TryCast(gridStockTakePreview(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell)
+        If Not IsNothing(cell) AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
+            cell.EditingCellFormattedValue = (cell.Value <> 0)
+            cell.EditingCellValueChanged = True
+        End If
     End Sub
 
     Private Sub btnStockTakeListNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStockTakeListNew.Click
@@ -489,8 +501,9 @@ Partial Public Class frmStockTake
     Private Sub btnSNCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSNCancel.Click
         ' The header list is reloaded so it reflects the stock take being left.
         ClassStockTake.PopulateStockTakeHeaders()
-        TabControl1.Controls.Remove(TabSN)
+        ' Headers first: Mono fails removing the selected tab while a button on it has focus.
         TabControl1.SelectedIndex = 0
+        TabControl1.Controls.Remove(TabSN)
         CurrentStockTakeID = -1
         CurrentListID = -1
         ' All three current ids are reset together so no later action sees a half-open stock take.
@@ -508,8 +521,8 @@ Partial Public Class frmStockTake
         Catch ex As Exception
 
         End Try
-        TabControl1.Controls.Remove(TabSN)
         TabControl1.SelectedTab = tabStockTakeHeaders
+        TabControl1.Controls.Remove(TabSN)
         CurrentStockTakeID = -1
         CurrentListID = -1
         CurrentStockTakeListType = StockTakeListType.Empty

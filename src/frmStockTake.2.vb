@@ -106,8 +106,9 @@ Partial Public Class frmStockTake
             Select Case gridStockTakeLocations.Columns(e.ColumnIndex).Name
                 Case "colQtyReview"
                     ' An empty entry is accepted so a reviewed quantity can be cleared. Any other
-                    ' non-numeric text keeps the user in the cell.
-                    If Not (IsNumeric(e.FormattedValue) Or e.FormattedValue = "") Then e.Cancel = True
+                    ' non-numeric text keeps the user in the cell. Mono passes the parsed number,
+                    ' not the text, which CStr turns back into text.
+                    If Not (IsNumeric(e.FormattedValue) Or CStr(e.FormattedValue) = "") Then e.Cancel = True
             End Select
         End If
 
@@ -147,8 +148,9 @@ Partial Public Class frmStockTake
         End If
 
         ' Go back to header tab
-        TabControl1.Controls.Remove(TabReviewLocations)
+        ' Headers first: Mono fails removing the selected tab while a button on it has focus.
         TabControl1.SelectedTab = tabStockTakeHeaders
+        TabControl1.Controls.Remove(TabReviewLocations)
 
         ' When no bins were saved, no prompt was shown and dReview keeps its default, so the
         ' current selection is cleared below.
@@ -242,8 +244,8 @@ Partial Public Class frmStockTake
         ClassStockTake.PopulateStockTakeHeaders()
 
         ' Go back to header tab
-        TabControl1.Controls.Remove(TabReviewLocations)
         TabControl1.SelectedIndex = 0
+        TabControl1.Controls.Remove(TabReviewLocations)
 
         CurrentStockTakeID = -1
         CurrentListID = -1

@@ -108,8 +108,9 @@ Partial Public Class frmStockTake
 
     Private Sub btnStockTakeCancel_Click(sender As Object, e As EventArgs) Handles btnStockTakeCancel.Click
         ClassStockTake.PopulateStockTakeHeaders()
-        TabControl1.Controls.Remove(tabReview)
+        ' Headers first: Mono fails removing the selected tab while a button on it has focus.
         TabControl1.SelectedIndex = 0
+        TabControl1.Controls.Remove(tabReview)
         ' -1 and Empty mark that no stock-take or list is open.
         CurrentStockTakeID = -1
         CurrentListID = -1
@@ -211,8 +212,8 @@ Partial Public Class frmStockTake
         End If
 
 
-        TabControl1.Controls.Remove(tabReview)
         TabControl1.SelectedTab = tabStockTakeHeaders
+        TabControl1.Controls.Remove(tabReview)
         xfrmStockTakeSave = Nothing
         xclassStockTake = Nothing
         CurrentStockTakeID = -1

@@ -104,6 +104,22 @@ Friend Module StockScreen
         Return id
     End Function
 
+    ''' <summary>
+    ''' A click on the tick box of the grid row whose keyCol shows key: the grid takes the focus,
+    ''' the cell becomes current (and is edited), then the grid's own content click toggles it.
+    ''' </summary>
+    Sub ClickTick(ByVal grid As DataGridView, ByVal tickCol As String, ByVal keyCol As String, ByVal key As String)
+        grid.FindForm.ActiveControl = grid
+        grid.CurrentCell = grid(tickCol, grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(keyCol).Value) = key).Index)
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, grid.CurrentCell.RowIndex)})
+    End Sub
+
+    ''' <summary>A click on a button: it takes the focus first, as under the mouse.</summary>
+    Sub Click(ByVal b As Button)
+        b.FindForm.ActiveControl = b
+        b.PerformClick()
+    End Sub
+
     Sub SelectNode(ByVal node As TreeNode)
         CurrentListID = -1
         ffrmStockTake.TreeViewListBuilder.SelectedNode = node
@@ -138,7 +154,10 @@ Public Class StockListsTests
         Assert.True(CurrentListID > 0)
         Assert.Equal(7, ffrmStockTake.gridStockTakePreview.Rows.Count)
 
-        ' J65 a category, a Sage location and one product, then Save.
+        ' J65 each checked list stands under its heading; a category, a Sage location and one
+        ' product, then Save.
+        Dim panel As TableLayoutPanel = ffrmStockTake.PanelChooseCategories
+        Assert.Equal("Categories Locations Suppliers Departments", String.Join(" ", {ffrmStockTake.CheckedList_Stock_Cat, ffrmStockTake.CheckedList_SageLocation, ffrmStockTake.CheckedList_Purchase_Ref, ffrmStockTake.CheckedList_Dept_Number}.Select(Function(c) panel.GetControlFromPosition(panel.GetPositionFromControl(c).Column, 0).Text)))
         CheckItem(ffrmStockTake.CheckedList_Stock_Cat, dtDistinct_Stock_Cat, "Category", "Electrical")
         CheckItem(ffrmStockTake.CheckedList_SageLocation, dtDistinct_SageLocation, "SageLocation", "A2")
         dtListBuilder.Select("Stock_Code = 'TOOLKIT'")(0)("Stock_Code_CheckBox") = 1
@@ -163,6 +182,21 @@ Public Class StockListsTests
         Dim id As Integer = New ClassSQL().InsertNewStockTake("Count 1", picked.ListID, "TC2", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "")
         Assert.True(id > 0)
         Assert.Equal(5, CInt(Q("SELECT COUNT(*) FROM StockTake_Items WHERE StockTakeID = " & id)))
+    End Sub
+
+    <Fact>
+    Public Sub ProductsTickedAndUntickedInThePreviewAreSaved()
+        OpenStockTakeScreen()
+        ffrmStockTake.TabControl1.SelectedTab = ffrmStockTake.TabListBuilder
+        Dim id As Integer = NewList("Fixings", StockTakeListType.Manager, "INDIVIDUAL", "BOLT-M8")
+        SelectNode(ListNode("Fixings"))
+        ffrmStockTake.ClassListBuilder.StockListBuilder_Edit(New ToolStripMenuItem, EventArgs.Empty)
+        ' J65 BOLT-M8 unticked and TOOLKIT ticked in the preview, then Save.
+        ClickTick(ffrmStockTake.gridStockTakePreview, "colSelected", "colStockCode", "BOLT-M8")
+        ClickTick(ffrmStockTake.gridStockTakePreview, "colSelected", "colStockCode", "TOOLKIT")
+        Click(ffrmStockTake.btnStockTakeListEditClose)
+        Assert.Equal(1, CInt(Q("SELECT COUNT(*) FROM StockTakeList_Stock_Code WHERE ListID = " & id)))
+        Assert.Equal("TOOLKIT", Q("SELECT Stock_Code FROM StockTakeList_Stock_Code WHERE ListID = " & id))
     End Sub
 
     Private Sub CheckItem(ByVal box As CheckedListBox, ByVal table As DataTable, ByVal column As String, ByVal value As String)
@@ -199,6 +233,15 @@ Public Class StockListsTests
         lb.PopulateTreeviewListBuilder()
         Assert.Same(ListNode("Stores"), ListNode("New name").Parent)
 
+        ' A right click on the list offers its menu; one on empty space then offers none.
+        Dim tree As TreeView = ffrmStockTake.TreeViewListBuilder
+        ListNode("New name").EnsureVisible()
+        Dim at = ListNode("New name").Bounds
+        Raise(ffrmStockTake, "TreeViewListBuilder_MouseDown", New MouseEventArgs(MouseButtons.Right, 1, at.X + 2, at.Y + 2, 0))
+        Assert.Same(ffrmStockTake.ContextMenu_StockListBuilder_Edit, tree.ContextMenuStrip)
+        Raise(ffrmStockTake, "TreeViewListBuilder_MouseDown", New MouseEventArgs(MouseButtons.Right, 1, 5, tree.ClientSize.Height - 5, 0))
+        Assert.Null(tree.ContextMenuStrip)
+
         ' A folder that still holds a list is not deleted.
         SelectNode(ListNode("Stores"))
         Answering(Sub() lb.StockListBuilder_DeleteFolder(Nothing, EventArgs.Empty))
@@ -212,6 +255,7 @@ Public Class StockListsTests
         SelectNode(ListNode("Stores"))
         lb.StockListBuilder_DeleteFolder(Nothing, EventArgs.Empty)
         Assert.Equal(0, CInt(Q("SELECT COUNT(*) FROM StockTakeList_Groups")))
+        Assert.Null(ListNode("Stores"))
     End Sub
 
     <Fact>

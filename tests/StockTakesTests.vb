@@ -44,6 +44,14 @@ Public Class StockTakesTests
                   Sub(f) If TypeOf f Is frmGetProducts Then ffrmMain.TCPResponse(New Object() {"<GETSTOCKLEVELS status=""complete"" />"}))
     End Sub
 
+    ''' <summary>A count typed in a review grid's New Total cell, then Return.</summary>
+    Private Sub TypeCount(ByVal grid As DataGridView, ByVal row As Integer, ByVal count As String)
+        grid.CurrentCell = grid("colQtyReview", row)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = count
+        Assert.True(grid.EndEdit())
+    End Sub
+
     Private Function ErpStock(ByVal code As String) As Double
         Return CDbl(Q("SELECT SUM(b.QtyInStock) FROM ERP_BinItem b JOIN ERP_StockItem i ON i.ItemID = b.ItemID WHERE i.Code = '" & code & "'"))
     End Function
@@ -81,17 +89,19 @@ Public Class StockTakesTests
         Review(id)
         Assert.Same(ffrmStockTake.tabReview, ffrmStockTake.TabControl1.SelectedTab)
         Assert.Equal("BOLT-M8 200 0 2 | SCREW-4X40 160 -10 1", String.Join(" | ", dvStockTake.Cast(Of DataRowView).Select(Function(r) r("Stock_Code") & " " & r("Qty_In_Stock_Sage") & " " & r("SageAdjustment") & " " & r("Status"))))
+        TypeCount(ffrmStockTake.gridStockTakeReview, 1, "155")
+        Assert.Equal(-5, CDbl(dvStockTake(1)("SageAdjustment")))
         Raise(ffrmStockTake, "btnStockTakeSelectAll_Click")
         Raise(ffrmStockTake, "btnStockTakeUpdate_Click")
         Assert.Equal("Pending Update Pending Update", String.Join(" ", dvStockTake.Cast(Of DataRowView).Select(Function(r) r("StatusDescription"))))
-        Answering(Sub() Raise(ffrmStockTake, "btnStockTakeSave_Click"),
+        Answering(Sub() Click(ffrmStockTake.btnStockTakeSave),
                   Sub(f)
                       Dim s As frmStockTakeSave = CType(f, frmStockTakeSave)
                       s.dtStockTakeDate.Value = Date.Today
                       s.btnOK.PerformClick()
                   End Sub)
-        Assert.Equal(150, ErpStock("SCREW-4X40"))
-        Assert.Equal(-10, CDbl(Q("SELECT SUM(Quantity) FROM ERP_StockMovement WHERE MovementType = 'ADJUSTMENT OUT' AND Reference = 'STOCK TAKE'")))
+        Assert.Equal(155, ErpStock("SCREW-4X40"))
+        Assert.Equal(-5, CDbl(Q("SELECT SUM(Quantity) FROM ERP_StockMovement WHERE MovementType = 'ADJUSTMENT OUT' AND Reference = 'STOCK TAKE'")))
         Assert.Equal(200, ErpStock("BOLT-M8"))
         Assert.Equal("COMPLETE", Q("SELECT ReviewStatus FROM StockTakes WHERE StockTakeID = " & id))
         Assert.Equal(7, ItemStatus(id, "BOLT-M8"))
@@ -114,6 +124,44 @@ Public Class StockTakesTests
         Answering(Sub() ffrmStockTake.ClassStockTake.StockListHeaders_Delete(Nothing, EventArgs.Empty))
         Assert.Single(Messages)
         Assert.Equal(0, CInt(Q("SELECT COUNT(*) FROM StockTakes")) + CInt(Q("SELECT COUNT(*) FROM StockTake_Items")))
+    End Sub
+
+    <Fact>
+    Public Sub NewStockTakeKeepsEachCounterTicked()
+        Open()
+        Q("INSERT INTO Users (UserID, PIN) VALUES ('BOB', '2')")
+        NewList("Fixings", StockTakeListType.Manager, "ALL")
+        ' J55 two counters ticked, then the list chosen.
+        Answering(Sub() Raise(ffrmStockTake, "btnStockTakeNew_Click"),
+                  Sub(f)
+                      Dim n As frmStockTakeNew = CType(f, frmStockTakeNew)
+                      n.txtStockTakeName.Text = "Two counters"
+                      ClickTick(n.gridAssignUsers, "colAssign", "colUserID", "ANNE")
+                      ClickTick(n.gridAssignUsers, "colAssign", "colUserID", "BOB")
+                      n.ActiveControl = n.TreeViewStockLists
+                      n.TreeViewStockLists.SelectedNode = FindNode(n.TreeViewStockLists.Nodes, "Fixings")
+                      n.btnOK.PerformClick()
+                  End Sub)
+        Assert.Equal("ANNE BOB", Q("SELECT UserID_1 + ' ' + UserID_2 FROM StockTakes"))
+    End Sub
+
+    <Fact>
+    Public Sub EachReviewCancelledGoesBackToTheStockTakes()
+        Open()
+        Dim id As Integer = NewStockTake("Bins", NewList("Bolts", StockTakeListType.Manager, "INDIVIDUAL", "BOLT-M8"), "BY LOCATION")
+        Q("INSERT INTO StockTake_Bins (StockTakeID, Stock_Code, LocationID, LotNo, Qty_Actual_1, Status) VALUES (" & id & ", 'BOLT-M8', 'A2', '', 190, 1)")
+        Counted(id, "BOLT-M8", 190)
+        Dim serials As Integer = NewStockTake("Serials", NewList("Serials", StockTakeListType.SN, "ALL"), "BY LOCATION")
+        Q("UPDATE StockTakes SET Status_1 = 'FINISHED' WHERE StockTakeID = " & serials)
+        Dim reviews = {New With {.Open = Sub() Review(id), .Cancel = ffrmStockTake.btnStockTakeCancel},
+                       New With {.Open = Sub() ffrmStockTake.ClassStockTake.StockListHeaders_ReviewLocations(Nothing, EventArgs.Empty), .Cancel = ffrmStockTake.btnStockTakeLocationCancel},
+                       New With {.Open = Sub() Review(serials), .Cancel = ffrmStockTake.btnSNCancel}}
+        For Each r In reviews
+            SelectHeader(id)
+            r.Open.Invoke()
+            Click(r.Cancel)
+            Assert.Same(ffrmStockTake.tabStockTakeHeaders, ffrmStockTake.TabControl1.SelectedTab)
+        Next
     End Sub
 
     <Fact>
@@ -201,10 +249,10 @@ Public Class StockTakesTests
         SelectHeader(id)
         ffrmStockTake.ClassStockTake.StockListHeaders_ReviewLocations(Nothing, EventArgs.Empty)
         Assert.Equal(200, CDbl(dvStockTakeLocations(0)("Qty_In_Stock_Bin")))
-        dvStockTakeLocations(0)("Qty_Actual_Reviewed") = 190 ' typed in the New Total column
+        TypeCount(ffrmStockTake.gridStockTakeLocations, 0, "190")
         Raise(ffrmStockTake, "btnStockTakeLocationSelectAll_Click")
         Raise(ffrmStockTake, "btnStockTakeLocationUpdate_Click")
-        Answering(Sub() Raise(ffrmStockTake, "btnStockTakeLocationSave_Click"),
+        Answering(Sub() Click(ffrmStockTake.btnStockTakeLocationSave),
                   Sub(f) If TypeOf f Is frmGetProducts Then ffrmMain.TCPResponse(New Object() {"<GETSTOCKLEVELS status=""complete"" />"}))
         Assert.Contains("review the Totals", Messages.Single)
         Assert.Equal(190, CDbl(Q("SELECT Qty_In_Stock FROM Stock WHERE Stock_Code = 'BOLT-M8' AND LocationID = 'A2'")))
@@ -226,7 +274,7 @@ Public Class StockTakesTests
         Assert.Same(ffrmStockTake.TabSN, ffrmStockTake.TabControl1.SelectedTab)
         Raise(ffrmStockTake, "btnSNSelectAll_Click")
         Raise(ffrmStockTake, "btnSNUpdate_Click")
-        Raise(ffrmStockTake, "btnSNSave_Click")
+        Click(ffrmStockTake.btnSNSave)
         Assert.Equal("DR18-0001 8 Unspecified | DR18-0004 9 A1 | DR18-0099 10 B1",
                      String.Join(" | ", New ClassSQL().Fetch(SQLFetchTable.StockTakeSerials, , , , , id).Select("Status > 0", "Serial_Number").Select(Function(r) r("Serial_Number") & " " & r("Status") & " " & r("ScannedLocationID"))))
         Assert.Equal("A1", Q("SELECT LocationID FROM StockTake_Serials WHERE Serial_Number = 'DR18-0004'"))
