@@ -509,15 +509,18 @@ Public Class frmStockTakeNew
 
         End If
     End Sub
-    Private Sub gridAssignUsers_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) _
-        Handles gridAssignUsers.CellBeginEdit
-        ' Mono's tick box takes the bound 1 for neither ticked nor not: its edit starts unticked,
-        ' and the filter in TreeViewStockLists_AfterSelect then stores the current user's tick as 0.
-        ' Under Mono the edit is started from the bound value, as .NET starts it.
-        Dim cell As DataGridViewCheckBoxCell = TryCast(gridAssignUsers(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell)
-        If Not IsNothing(cell) AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
-            cell.EditingCellFormattedValue = (cell.Value <> 0)
-            cell.EditingCellValueChanged = True
+    Private Sub gridAssignUsers_TickFromValue(ByVal sender As Object, ByVal e As Object) _
+        Handles gridAssignUsers.CellFormatting, gridAssignUsers.CellBeginEdit
+        ' Mono's tick box takes the bound 1 for neither ticked nor not: it shows no tick, and its
+        ' edit starts unticked, so the filter in TreeViewStockLists_AfterSelect stores the current
+        ' user's tick as 0. Under Mono the box is set from the bound value before it is painted or
+        ' edited, as .NET sets it.
+        If e.RowIndex > -1 AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
+            Dim cell As DataGridViewCheckBoxCell = TryCast(gridAssignUsers(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell)
+            If Not IsNothing(cell) AndAlso Not cell.IsInEditMode Then
+                cell.EditingCellFormattedValue = (cell.Value <> 0)
+                cell.EditingCellValueChanged = True
+            End If
         End If
     End Sub
     Private Sub gridAssignUsers_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) _
