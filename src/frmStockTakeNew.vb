@@ -511,10 +511,9 @@ Public Class frmStockTakeNew
     End Sub
     Private Sub gridAssignUsers_TickFromValue(ByVal sender As Object, ByVal e As Object) _
         Handles gridAssignUsers.CellFormatting, gridAssignUsers.CellBeginEdit
-        ' Mono's tick box takes the bound 1 for neither ticked nor not: it shows no tick, and its
-        ' edit starts unticked, so the filter in TreeViewStockLists_AfterSelect stores the current
-        ' user's tick as 0. Under Mono the box is set from the bound value before it is painted or
-        ' edited, as .NET sets it.
+        ' Mono's tick box takes the bound 1 for neither ticked nor not: it shows no tick, its edit
+        ' starts unticked, a click always ticks and leaving the cell stores 0. Under Mono the box
+        ' is set from the bound value before it is painted or edited, as .NET sets it.
         If e.RowIndex > -1 AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
             Dim cell As DataGridViewCheckBoxCell = TryCast(gridAssignUsers(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell)
             If Not IsNothing(cell) AndAlso Not cell.IsInEditMode Then
@@ -553,12 +552,9 @@ Public Class frmStockTakeNew
         Else
             maxnumberofusers = 3
 
-            ' The filter is only used to count the ticked rows and must be cleared straight after,
-            ' because the grid is bound to dtUsers and would otherwise show only the assigned
-            ' users.
-            dtUsers.DefaultView.RowFilter = "Assign = 1"
-            AssignedCount = dtUsers.DefaultView.Count
-            dtUsers.DefaultView.RowFilter = ""
+            ' The ticked rows are counted in a view of their own: a filter on the grid's view made
+            ' Mono's grid edit the current tick box again and store it on another user's row.
+            AssignedCount = New DataView(dtUsers, "Assign = 1", "", DataViewRowState.CurrentRows).Count
             ' More than three ticked rows can be left over from a perpetual list, which ticks
             ' everyone, so all assignments are cleared rather than trimmed.
             If AssignedCount > 3 Then

@@ -129,20 +129,23 @@ Public Class StockTakesTests
     <Fact>
     Public Sub NewStockTakeKeepsEachCounterTicked()
         Open()
-        Q("INSERT INTO Users (UserID, PIN) VALUES ('BOB', '2')")
+        Q("INSERT INTO Users (UserID, PIN) VALUES ('BOB', '2'); INSERT INTO Users (UserID, PIN) VALUES ('CAROL', '3')")
         NewList("Fixings", StockTakeListType.Manager, "ALL")
-        ' J55 two counters ticked, then the list chosen.
-        Answering(Sub() Raise(ffrmStockTake, "btnStockTakeNew_Click"),
-                  Sub(f)
-                      Dim n As frmStockTakeNew = CType(f, frmStockTakeNew)
-                      n.txtStockTakeName.Text = "Two counters"
-                      ClickTick(n.gridAssignUsers, "colAssign", "colUserID", "ANNE")
-                      ClickTick(n.gridAssignUsers, "colAssign", "colUserID", "BOB")
-                      n.ActiveControl = n.TreeViewStockLists
-                      n.TreeViewStockLists.SelectedNode = FindNode(n.TreeViewStockLists.Nodes, "Fixings")
-                      n.btnOK.PerformClick()
-                  End Sub)
-        Assert.Equal("ANNE BOB", Q("SELECT UserID_1 + ' ' + UserID_2 FROM StockTakes"))
+        ' J55 the counters ticked, then the list chosen; those ticked are saved, and only those.
+        For Each counters In {"ANNE BOB", "CAROL"}
+            Answering(Sub() Raise(ffrmStockTake, "btnStockTakeNew_Click"),
+                      Sub(f)
+                          Dim n As frmStockTakeNew = CType(f, frmStockTakeNew)
+                          n.txtStockTakeName.Text = counters
+                          For Each user In counters.Split(" "c)
+                              ClickTick(n.gridAssignUsers, "colAssign", "colUserID", user)
+                          Next
+                          n.ActiveControl = n.TreeViewStockLists
+                          n.TreeViewStockLists.SelectedNode = FindNode(n.TreeViewStockLists.Nodes, "Fixings")
+                          n.btnOK.PerformClick()
+                      End Sub)
+            Assert.Equal(counters, Q("SELECT RTRIM(UserID_1 + ' ' + ISNULL(UserID_2, '') + ' ' + ISNULL(UserID_3, '')) FROM StockTakes WHERE StockTakeName = '" & counters & "'"))
+        Next
     End Sub
 
     <Fact>
