@@ -86,8 +86,9 @@ Partial Public Class frmStockTake
 
                 Case "colQtyReview"
                     ' An empty entry is accepted so a reviewed quantity can be cleared; any other
-                    ' non-numeric text cancels validation and keeps the user in the cell.
-                    If Not (IsNumeric(e.FormattedValue) Or e.FormattedValue = "") Then
+                    ' non-numeric text cancels validation and keeps the user in the cell. Mono
+                    ' passes the parsed number, not the text, which CStr turns back into text.
+                    If Not (IsNumeric(e.FormattedValue) Or CStr(e.FormattedValue) = "") Then
                         e.Cancel = True
                     End If
             End Select
@@ -271,7 +272,7 @@ Partial Public Class frmStockTake
 
             End If
         Else
-            TreeViewListBuilder.ContextMenu = Nothing
+            TreeViewListBuilder.ContextMenuStrip = Nothing
         End If
     End Sub
     Private Sub gridStockTakePreview_CellFormatting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridStockTakePreview.CellFormatting
@@ -308,6 +309,19 @@ Partial Public Class frmStockTake
         ' The highlight depends on several columns, so the whole row is repainted, not just the
         ' changed cell.
         gridStockTakePreview.InvalidateRow(e.RowIndex)
+    End Sub
+
+    Private Sub gridStockTakePreview_TickFromValue(ByVal sender As System.Object, ByVal e As Object) Handles gridStockTakePreview.CellFormatting, gridStockTakePreview.CellBeginEdit
+        ' Mono's tick box takes the bound 1 for neither ticked nor not: it shows no tick, its edit
+        ' starts unticked, a click always ticks and leaving the cell stores 0. Under Mono the box
+        ' is set from the bound value before it is painted or edited, as .NET sets it.
+        If e.RowIndex > -1 AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
+            Dim cell As DataGridViewCheckBoxCell = TryCast(gridStockTakePreview(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell)
+            If Not IsNothing(cell) AndAlso Not cell.IsInEditMode Then
+                cell.EditingCellFormattedValue = (cell.Value <> 0)
+                cell.EditingCellValueChanged = True
+            End If
+        End If
     End Sub
 
     Private Sub btnStockTakeListNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStockTakeListNew.Click
@@ -493,8 +507,9 @@ Partial Public Class frmStockTake
     Private Sub btnSNCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSNCancel.Click
         ' The header list is reloaded so it reflects the stock take being left.
         ClassStockTake.PopulateStockTakeHeaders()
-        TabControl1.Controls.Remove(TabSN)
+        ' Headers first: Mono fails removing the selected tab while a button on it has focus.
         TabControl1.SelectedIndex = 0
+        TabControl1.Controls.Remove(TabSN)
         CurrentStockTakeID = -1
         CurrentListID = -1
         ' All three current ids are reset together so no later action sees a half-open stock take.
@@ -512,8 +527,8 @@ Partial Public Class frmStockTake
         Catch ex As Exception
 
         End Try
-        TabControl1.Controls.Remove(TabSN)
         TabControl1.SelectedTab = tabStockTakeHeaders
+        TabControl1.Controls.Remove(TabSN)
         CurrentStockTakeID = -1
         CurrentListID = -1
         CurrentStockTakeListType = StockTakeListType.Empty
