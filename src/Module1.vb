@@ -1048,6 +1048,22 @@ Module Module1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono's tick box takes a bound 1 for neither ticked nor not: it shows no tick, its edit starts
+    ''' unticked, a click always ticks and leaving the cell stores 0. Called from a grid's
+    ''' CellFormatting and CellBeginEdit, this sets the box from the bound value under Mono before
+    ''' it is painted or edited, as .NET sets it.
+    ''' </summary>
+    Public Sub TickFromValue(ByVal inGrid As DataGridView, ByVal inColumnIndex As Integer, ByVal inRowIndex As Integer)
+        If inRowIndex > -1 AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
+            Dim cell As DataGridViewCheckBoxCell = TryCast(inGrid(inColumnIndex, inRowIndex), DataGridViewCheckBoxCell)
+            If Not IsNothing(cell) AndAlso Not cell.IsInEditMode Then
+                cell.EditingCellFormattedValue = (cell.Value <> 0)
+                cell.EditingCellValueChanged = True
+            End If
+        End If
+    End Sub
+
     Public Function ConvertToString(ByVal inValue As Object) As String
         'Converts a database value into a String, a DBNull value becomes an empty string
         If IsDBNull(inValue) = False Then

@@ -312,16 +312,7 @@ Partial Public Class frmStockTake
     End Sub
 
     Private Sub gridStockTakePreview_TickFromValue(ByVal sender As System.Object, ByVal e As Object) Handles gridStockTakePreview.CellFormatting, gridStockTakePreview.CellBeginEdit
-        ' Mono's tick box takes the bound 1 for neither ticked nor not: it shows no tick, its edit
-        ' starts unticked, a click always ticks and leaving the cell stores 0. Under Mono the box
-        ' is set from the bound value before it is painted or edited, as .NET sets it.
-        If e.RowIndex > -1 AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
-            Dim cell As DataGridViewCheckBoxCell = TryCast(gridStockTakePreview(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell)
-            If Not IsNothing(cell) AndAlso Not cell.IsInEditMode Then
-                cell.EditingCellFormattedValue = (cell.Value <> 0)
-                cell.EditingCellValueChanged = True
-            End If
-        End If
+        TickFromValue(gridStockTakePreview, e.ColumnIndex, e.RowIndex)
     End Sub
 
     Private Sub btnStockTakeListNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStockTakeListNew.Click

@@ -511,16 +511,7 @@ Public Class frmStockTakeNew
     End Sub
     Private Sub gridAssignUsers_TickFromValue(ByVal sender As Object, ByVal e As Object) _
         Handles gridAssignUsers.CellFormatting, gridAssignUsers.CellBeginEdit
-        ' Mono's tick box takes the bound 1 for neither ticked nor not: it shows no tick, its edit
-        ' starts unticked, a click always ticks and leaving the cell stores 0. Under Mono the box
-        ' is set from the bound value before it is painted or edited, as .NET sets it.
-        If e.RowIndex > -1 AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
-            Dim cell As DataGridViewCheckBoxCell = TryCast(gridAssignUsers(e.ColumnIndex, e.RowIndex), DataGridViewCheckBoxCell)
-            If Not IsNothing(cell) AndAlso Not cell.IsInEditMode Then
-                cell.EditingCellFormattedValue = (cell.Value <> 0)
-                cell.EditingCellValueChanged = True
-            End If
-        End If
+        TickFromValue(gridAssignUsers, e.ColumnIndex, e.RowIndex)
     End Sub
     Private Sub gridAssignUsers_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) _
         Handles gridAssignUsers.CellContentDoubleClick
