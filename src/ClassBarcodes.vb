@@ -181,7 +181,7 @@ Public Class ClassBarcodes
             .DefaultCellStyle.WrapMode = DataGridViewTriState.True
             ' Mono draws no text in a cell whose line does not fit the cell less 4 px, so under Mono
             ' the rows are a pixel taller for the form's 9.75 pt font.
-            .RowTemplate.Height = If(Type.GetType("Mono.Runtime") Is Nothing, 20, 21)
+            .RowTemplate.Height = If(RUNNINGUNDERMONO, 21, 20)
 
             'Force the gridview to refresh. So when the gridview goes invisible and then visible again,
             'this stops it trying to resize the columns

@@ -269,7 +269,7 @@ Public Partial Class ClassSerials
             .DefaultCellStyle.WrapMode = DataGridViewTriState.True
             ' Mono draws no text in a cell whose line does not fit the cell less 4 px, so under Mono
             ' the rows are a pixel taller for the S/N column's larger fonts.
-            .RowTemplate.Height = If(Type.GetType("Mono.Runtime") Is Nothing, 20, 21)
+            .RowTemplate.Height = If(RUNNINGUNDERMONO, 21, 20)
 
             ' Existing columns are cleared first, so calling this again rebuilds the grid rather
             ' than adding duplicate columns.

@@ -364,7 +364,7 @@ Public Class ClassStockTake
             .DefaultCellStyle.WrapMode = DataGridViewTriState.True
             ' Mono draws no text in a cell whose line does not fit the cell less 4 px, so under Mono
             ' the rows are a pixel taller for the form's 9.75 pt font.
-            .RowTemplate.Height = If(Type.GetType("Mono.Runtime") Is Nothing, 20, 21)
+            .RowTemplate.Height = If(RUNNINGUNDERMONO, 21, 20)
             .Columns.Clear()
             .Columns.Add(colHeaderID)
             .Columns.Add(colHeaderDesc)

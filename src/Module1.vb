@@ -129,6 +129,8 @@ Module Module1
     Public CurrentStockTakeListType As StockTakeListType
 
     Public Const WELTALOR_APPID As String = "YOUR_APP_ID"
+    ' Under Mono a few grid, menu and serial-port behaviours are met by the code (see README).
+    Public ReadOnly RUNNINGUNDERMONO As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
     Public SCANNERCOMMPORT As Integer 'Serial Port number that the Scanner in connected to (eg. COM1 = 1)
     Public ScanMode As ScanMode
 
@@ -1042,7 +1044,7 @@ Module Module1
     ''' </summary>
     Public Sub ShowColumnHeaderMenu(ByVal inGrid As DataGridView, ByVal e As MouseEventArgs)
         Dim hit As DataGridView.HitTestInfo = inGrid.HitTest(e.X, e.Y)
-        If Type.GetType("Mono.Runtime") IsNot Nothing And e.Button = MouseButtons.Right And hit.Type = DataGridViewHitTestType.ColumnHeader Then
+        If RUNNINGUNDERMONO And e.Button = MouseButtons.Right And hit.Type = DataGridViewHitTestType.ColumnHeader Then
             If inGrid.ContextMenuStrip IsNot Nothing Then inGrid.ContextMenuStrip.Close()
             inGrid.Columns(hit.ColumnIndex).HeaderCell.ContextMenuStrip.Show(inGrid, e.Location)
         End If
@@ -1055,7 +1057,7 @@ Module Module1
     ''' it is painted or edited, as .NET sets it.
     ''' </summary>
     Public Sub TickFromValue(ByVal inGrid As DataGridView, ByVal inColumnIndex As Integer, ByVal inRowIndex As Integer)
-        If inRowIndex > -1 AndAlso Not IsNothing(Type.GetType("Mono.Runtime")) Then
+        If inRowIndex > -1 AndAlso RUNNINGUNDERMONO Then
             Dim cell As DataGridViewCheckBoxCell = TryCast(inGrid(inColumnIndex, inRowIndex), DataGridViewCheckBoxCell)
             If Not IsNothing(cell) AndAlso Not cell.IsInEditMode Then
                 cell.EditingCellFormattedValue = (cell.Value <> 0)

@@ -597,7 +597,7 @@ Public Class frmMain
     ''' Mono's SerialPort reads the scanner but never raises DataReceived, so there this timer
     ''' raises it whenever bytes are waiting.
     ''' </summary>
-    Private WithEvents ScannerPoll As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = Type.GetType("Mono.Runtime") IsNot Nothing}
+    Private WithEvents ScannerPoll As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = RUNNINGUNDERMONO}
     Private Sub ScannerPoll_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScannerPoll.Tick
         If oSerialPort.IsOpen AndAlso oSerialPort.BytesToRead > 0 Then oSerialPort_DataReceived(oSerialPort, Nothing)
     End Sub

@@ -35,7 +35,7 @@ Partial Public Class frmStockTake
         ' Mono never raises CellContextMenuStripNeeded, so its right-click asks for the row's menu
         ' here, before Mono shows the grid's menu as the button is let go.
         Dim hit As DataGridView.HitTestInfo = gridStockTakeHeaders.HitTest(e.X, e.Y)
-        If Type.GetType("Mono.Runtime") IsNot Nothing And e.Button = MouseButtons.Right Then gridStockTakeHeaders_CellContextMenuStripNeeded(sender, New DataGridViewCellContextMenuStripNeededEventArgs(hit.ColumnIndex, hit.RowIndex))
+        If RUNNINGUNDERMONO And e.Button = MouseButtons.Right Then gridStockTakeHeaders_CellContextMenuStripNeeded(sender, New DataGridViewCellContextMenuStripNeededEventArgs(hit.ColumnIndex, hit.RowIndex))
     End Sub
 
     Private Sub gridStockTakeHeaders_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles gridStockTakeHeaders.CellFormatting
