@@ -1066,6 +1066,21 @@ Module Module1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono's grid can't add rows to a bound list through its new row. Under Mono the sales reps'
+    ''' and default printers' grids add none, and their table keeps a blank row in its place: this
+    ''' ends the grid's pending edit and adds a blank row when none is left. Called once the grid
+    ''' is bound, after a delete, and after each cell's edit has ended.
+    ''' </summary>
+    Public Sub KeepBlankRow(ByVal inGrid As DataGridView)
+        If RUNNINGUNDERMONO Then
+            Dim dt As DataTable = CType(inGrid.DataSource, DataView).Table
+            inGrid.AllowUserToAddRows = False
+            CType(inGrid.BindingContext(inGrid.DataSource, inGrid.DataMember), CurrencyManager).EndCurrentEdit()
+            If dt.Select(dt.PrimaryKey(0).ColumnName & " IS NULL").Length = 0 Then dt.Rows.Add()
+        End If
+    End Sub
+
     Public Function ConvertToString(ByVal inValue As Object) As String
         'Converts a database value into a String, a DBNull value becomes an empty string
         If IsDBNull(inValue) = False Then

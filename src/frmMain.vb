@@ -29,10 +29,9 @@ Public Class frmMain
         ' through ffrmMain.
         ffrmMain = Me
 
-        APPPATH = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
-        ' CodeBase is a file URI, and GetDirectoryName turns it into "file:\C:\Apps\Tool".
-        ' Starting at character 7 drops the six characters "file:\", leaving "C:\Apps\Tool".
-        APPPATH = Mid(APPPATH, 7, Len(APPPATH) - 6)
+        ' CodeBase is a file URI such as "file:///C:/Apps/Tool/x.exe" or, under Mono,
+        ' "file:///opt/Tool/x.exe"; its LocalPath is the program's own path on either.
+        APPPATH = System.IO.Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).LocalPath)
 
         DATAPATH = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\EvriZo\Core Server for Sage 200"
 
@@ -220,8 +219,8 @@ Public Class frmMain
         dtSalesReps = sqlCon.Fetch(SQLFetchTable.SalesReps)
         dtCrystalDefaultPrinters = sqlCon.Fetch(SQLFetchTable.CrystalDefaultPrinters)
         ' The keys let rows be found by Name and ReportName, and adding a second row with the same
-        ' key raises a ConstraintException. Under Mono a click on a grid's empty new row first
-        ' commits a blank row, so the keys take one blank; the writes skip blank rows.
+        ' key raises a ConstraintException. Under Mono the grids keep a blank row in place of their
+        ' new row (KeepBlankRow), so the keys take one blank; the writes skip blank rows.
         dtSalesReps.PrimaryKey = {dtSalesReps.Columns("Name")}
         dtCrystalDefaultPrinters.PrimaryKey = {dtCrystalDefaultPrinters.Columns("ReportName")}
         dtSalesReps.Columns("Name").AllowDBNull = True
@@ -231,6 +230,8 @@ Public Class frmMain
         ffrmSettings.gridUsers.DataSource = dtUsers.DefaultView
         ffrmSettings.gridSalesReps.DataSource = dtSalesReps.DefaultView
         ffrmSettings.gridCrystalDefaultPrinters.DataSource = dtCrystalDefaultPrinters.DefaultView
+        KeepBlankRow(ffrmSettings.gridSalesReps)
+        KeepBlankRow(ffrmSettings.gridCrystalDefaultPrinters)
         ffrmSettings.gridPrintQueue.DataSource = dtPrintQueue.DefaultView
         ffrmSettings.ProgressBarRestartService.Visible = False
         ffrmSettings.lblRestartProgress.Text = ""
@@ -275,6 +276,7 @@ Public Class frmMain
             ffrmSettings.gridSalesReps.CancelEdit()
             ffrmSettings.gridSalesReps.CurrentCell = Nothing
             dvCurrent.Item(cmCurrent.Position).Delete()
+            KeepBlankRow(ffrmSettings.gridSalesReps)
         End If
     End Sub
 
@@ -289,6 +291,7 @@ Public Class frmMain
             ffrmSettings.gridCrystalDefaultPrinters.CancelEdit()
             ffrmSettings.gridCrystalDefaultPrinters.CurrentCell = Nothing
             dvCurrent.Item(cmCurrent.Position).Delete()
+            KeepBlankRow(ffrmSettings.gridCrystalDefaultPrinters)
         End If
     End Sub
 

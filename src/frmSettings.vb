@@ -356,6 +356,11 @@ Partial Public Class frmSettings
         PanelSMTPCredentials.Visible = optSMTPLogon.Checked
     End Sub
 
+    Private Sub gridSalesRepsAndPrinters_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridSalesReps.CellEndEdit, gridCrystalDefaultPrinters.CellEndEdit
+        ' Posted, so that it runs after Mono's own end of the edit.
+        BeginInvoke(New MethodInvoker(Sub() KeepBlankRow(sender)))
+    End Sub
+
     Private Sub gridSalesReps_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles gridSalesReps.DataError
         ' Trap Error here so it doesnt get to the front
     End Sub

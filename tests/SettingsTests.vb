@@ -43,6 +43,8 @@ Public Class SettingsTests
         dtCrystalDefaultPrinters = q.Fetch(SQLFetchTable.CrystalDefaultPrinters)
         dtSalesReps.PrimaryKey = {dtSalesReps.Columns("Name")}
         dtCrystalDefaultPrinters.PrimaryKey = {dtCrystalDefaultPrinters.Columns("ReportName")}
+        dtSalesReps.Columns("Name").AllowDBNull = True
+        dtCrystalDefaultPrinters.Columns("ReportName").AllowDBNull = True
         dtPrintQueue = q.Fetch(SQLFetchTable.PrintQueue)
         ffrmSettings.gridUsers.DataSource = dtUsers.DefaultView
         ffrmSettings.gridSalesReps.DataSource = dtSalesReps.DefaultView
@@ -383,27 +385,28 @@ Public Class SettingsTests
         Dim f = Start(ffrmMain)
         DeleteFromMenu(f.TabEmails, f.gridSalesReps, 1, AddressOf ffrmMain.SalesRepDelete)
         Answer(Sub() Click(f.btnEmailsSave))
-        Assert.Equal("Ann|ann@x,Cy|cy@x", String.Join(",", dtSalesReps.Rows.Cast(Of DataRow).Select(Function(r) r("Name") & "|" & r("EmailAddress"))))
+        Assert.Equal("Ann|ann@x,Cy|cy@x", String.Join(",", dtSalesReps.Select("Name IS NOT NULL").Select(Function(r) r("Name") & "|" & r("EmailAddress"))))
         DeleteFromMenu(f.TabPrinting, f.gridCrystalDefaultPrinters, 1, AddressOf ffrmMain.CrystalDefaultPrinterDelete)
         Click(f.btnSaveCrystalDefaultPrinters)
         Assert.Equal("DNote.rpt", Scalar("SELECT ReportName FROM CrystalDefaultPrinters"))
     End Sub
 
     ''' <summary>
-    ''' Clicks the empty grid's new row, fills the row the click opened and clicks the row above it,
-    ''' as a user adds the first sales rep or default printer.
+    ''' Clicks the grid's last row, as a user adds a sales rep or default printer, and types each
+    ''' value into its cell, pressing Tab after each.
     ''' </summary>
-    Private Shared Sub AddRow(ByVal tab As TabPage, ByVal grid As DataGridView, ByVal ParamArray values() As String)
-        ffrmSettings.TabControl1.SelectedTab = tab
-        Press(grid, grid.NewRowIndex, MouseButtons.Left)
-        For i As Integer = 0 To values.Length - 1
-            grid.Rows(grid.CurrentCell.RowIndex).Cells(i).Value = values(i)
+    Private Shared Sub AddRow(ByVal grid As DataGridView, ByVal ParamArray values() As String)
+        Press(grid, grid.RowCount - 1, MouseButtons.Left)
+        For Each value In values
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = value
+            grid.GetType.GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {Keys.Tab})
+            Application.DoEvents()
         Next
-        Press(grid, grid.CurrentCell.RowIndex - 1, MouseButtons.Left)
     End Sub
 
     <Fact>
-    Public Sub FirstSalesRepAndDefaultPrinterAreAddedInTheirGrids()
+    Public Sub SalesRepsAndDefaultPrintersAreAddedOneAfterAnotherAndErrorsAreLoggedBesideTheProgram()
         StartTests.WriteIni(CONNECTION_SQL)
         ffrmBarcodes = Nothing
         Dim main As New frmMain
@@ -411,12 +414,24 @@ Public Class SettingsTests
             main.Show()
             WaitFor(Function() ffrmBarcodes IsNot Nothing AndAlso ffrmBarcodes.gridProducts.RowCount > 0)
             main.ChangeForm("Settings")
-            AddRow(ffrmSettings.TabEmails, ffrmSettings.gridSalesReps, "Ann", "ann@x")
+            ffrmSettings.TabControl1.SelectedTab = ffrmSettings.TabEmails
+            AddRow(ffrmSettings.gridSalesReps, "Ann", "ann@x")
+            AddRow(ffrmSettings.gridSalesReps, "Bob", "bob@x")
             Answer(Sub() Click(ffrmSettings.btnEmailsSave))
             Assert.Equal("ann@x", Scalar("SELECT EmailAddress FROM SalesReps WHERE Name = 'Ann'"))
-            AddRow(ffrmSettings.TabPrinting, ffrmSettings.gridCrystalDefaultPrinters, "DNote.rpt", "P1")
+            Assert.Equal("bob@x", Scalar("SELECT EmailAddress FROM SalesReps WHERE Name = 'Bob'"))
+            ffrmSettings.TabControl1.SelectedTab = ffrmSettings.TabPrinting
+            AddRow(ffrmSettings.gridCrystalDefaultPrinters, "DNote.rpt", "P1")
+            AddRow(ffrmSettings.gridCrystalDefaultPrinters, "GRN.rpt", "P2")
+            DeleteFromMenu(ffrmSettings.TabPrinting, ffrmSettings.gridCrystalDefaultPrinters, 0, AddressOf main.CrystalDefaultPrinterDelete)
+            AddRow(ffrmSettings.gridCrystalDefaultPrinters, "Invoice.rpt", "P3")
             Click(ffrmSettings.btnSaveCrystalDefaultPrinters)
-            Assert.Equal("P1", Scalar("SELECT DefaultPrinter FROM CrystalDefaultPrinters WHERE ReportName = 'DNote.rpt'"))
+            Assert.Equal("P2", Scalar("SELECT DefaultPrinter FROM CrystalDefaultPrinters WHERE ReportName = 'GRN.rpt'"))
+            Assert.Equal("P3", Scalar("SELECT DefaultPrinter FROM CrystalDefaultPrinters WHERE ReportName = 'Invoice.rpt'"))
+            Assert.Equal(2, Scalar("SELECT COUNT(*) FROM CrystalDefaultPrinters"))
+
+            ErrorHandler_GeneralException(New Exception("logged"), "SettingsTests")
+            Assert.Contains("Procedure Name: SettingsTests", File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Errors.Log")))
         Finally
             IO.File.Delete(StartTests.IniPath)
             main.Hide()
