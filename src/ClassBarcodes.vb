@@ -713,7 +713,7 @@ Public Class ClassBarcodes
 
                         Case 3
                             ' Only the first character is kept, upper-cased.
-                            objQty_Set = UCase(Left(Trim(fields(3)), 1))
+                            objQty_Set = UCase(Trim(fields(3)))
                             If objQty_Set = """""" Then
                                 objQty_Set = ""
                             End If
@@ -723,6 +723,7 @@ Public Class ClassBarcodes
                             If objQty_Set = """" Then
                                 objQty_Set = ""
                             End If
+                            objQty_Set = Left(objQty_Set, 1)
                         Case 4
                             ' Unit of storage is limited to 12 characters, counting any quotes.
                             objUnit_Of_Storage = Left(Trim(fields(4)), 12)
@@ -864,7 +865,8 @@ Public Class ClassBarcodes
             adapter.Dispose()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Save Barcodes to File", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         'Save the fetched table
@@ -897,7 +899,9 @@ Public Class ClassBarcodes
                             strCSVFile.Close()
 
                         Catch ex As Exception
-
+                            MessageBox.Show(ex.Message, "Save Barcodes to File", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Finally
+                            strCSVFile.Close()
                         End Try
 
                     Case 2 'xml
@@ -1124,6 +1128,11 @@ Public Class ClassBarcodes
                 objSQL.WriteBarcodes(Declarations.SQLAction.UpdateBarcodeLabel, inBarcode, "", 0, "", Nothing, "", "")
                 objSQL = Nothing
 
+                If Not IsNothing(inDRbarcode) Then
+                    inDRbarcode("Barcode_Label") = DBNull.Value
+                    inDRbarcode.AcceptChanges()
+                End If
+
             Else
 
                 objSQL = New ClassSQL
@@ -1178,6 +1187,8 @@ Public Class ClassBarcodes
 
         Dim strColumnName As String
         Dim newToolStripItem As ToolStripMenuItem
+
+        ffrmBarcodes.gridProductsHeadersContextMenu.Items.Clear()
 
         'First loop round - Populate the menu with the gridview column names
         For Each column As DataGridViewColumn In ffrmBarcodes.gridProducts.Columns
