@@ -15,7 +15,7 @@ Public Class ClassDESCrypto
         TripleDES.Key = MD5.Create().ComputeHash(Encoding.UTF8.GetBytes(key))
 
         Dim InStream As MemoryStream
-        InStream = New MemoryStream(value.Length * 2 - 1)
+        InStream = New MemoryStream(value.Length * 2)
         Dim encStream As CryptoStream
         encStream = New CryptoStream(InStream, TripleDES.CreateEncryptor, CryptoStreamMode.Write)
         Dim buffer As Byte() = Encoding.UTF8.GetBytes(value)
