@@ -413,6 +413,7 @@ Public Class ClassLots
 
         End If
 
+        frmEditAttributes.Dispose()
         frmEditAttributes = Nothing
         SQL = Nothing
 
@@ -490,7 +491,7 @@ Public Class ClassLots
         ffrmLots.gridLotActivity.DataSource = dtActivity
         ffrmLots.lblActivityLotNo.Text = "Movements of Lot " & inLotNo
 
-        If dtActivity.Rows.Count > 0 And dtActivity.Rows.Count < (ffrmLots.gridLotActivity.RowCount - 1) Then
+        If dtActivity.Rows.Count > 0 And dtActivity.Rows.Count <= ffrmLots.gridLotActivity.RowCount Then
             ffrmLots.gridLotActivity.CurrentCell = ffrmLots.gridLotActivity.Item("colDate", dtActivity.Rows.Count - 1)
         End If
 
