@@ -26,7 +26,7 @@ Public Class ClassReports
                 Select Case drv.Item("OutputType")
 
                     Case "FOLDER"
-                        Dim aNode As New TreeNode(CType(drv.Item("Description"), String))
+                        Dim aNode As New TreeNode(Convert.ToString(drv.Item("Description")))
                         aNode.ImageIndex = 1
                         aNode.SelectedImageIndex = 2
                         ' The Tag holds ChildID, which later becomes inParentID when the folder is
@@ -245,6 +245,8 @@ Public Class ClassReports
                         ' Prints one collated copy of pages 1 to 999, so pages beyond 999 are not
                         ' printed.
                         rptDoc.PrintToPrinter(1, True, 1, 999)
+                        rptDoc.Close()
+                        rptDoc.Dispose()
                         printDoc = Nothing
                         'printing message box
                         System.Windows.Forms.MessageBox.Show("Sent to printer", "Report", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.None)
@@ -254,6 +256,8 @@ Public Class ClassReports
                         If inPrinterName <> "" Then
                             rptDoc.PrintOptions.PrinterName = inPrinterName
                             rptDoc.PrintToPrinter(1, True, 1, 999)
+                            rptDoc.Close()
+                            rptDoc.Dispose()
                             System.Windows.Forms.MessageBox.Show("Sent to printer", "Report", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.None)
                         End If
 
@@ -263,6 +267,9 @@ Public Class ClassReports
             Catch ex As Exception
                 'PrintReport error
                 formRptViewer.Close()
+                rptDoc.Close()
+                rptDoc.Dispose()
+                System.Windows.Forms.MessageBox.Show("Error. Report could not be produced: " & ex.Message, "Report", MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             End Try
 
             ' This is reached after errors too, because the Catch does not rethrow.
@@ -343,6 +350,7 @@ Public Class ClassReports
 
                             End If
 
+                            aForm.Dispose()
                             aForm = Nothing
 
                         Else

@@ -10,9 +10,11 @@ Namespace CrystalDecisions.CrystalReports.Engine
     ''' SetParameterValue has named (the report files are blank placeholders, so they declare
     ''' none of their own), and its tables are none. PrintToPrinter appends one line to the spool
     ''' file: the file name, the printer and each parameter as name=value, tab-separated. The
-    ''' spool file is %CRYSTAL_SPOOL% when set, else crystal-spool.txt in the temp folder.
+    ''' spool file is %CRYSTAL_SPOOL% when set, else crystal-spool.txt in the temp folder. Close
+    ''' unloads the file.
     ''' </summary>
     Public Class ReportDocument
+        Inherits System.ComponentModel.Component
 
         Private mFileName As String = Nothing
         Private ReadOnly mParameterFields As New ParameterFieldDefinitions
@@ -25,6 +27,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 Throw New FileNotFoundException("Load report failed: " & filename, filename)
             End If
             mFileName = filename
+        End Sub
+
+        Public Sub Close()
+            mFileName = Nothing
         End Sub
 
         Public ReadOnly Property Database() As Database
