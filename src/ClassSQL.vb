@@ -343,10 +343,11 @@ Public Class ClassSQL
             End If
 
         Catch ex As Exception
+            ErrorHandler_GeneralException(ex, "Fetch")
         End Try
 
-        ' This runs on every path, including after an exception, because the Catch above swallows
-        ' the error.
+        ' This runs on every path, including after an exception, because the Catch above reports
+        ' the error without rethrowing it.
         If Not IsNothing(CONN) Then CONN.Close()
         Return dt
     End Function
@@ -2776,10 +2777,12 @@ Public Class ClassSQL
             Dim intRecordsAffected As Integer
             Dim bolSave As Boolean
             Dim dblQtyPack As Double
+            Dim tran As SqlClient.SqlTransaction = CONN.BeginTransaction()
 
             Try
                 cmd = New SqlClient.SqlCommand
                 cmd.Connection = CONN
+                cmd.Transaction = tran
                 cmd.CommandText = "DELETE FROM PACKS WHERE Outer_Stock_Code = @Outer_Stock_Code"
                 cmd.Parameters.AddWithValue("@Outer_Stock_Code", inStockCode)
                 cmd.CommandType = Data.CommandType.Text
@@ -2809,6 +2812,7 @@ Public Class ClassSQL
                         cmd = New SqlClient.SqlCommand
                         cmd.Connection = CONN
                         cmd.CommandType = Data.CommandType.Text
+                        cmd.Transaction = tran
                         cmd.CommandText = "INSERT INTO PACKS (Outer_Stock_Code, Inner_Stock_Code, Qty_Pack) " & _
                                           " VALUES (@Outer_Stock_Code, @Inner_Stock_Code, @Qty_Pack)"
                         cmd.Parameters.AddWithValue("@Outer_Stock_Code", dr("Outer_Stock_Code").ToString)
@@ -2817,7 +2821,10 @@ Public Class ClassSQL
                         intRecordsAffected = cmd.ExecuteNonQuery
                     End If
                 Next
+                tran.Commit()
             Catch ex As Exception
+                If Not IsNothing(tran.Connection) Then tran.Rollback()
+                ErrorHandler_GeneralException(ex, "SavePacks")
             End Try
         End If
 
@@ -3087,7 +3094,7 @@ Public Class ClassSQL
     ''' <summary>
     ''' Replaces the whole SalesReps table: it deletes every row and then inserts the reps from
     ''' inDT. Rows with a null or empty Name or EmailAddress are skipped. The first failed insert
-    ''' ends the loop, and the table then holds only the rows inserted before it.
+    ''' ends the loop and the whole replacement is rolled back, leaving the table as it was.
     ''' </summary>
     Sub WriteSalesReps(ByVal inDT As DataTable)
         Dim bolOpen As Boolean
@@ -3100,9 +3107,11 @@ Public Class ClassSQL
             Dim dr As DataRow
             Dim intRecordsAffected As Integer
 
+            Dim tran As SqlClient.SqlTransaction = CONN.BeginTransaction()
             Try
                 cmd = New SqlClient.SqlCommand
                 cmd.Connection = CONN
+                cmd.Transaction = tran
                 cmd.CommandText = "DELETE FROM SalesReps"
                 cmd.CommandType = Data.CommandType.Text
                 intRecordsAffected = cmd.ExecuteNonQuery
@@ -3115,6 +3124,7 @@ Public Class ClassSQL
                             cmd = New SqlClient.SqlCommand
                             cmd.Connection = CONN
                             cmd.CommandType = Data.CommandType.Text
+                            cmd.Transaction = tran
                             cmd.CommandText = "INSERT INTO SalesReps (Name, EmailAddress) " & _
                                               " VALUES (@Name, @EmailAddress)"
                             cmd.Parameters.AddWithValue("@Name", dr("Name"))
@@ -3123,7 +3133,10 @@ Public Class ClassSQL
                         End If
                     End If
                 Next
+                tran.Commit()
             Catch ex As Exception
+                If Not IsNothing(tran.Connection) Then tran.Rollback()
+                ErrorHandler_GeneralException(ex, "WriteSalesReps")
             End Try
         Else
             ' no sql connection

@@ -1,6 +1,7 @@
 ' Stand-in for Microsoft SQL Server: the TDS protocol on one client connection, as
 ' System.Data.SqlClient speaks it: pre-login (no encryption), login, SQL batches, RPC calls,
-' result sets, row counts, return status, output parameters, errors and PRINT messages.
+' result sets, row counts, return status, output parameters, errors, PRINT messages and
+' transactions.
 Imports System.IO
 Imports System.Net.Sockets
 Imports System.Numerics
@@ -9,7 +10,7 @@ Imports System.Text
 Public Class TdsConn
     Implements ISink
     ReadOnly Cl As TcpClient, St As NetworkStream, Cfg As Settings
-    Dim PacketSize As Integer = 4096, Sess As Session, Pend As Byte()
+    Dim PacketSize As Integer = 4096, Sess As Session, Pend As Byte(), TranId As Long
     ReadOnly Buf As New MemoryStream
     ReadOnly W As BinaryWriter
     Shared ReadOnly Coll As Byte() = {&H9, &H4, &HD0, &H0, &H34}   ' SQL_Latin1_General_CP1_CI_AS
@@ -41,6 +42,7 @@ Public Class TdsConn
                     Case &H1 : Batch(d)
                     Case &H3 : Rpc(d)
                     Case &H6 : DoneTok(&HFD, &H20, 0, 0) : Send()
+                    Case &HE : TranMgr(d)
                     Case Else
                         Message(True, New TErr(50000, "TDS message type " & ty & " is not supported by this server."))
                         Finish()
@@ -172,7 +174,6 @@ Public Class TdsConn
         Dim e = Session.ToTErr(ex)
         Trace("error " & e.Number & ": " & e.Message)
         Message(True, e)
-        DoneTok(kind, 2, 0, 0)
         Sess.Level = 0 : Sess.TryDepth = 0
         If Sess.Tx IsNot Nothing Then
             Try
@@ -180,7 +181,35 @@ Public Class TdsConn
             Catch
             End Try
             Sess.Tx = Nothing : Sess.TranCount = 0
+            TranEnv(10, 0, TranId)
         End If
+        DoneTok(kind, 2, 0, 0)
+    End Sub
+
+    ' A transaction manager request (SqlConnection.BeginTransaction, Commit, Rollback) runs as its
+    ' T-SQL statement and answers with the change that tells SqlClient the transaction's descriptor.
+    Sub TranMgr(d As Byte())
+        Dim req = BitConverter.ToUInt16(d, BitConverter.ToInt32(d, 0))
+        Trace("transaction request " & req)
+        Try
+            Select Case req
+                Case 5 : Sess.RunBatch("BEGIN TRANSACTION", New Frame) : TranId += 1 : TranEnv(8, TranId, 0)
+                Case 7 : Sess.RunBatch("COMMIT TRANSACTION", New Frame) : TranEnv(9, 0, TranId)
+                Case 8 : Sess.RunBatch("ROLLBACK TRANSACTION", New Frame) : TranEnv(10, 0, TranId)
+                Case Else : Throw New TErr(50000, "Transaction request " & req & " is not supported by this server.")
+            End Select
+            DoneTok(&HFD, 0, 0, 0)
+        Catch ex As Exception
+            Fail(ex, &HFD)
+        End Try
+        Finish()
+    End Sub
+
+    ' The environment change for a transaction begun (8), committed (9) or rolled back (10); 0 stands for no descriptor.
+    Sub TranEnv(type As Integer, nv As Long, ov As Long)
+        B(&HE3) : U16(3 + If(nv = 0, 0, 8) + If(ov = 0, 0, 8)) : B(type)
+        B(If(nv = 0, 0, 8)) : If nv <> 0 Then W.Write(nv)
+        B(If(ov = 0, 0, 8)) : If ov <> 0 Then W.Write(ov)
     End Sub
 
     Sub Rpc(d As Byte())
