@@ -21,6 +21,10 @@ Public Class ClassSage200SDK
         Catch ex As Exception
 
         End Try
+        Try
+            DisconnectSage200()
+        Catch ex As Exception
+        End Try
 
     End Function
 
@@ -174,6 +178,9 @@ Public Class ClassSage200SDK
             Catch Ex As Exception
                 Debug.WriteLine(Ex.Message)
                 activity.DiscardChanges()
+            Finally
+                'disconnect
+                DisconnectSage200()
             End Try
 
         Else
