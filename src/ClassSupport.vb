@@ -1068,7 +1068,7 @@ Public Class ClassSupport
 
         dtOrderRoutes = oSQL.Fetch(SQLFetchTable.OrderRoutes, "", -1, "", -1, -1, "", "", "")
 
-        ' With no routes, the list's binding and selection are left untouched.
+        ' With no routes, the list is bound to the empty view so that it shows nothing.
         If dtOrderRoutes.Rows.Count > 0 Then
             ffrmSettings.listOrderRoutes.DataSource = dtOrderRoutes.DefaultView
             ffrmSettings.listOrderRoutes.ValueMember = "OrderRouteID"
@@ -1079,6 +1079,9 @@ Public Class ClassSupport
             ' for this selection.
             ffrmSettings.listOrderRoutes.SelectedIndex = 0
             PopulateOrderRoute_Products()
+        Else
+            ffrmSettings.listOrderRoutes.DataSource = dtOrderRoutes.DefaultView
+            ffrmSettings.GroupBox_OrderRouteProperties.Visible = False
         End If
 
         ' The menu is rebuilt on every call, so each refresh replaces the handlers bound to this
@@ -1175,12 +1178,19 @@ Public Class ClassSupport
             ffrmSettings.RadioButton_OrderRoutes_NewAndPart.Checked = True
             ' *** Ignore Shortages ***
             ffrmSettings.RadioButton_OrderRoutes_IgnoreShortages.Checked = True
-            ' The two defaults set above stay when both include flags hold values, whatever those
-            ' values are. Only when at least one flag is NULL can a "Y" in the other pick New Only
-            ' or Part Only. For example, IncludeNewOrders = "Y" with IncludePartOrders NULL
-            ' selects New Only, while "N" and "N" keeps New and Part.
+            ' When both include flags hold values, "Y" with "N" picks New Only and "N" with "Y"
+            ' picks Part Only; other pairs keep the defaults set above. When one flag is NULL, a
+            ' "Y" in the other picks New Only or Part Only. For example, IncludeNewOrders = "Y" with
+            ' IncludePartOrders NULL selects New Only, while "N" and "N" keeps New and Part.
             If Not IsDBNull(dtOrderRoutes.DefaultView(intDTindex).Item("IncludeNewOrders")) _
                     And Not IsDBNull(dtOrderRoutes.DefaultView(intDTindex).Item("IncludePartOrders")) Then
+                If dtOrderRoutes.DefaultView(intDTindex).Item("IncludeNewOrders") = "Y" _
+                        And dtOrderRoutes.DefaultView(intDTindex).Item("IncludePartOrders") = "N" Then
+                    ffrmSettings.RadioButton_OrderRoutes_NewOnly.Checked = True
+                ElseIf dtOrderRoutes.DefaultView(intDTindex).Item("IncludeNewOrders") = "N" _
+                        And dtOrderRoutes.DefaultView(intDTindex).Item("IncludePartOrders") = "Y" Then
+                    ffrmSettings.RadioButton_OrderRoutes_PartOnly.Checked = True
+                End If
             Else
                 If Not IsDBNull(dtOrderRoutes.DefaultView(intDTindex).Item("IncludeNewOrders")) Then
                     If dtOrderRoutes.DefaultView(intDTindex).Item("IncludeNewOrders") = "Y" Then
@@ -1339,9 +1349,10 @@ Public Class ClassSupport
                 ' setting oReport to Nothing below does not take the report away from it.
                 frm.Show()
             Catch ex As Exception
-                ' On any failure the viewer form is closed and no message is shown. The cursor is
-                ' still reset below.
+                ' On any failure the viewer form is closed and the error message is shown. The
+                ' cursor is still reset below.
                 frm.Close()
+                MessageBox.Show(ex.Message, "Failed to Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             Cursor.Current = Cursors.Default
 
@@ -1394,6 +1405,7 @@ Public Class ClassSupport
                 frm.Show()
             Catch ex As Exception
                 frm.Close()
+                MessageBox.Show(ex.Message, "Failed to Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             Cursor.Current = Cursors.Default
 
@@ -1447,6 +1459,7 @@ Public Class ClassSupport
                 frm.Show()
             Catch ex As Exception
                 frm.Close()
+                MessageBox.Show(ex.Message, "Failed to Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             Cursor.Current = Cursors.Default
 
