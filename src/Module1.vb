@@ -202,7 +202,7 @@ Module Module1
         End If
 
         'Now append the string to the file creating the file if it does not exist
-        Dim fs As IO.StreamWriter
+        Dim fs As IO.StreamWriter = Nothing
         ' APPPATH must be set before the first error. If it is left as Nothing, the path becomes
         ' "\Errors.Log" at the root of the current drive.
         Dim append_data As String = APPPATH & "\Errors.Log"
@@ -234,6 +234,8 @@ Module Module1
             fs.Close()
 
         Catch ex2 As Exception
+        Finally
+            If fs IsNot Nothing Then fs.Close()
         End Try
 
     End Sub
