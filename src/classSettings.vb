@@ -102,8 +102,8 @@ Public Class classSettings
 
         If File.Exists(FilePath) Then
 
+            Dim Reader As XmlTextReader = Nothing
             Try
-                Dim Reader As XmlTextReader
                 Reader = New XmlTextReader(FilePath)
                 Reader.DtdProcessing = DtdProcessing.Prohibit
                 Do While Reader.Read()
@@ -114,6 +114,8 @@ Public Class classSettings
                 Reader.Close()
                 Reader = Nothing
             Catch ex As Exception
+            Finally
+                If Reader IsNot Nothing Then Reader.Close()
             End Try
         End If
     End Sub
