@@ -178,9 +178,10 @@ Public Class classTCPclient
                 ' A "<QUIT></QUIT>" message is written before the stream is closed.
                 networkStrm.Write(bytesToSend, 0, bytesToSend.Length)
                 networkStrm.Close()
-                networkStrm = Nothing
             Catch ex As System.IO.IOException
 
+            Finally
+                networkStrm = Nothing
             End Try
         End If
 
