@@ -104,7 +104,9 @@ Public Class frmBarcodes
 
     Private Sub gridBarcodes_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles gridBarcodes.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            gridProducts.ContextMenuStrip.Show()
+            If gridBarcodes.ContextMenuStrip IsNot Nothing Then
+                gridBarcodes.ContextMenuStrip.Show(gridBarcodes, e.Location)
+            End If
         End If
     End Sub
 
@@ -199,10 +201,12 @@ Public Class frmBarcodes
     End Sub
 
     Private Sub btnRefresh_Click(sender As System.Object, e As System.EventArgs) Handles btnRefresh.Click
-        CurrentBackGroundTask = BackGroundTasks.GetProducts
-        ' RunWorkerAsync throws if the worker is still busy, so a second click during a running
-        ' task fails.
-        ffrmMain.BackgroundWorker1.RunWorkerAsync()
+        ' RunWorkerAsync throws if the worker is still busy, so a click during a running task
+        ' is ignored.
+        If Not ffrmMain.BackgroundWorker1.IsBusy Then
+            CurrentBackGroundTask = BackGroundTasks.GetProducts
+            ffrmMain.BackgroundWorker1.RunWorkerAsync()
+        End If
     End Sub
 
     Private Sub gridProducts_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridProducts.CellContentClick
