@@ -292,6 +292,11 @@ Public Class frmDropDown
         Dim dvGrid As DataView = cmGrid.List
         Dim clsBarcodes As New ClassBarcodes
 
+        ' With an empty list Position is -1 and nothing can be added.
+        If cmGrid.Position < 0 Then
+            Return False
+        End If
+
         ' The chosen inner must differ from the current outer code, so an item is never added as a
         ' pack of itself.
         If dvGrid(cmGrid.Position).Item("Stock_Code").ToString() <> CurrentStock_Code Then
