@@ -107,7 +107,7 @@ Public Class frmEditSerial
                         ' DataView.Find searches the sort key, so the sort must be LocationID
                         ' first. A result of -1 means no row has this ID yet.
                         dtLocations.DefaultView.Sort = "LocationID"
-                        PosLocation = dtLocations.DefaultView.Find(txtSN.Text)
+                        PosLocation = dtLocations.DefaultView.Find(txtSN.Text.Trim())
 
                         If PosLocation = -1 Then
                             DialogResult = Windows.Forms.DialogResult.OK
@@ -134,6 +134,9 @@ Public Class frmEditSerial
 
             ' No checks are made here. Empty or unchanged text still returns OK.
             Case "SAGELOCATION"
+                If txtSN.Text = "<Scan or Type>" Then
+                    txtSN.Text = ""
+                End If
                 DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
         End Select
