@@ -1,6 +1,8 @@
 Public Class frmLogon
     'Var for storing the number of invalid login attempts
     Private InvalidLogonAttempts As Integer
+    'Var set when the logon could not be checked
+    Private LogonCheckFailed As Boolean
 
     Private Sub frmLogon_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         If e.KeyChar = Chr(27) Then
@@ -25,6 +27,9 @@ Public Class frmLogon
         If CURRENTUSERID <> "" Then
             'valid logon, close the form and proceed to the main form
             Me.Close()
+        ElseIf LogonCheckFailed Then
+            'logon could not be checked, try again without counting the attempt
+            labLogonError.Text = "Unable to check PIN number, please try again"
         Else
             'invalid logon, try again
             InvalidLogonAttempts = InvalidLogonAttempts + 1
@@ -57,11 +62,15 @@ Public Class frmLogon
         CURRENTUSERID = ""      ' flag is user not found
         CURRENTUSERID_ISADMIN = False 'flag that user is not an admin user
         CURRENTUSERID_LABELSPRINTER = "" 'no default printer returned yet
+        CURRENTUSERID_SOPMODE = "" 'no Single Item Only mode returned yet
+        LogonCheckFailed = False
         Dim thisData As DataTable = Nothing
 
         Try
             thisData = coData.Fetch(Declarations.SQLFetchTable.ValidateLogon, "", -1, txtPIN.Text, -1, -1, "", "", "")
             If Not IsNothing(thisData) Then
+                'a table with no columns means the users could not be read
+                LogonCheckFailed = (thisData.Columns.Count = 0)
                 If thisData.Rows.Count > 0 Then
 
                     'set the logged on user id to be the found record
@@ -89,6 +98,9 @@ Public Class frmLogon
                 End If
             End If
         Catch ex As Exception
+            CURRENTUSERID = ""
+            CURRENTUSERID_ISADMIN = False
+            LogonCheckFailed = True
         End Try
 
         Cursor.Current = Cursors.Default
