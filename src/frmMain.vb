@@ -629,6 +629,7 @@ Public Class frmMain
             End If
 
         Catch ex As Exception
+            BarcodeScan = ""
             oSerialPort.DiscardInBuffer()
         End Try
     End Sub
@@ -765,7 +766,9 @@ Public Class frmMain
                 [myClass] = Nothing
 
             Case "GETSTOCKTRANS"
-                ffrmGetProducts.Close()
+                If Not IsNothing(ffrmGetProducts) Then
+                    ffrmGetProducts.Close()
+                End If
                 Dim [myClass] As New ClassMultipleLocations
                 [myClass].PopulateProduct(CurrentLocations_Stock_Code)
                 [myClass].ShowDiffImage()
