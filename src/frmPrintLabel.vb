@@ -143,7 +143,7 @@ Public Class frmPrintLabel
                 labPrinting.Text = "The file '" & Serial_Label_Template & "' does not exist"
             End If
             labPrinting.ForeColor = Color.Black
-            btnOK.Enabled = True
+            btnOK.Enabled = (pos > -1)
 
         Else
 
