@@ -5,6 +5,7 @@
 Public Class frmProductAdmin
     Public ThisStockCode As String
     Private HasBOM As Boolean
+    Private fontStrike As System.Drawing.Font
 
     Private Sub frmProductAdmin_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If e.KeyChar = ChrW(Keys.Escape) Then
@@ -16,6 +17,13 @@ Public Class frmProductAdmin
     Private Sub frmProductAdmin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         GroupBox_SerialSettings.Visible = True
         GroupBox_BOMKitting.Visible = True
+    End Sub
+
+    Private Sub frmProductAdmin_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If Not fontStrike Is Nothing Then
+            fontStrike.Dispose()
+            fontStrike = Nothing
+        End If
     End Sub
     ''' <summary>
     ''' This must run before PopulateProduct, which selects combo entries by matching their text
@@ -73,7 +81,8 @@ Public Class frmProductAdmin
     End Sub
 
     ''' <summary>
-    ''' Any failure while reading is swallowed, leaving the defaults set by ResetProduct on screen.
+    ''' Any failure while reading is reported and OK is disabled, so the defaults set by
+    ''' ResetProduct cannot be saved over the stored settings.
     ''' </summary>
     Public Sub PopulateProduct()
         Dim cSQL As ClassSQL
@@ -81,6 +90,7 @@ Public Class frmProductAdmin
         Dim sMode As String
 
         cSQL = New ClassSQL
+        btnOK.Enabled = True
         Try
             dt = cSQL.Fetch(Declarations.SQLFetchTable.ProductProperties, ThisStockCode, -1, "", -1, -1, "", "", "")
             If Not IsNothing(dt) Then
@@ -184,6 +194,8 @@ Public Class frmProductAdmin
                 End If
             End If
         Catch ex As Exception
+            btnOK.Enabled = False
+            MessageBox.Show(ex.Message, "Error.", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         cSQL = Nothing
 
@@ -515,7 +527,10 @@ Public Class frmProductAdmin
         bindMgr = DirectCast(Me.BindingContext(gridPacks.DataSource, gridPacks.DataMember), CurrencyManager)
         dv = DirectCast(bindMgr.List, System.Data.DataView)
 
-        fontGrid = New System.Drawing.Font("Microsoft Sans Serif", CType(10, Single), FontStyle.Strikeout)
+        If fontStrike Is Nothing Then
+            fontStrike = New System.Drawing.Font("Microsoft Sans Serif", CType(10, Single), FontStyle.Strikeout)
+        End If
+        fontGrid = fontStrike
 
         If e.RowIndex > -1 Then
             If Not IsDBNull(dv(e.RowIndex)("FlagToDelete")) Then
