@@ -799,12 +799,12 @@ Partial Class frmSettings
         Me.TableLayoutPanel6.ColumnCount = 2
         Me.TableLayoutPanel6.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 42.25352F))
         Me.TableLayoutPanel6.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 57.74648F))
-        Me.TableLayoutPanel6.Controls.Add(Me.GroupBoxTaskCurrency, 0, 4)
+        Me.TableLayoutPanel6.Controls.Add(Me.GroupBoxTaskCurrency, 1, 4)
         Me.TableLayoutPanel6.Controls.Add(Me.GroupBoxTaskEmail, 0, 0)
         Me.TableLayoutPanel6.Controls.Add(Me.GroupBoxTaskDespatchEmail, 1, 1)
         Me.TableLayoutPanel6.Controls.Add(Me.GroupBoxTaskSQL, 0, 1)
         Me.TableLayoutPanel6.Controls.Add(Me.GroupBoxTaskCrystal, 1, 2)
-        Me.TableLayoutPanel6.Controls.Add(Me.GroupBoxTaskExport, 2, 3)
+        Me.TableLayoutPanel6.Controls.Add(Me.GroupBoxTaskExport, 1, 3)
         Me.TableLayoutPanel6.Location = New System.Drawing.Point(19, 82)
         Me.TableLayoutPanel6.Name = "TableLayoutPanel6"
         Me.TableLayoutPanel6.RowCount = 5
