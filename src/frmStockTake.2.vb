@@ -6,6 +6,8 @@ Partial Public Class frmStockTake
 
 #Region "Tab Locations"
 
+    Private Shared ReadOnly fntLocationsItalic As New System.Drawing.Font("Microsoft Sans Serif", 9, System.Drawing.FontStyle.Italic)
+
     Private Sub gridStockTakeLocations_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridStockTakeLocations.CellFormatting
 
         Dim cm As CurrencyManager
@@ -15,7 +17,7 @@ Partial Public Class frmStockTake
         Dim dv As DataView = DirectCast(cm.List, DataView)
 
         Dim fntItalic As System.Drawing.Font
-        fntItalic = New System.Drawing.Font("Microsoft Sans Serif", 9, System.Drawing.FontStyle.Italic)
+        fntItalic = fntLocationsItalic
 
         If e.RowIndex > -1 Then
             Select Case gridStockTakeLocations.Columns(e.ColumnIndex).Name
@@ -76,7 +78,11 @@ Partial Public Class frmStockTake
             If e.RowIndex = 0 Then
                 e.AdvancedBorderStyle.Top = DataGridViewAdvancedCellBorderStyle.InsetDouble
             ElseIf e.RowIndex = dv.Count - 1 Then
-                e.AdvancedBorderStyle.Top = DataGridViewAdvancedCellBorderStyle.Inset
+                If ConvertToString(dv(e.RowIndex)(strColumnSearch)) = ConvertToString(dv(e.RowIndex - 1)(strColumnSearch)) Then
+                    e.AdvancedBorderStyle.Top = DataGridViewAdvancedCellBorderStyle.Inset
+                Else
+                    e.AdvancedBorderStyle.Top = DataGridViewAdvancedCellBorderStyle.InsetDouble
+                End If
                 e.AdvancedBorderStyle.Bottom = DataGridViewAdvancedCellBorderStyle.Outset
             ElseIf (ConvertToString(dv(e.RowIndex)(strColumnSearch)) = ConvertToString(dv(e.RowIndex - 1)(strColumnSearch))) And _
                     (ConvertToString(dv(e.RowIndex)(strColumnSearch)) = ConvertToString(dv(e.RowIndex + 1)(strColumnSearch))) Then
@@ -135,6 +141,7 @@ Partial Public Class frmStockTake
                 bBinsUpdated = True
             Else
             End If
+            dvStockTakeLocations.RowFilter = bckFilter
 
         Catch ex As Exception
 
