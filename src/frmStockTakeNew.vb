@@ -336,6 +336,7 @@ Public Class frmStockTakeNew
         Dim NewListGroupingNode As NewStockTake_TreeNode
         Dim NewGroupingName As String
         Dim NewGroupID As Integer
+        Dim GroupingNodes As New System.Collections.Generic.Dictionary(Of Integer, NewStockTake_TreeNode)
 
         TreeViewStockLists.BeginUpdate()
         TreeViewStockLists.Nodes.Clear()
@@ -362,6 +363,7 @@ Public Class frmStockTakeNew
                     NewGroupingName = "Other Stock-Lists"
                 End If
                 AddGroupingTreeNodeWithoutDuplication(NewGroupingName, NewGroupID)
+                GroupingNodes(NewGroupID) = FindGroupingNode(NewGroupingName)
             Next
         End If
 
@@ -370,17 +372,19 @@ Public Class frmStockTakeNew
 
             For Each dr In ThisDataTable.Rows
                 If IsDBNull(dr("ListID")) = False Then
-                    For Each NewListGroupingNode In Parent_TreeNode.Nodes
-                        If IsDBNull(dr("GroupID")) = False Then
-                            ' Tag holds the GroupID set in AddGroupingTreeNodeWithoutDuplication,
-                            ' and the comparison relies on late binding between the Object and the
-                            ' field value.
-                            If dr("GroupID") = NewListGroupingNode.Tag Then
-                                'then this is the grouping name to add the list to, as it's been found
-                                Exit For
-                            End If
-                        End If
-                    Next
+                    ' A list without a GroupID belongs to the grouping stored under 0, as in the
+                    ' grouping pass above.
+                    If IsDBNull(dr("GroupID")) = False Then
+                        NewGroupID = CInt(dr("GroupID"))
+                    Else
+                        NewGroupID = 0
+                    End If
+                    If GroupingNodes.TryGetValue(NewGroupID, NewListGroupingNode) = False Then
+                        'no grouping exists for this list, so it joins the shared folder
+                        AddGroupingTreeNodeWithoutDuplication("Other Stock-Lists", 0)
+                        NewListGroupingNode = FindGroupingNode("Other Stock-Lists")
+                        GroupingNodes(NewGroupID) = NewListGroupingNode
+                    End If
                     ' Only a repeat of the immediately preceding ListID is skipped, so duplicate
                     ' rows must arrive next to each other.
                     If dr("ListID") = LastMasterListID Then
@@ -413,6 +417,12 @@ Public Class frmStockTakeNew
 
         cSQL = Nothing
     End Sub
+    Private Function FindGroupingNode(ByVal inListGrouping As String) As NewStockTake_TreeNode
+        For Each GroupingNode As NewStockTake_TreeNode In TreeViewStockLists.Nodes.Item(0).Nodes
+            If GroupingNode.Text = inListGrouping Then Return GroupingNode
+        Next
+        Return Nothing
+    End Function
     ''' <summary>
     ''' Groupings are matched by name, not by GroupID. Two groups with the same name share one node,
     ''' which keeps the first GroupID as its Tag.
@@ -489,7 +499,7 @@ Public Class frmStockTakeNew
                         End If
 
                     Else
-                        If CurrentlyAssignedUsers < 2 Then
+                        If CurrentlyAssignedUsers - 1 < 2 Then
                             If selectedListType <> StockTakeListType.Perpetual Then
                                 GroupBoxSubTotal.Visible = False
                             End If
@@ -593,7 +603,7 @@ Public Class frmStockTakeNew
             ' A recount list is built from the existing stock take, so choosing a list is blocked
             ' entirely.
             If ThisIsRecountsList = True Then e.Cancel = True
-            If e.Node Is TreeViewStockLists.TopNode Or e.Node.Parent Is TreeViewStockLists.TopNode Then
+            If e.Node Is TreeViewStockLists.Nodes(0) Or e.Node.Parent Is TreeViewStockLists.Nodes(0) Then
                 e.Cancel = True
             End If
         Catch ex As Exception
