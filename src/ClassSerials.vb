@@ -329,6 +329,7 @@ Public Partial Class ClassSerials
         Dim objColumn As DataGridViewColumn
         Dim objMenuItem As ToolStripMenuItem
         Dim strSettingsname As String
+        ffrmSerials.gridSerialsHeadersContextMenu.Items.Clear()
         For Each objColumn In ffrmSerials.gridSerials.Columns
             ' The filler column has an empty header, so it never gets a menu item and its width is
             ' never restored from settings.
