@@ -427,8 +427,10 @@ Public Class ClassBarcodes
 
     Public Sub RefreshProducts(ByVal sender As Object, ByVal e As EventArgs)
 
-        CurrentBackGroundTask = Declarations.BackGroundTasks.GetProducts
-        ffrmMain.BackgroundWorker1.RunWorkerAsync()
+        If Not ffrmMain.BackgroundWorker1.IsBusy Then
+            CurrentBackGroundTask = Declarations.BackGroundTasks.GetProducts
+            ffrmMain.BackgroundWorker1.RunWorkerAsync()
+        End If
 
     End Sub
 
