@@ -1645,9 +1645,11 @@ Public Class ClassSQL
             '--------------------------------------------------------
             'WRITE ORDER ROUTE PRODUCTS
             '--------------------------------------------------------
+            Dim tran As SqlClient.SqlTransaction = CONN.BeginTransaction()
             Try
                 cmd = New SqlClient.SqlCommand
                 cmd.Connection = CONN
+                cmd.Transaction = tran
                 cmd.CommandText = "DELETE FROM OrderRoute_Products WHERE OrderRouteID = " & inOrderRouteID
                 cmd.CommandType = Data.CommandType.Text
                 Dim iRecordsAffected = cmd.ExecuteNonQuery
@@ -1657,6 +1659,7 @@ Public Class ClassSQL
                 For i = 0 To ffrmSettings.ListBoxOrderFilterProducts.Items.Count - 1
                     cmd = New SqlClient.SqlCommand
                     cmd.Connection = CONN
+                    cmd.Transaction = tran
                     ' The route ID goes into the text as digits, and the stock code is passed as a
                     ' parameter.
                     cmd.CommandText = "INSERT INTO OrderRoute_Products (OrderRouteID, Stock_Code) VALUES (" & inOrderRouteID & ", @Stock_Code)"
@@ -1664,7 +1667,10 @@ Public Class ClassSQL
                     cmd.CommandType = Data.CommandType.Text
                     iRecordsAffected = cmd.ExecuteNonQuery
                 Next
+                tran.Commit()
             Catch ex As Exception
+                If Not IsNothing(tran.Connection) Then tran.Rollback()
+                ErrorHandler_GeneralException(ex, "SaveOrderRoute")
             End Try
 
         Else
@@ -3162,9 +3168,11 @@ Public Class ClassSQL
             Dim dr As DataRow
             Dim intRecordsAffected As Integer
 
+            Dim tran As SqlClient.SqlTransaction = CONN.BeginTransaction()
             Try
                 cmd = New SqlClient.SqlCommand
                 cmd.Connection = CONN
+                cmd.Transaction = tran
                 cmd.CommandText = "DELETE FROM CrystalDefaultPrinters"
                 cmd.CommandType = Data.CommandType.Text
                 intRecordsAffected = cmd.ExecuteNonQuery
@@ -3175,6 +3183,7 @@ Public Class ClassSQL
                             cmd = New SqlClient.SqlCommand
                             cmd.Connection = CONN
                             cmd.CommandType = Data.CommandType.Text
+                            cmd.Transaction = tran
                             cmd.CommandText = "INSERT INTO CrystalDefaultPrinters (ReportName, DefaultPrinter, DocumentType) " & _
                                               " VALUES (@ReportName, @DefaultPrinter, @DocumentType)"
                             cmd.Parameters.AddWithValue("@ReportName", dr("ReportName"))
@@ -3186,7 +3195,10 @@ Public Class ClassSQL
                         End If
                     End If
                 Next
+                tran.Commit()
             Catch ex As Exception
+                If Not IsNothing(tran.Connection) Then tran.Rollback()
+                ErrorHandler_GeneralException(ex, "WriteCrystalDefaultPrinters")
             End Try
 
         Else
