@@ -285,7 +285,7 @@ Public Class BarcodesTests
     Public Sub ImportFileAddsItsBarcodesButNotOneAnotherProductHolds()
         Call New ClassSQL().WriteBarcodes(SQLAction.Insert, "I3", "TOOLKIT", 1, "Y", "", "U")
         Dim csv As String = DATAPATH & "/import.csv"
-        File.WriteAllLines(csv, {"""I1"",""BOLT-M8"",6,""N"",""BOX""", "I2,bolt-m8", "I3,BOLT-M8"})
+        File.WriteAllLines(csv, {"""I1"",""BOLT-M8"",6,""N"",""BOX""", "I2,bolt-m8", "I3,BOLT-M8", """I4"",""BOLT-M8"",2,""Y"",""EACH"""})
         InDialog(Of frmImport)(Sub(f)
                                    f.txtFilename.Text = csv
                                    f.btnImport.PerformClick()
@@ -293,12 +293,13 @@ Public Class BarcodesTests
                                End Sub)
         Press(ffrmBarcodes.btnImport)
 
-        Assert.Equal("Number of records read: 3" & vbNewLine & "Number of records imported: 2" & vbNewLine _
+        Assert.Equal("Number of records read: 4" & vbNewLine & "Number of records imported: 3" & vbNewLine _
             & "Number of duplicate barcodes rejected: 0" & vbNewLine & "Number of non-duplicate records failed to import: 0", Messages.Single)
-        WaitFor(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso dtProducts.Select("Stock_Code = 'BOLT-M8'")(0)("BarcodesExist") = 2)
+        WaitFor(Function() Not ffrmMain.BackgroundWorker1.IsBusy AndAlso dtProducts.Select("Stock_Code = 'BOLT-M8'")(0)("BarcodesExist") = 3)
         Assert.Equal(6.0, Scalar("SELECT Qty_Default FROM Barcodes WHERE Barcode = 'I1' AND Qty_Set = 'N' AND Unit_Of_Storage = 'BOX'"))
         Assert.Equal("BOLT-M8", Scalar("SELECT Stock_Code FROM Barcodes WHERE Barcode = 'I2'"))
-        Assert.Equal(2, dtBarcodes.Rows.Count)
+        Assert.Equal("Y", Scalar("SELECT Qty_Set FROM Barcodes WHERE Barcode = 'I4'"))
+        Assert.Equal(3, dtBarcodes.Rows.Count)
     End Sub
 
     <Fact>
@@ -334,6 +335,11 @@ Public Class BarcodesTests
 
         grid.Columns("colBarcodeLabel").Width = 150
         Assert.Equal(150, New classSettings(SettingDefaults.Values).GetInt("GridProducts_Barcode_Label"))
+
+        Dim count As Integer = menu.Count
+        menu.OfType(Of ToolStripMenuItem).Last().PerformClick()
+        Assert.Equal(count, menu.Count)
+        Assert.Equal(441, grid.Columns("colDesc").Width)
     End Sub
 
 End Class

@@ -188,8 +188,10 @@ Public Class SerialsTests
         item.PerformClick()
         Assert.True(ffrmSerials.gridSerials.Columns("colNotes").Visible)
         grid.Columns("colSN").Width = 150
+        Dim count As Integer = ffrmSerials.gridSerialsHeadersContextMenu.Items.Count
         Call New ClassSerials().Initalise()
         Assert.Equal(150, grid.Columns("colSN").Width)
+        Assert.Equal(count, ffrmSerials.gridSerialsHeadersContextMenu.Items.Count)
     End Sub
 
     <Fact>

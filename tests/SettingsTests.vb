@@ -611,6 +611,7 @@ Public Class SettingsTests
         Click(f.btnOrderRouteCancel)
 
         f.ContextMenu_ListOrderRoutes.MenuItems(1).PerformClick()
+        Assert.Equal(0, f.listOrderRoutes.Items.Count)
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM OrderRoute"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM OrderRoute_Products"))
     End Sub
