@@ -126,6 +126,22 @@ Public Class StartTests
             Assert.Equal("ANNE", CURRENTUSERID)
             Assert.True(CURRENTUSERID_ISADMIN)
         End Using
+        Dim connection As String = CONNECTION_SQL
+        Using logon As New frmLogon
+            logon.Show()
+            Try
+                CONNECTION_SQL = connection.Replace(",14330", ",1")
+                For attempt = 1 To 3
+                    logon.txtPIN.Text = "4321"
+                    logon.btnOK.PerformClick()
+                Next
+            Finally
+                CONNECTION_SQL = connection
+            End Try
+            Assert.Equal("Unable to check PIN number, please try again", logon.labLogonError.Text)
+            logon.btnOK.PerformClick()
+            Assert.Equal("ANNE", CURRENTUSERID)
+        End Using
         Using logon As New frmLogon
             logon.Show()
             For attempt = 1 To 3
