@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The Barcodes screen's jobs (issue 6) on the demo data, through ClassBarcodes and the screen's
+''' The Barcodes screen's jobs on the demo data, through ClassBarcodes and the screen's
 ''' dialogs as the program joins them. Dialogs that the code opens modally are driven from a timer
 ''' as a user would drive them; message boxes are closed by it and their texts kept.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The Locations screen (jobs J38-J47) as the program joins it: frmMain's Locations form and
+''' The Locations screen as the program joins it: frmMain's Locations form and
 ''' ClassMultipleLocations, the Core Server's GETLOCATIONSTOTALS reply, frmDropDown, frmEditSerial
 ''' and frmStockCorrection, on a fresh database. Modal dialogs (and MessageBoxes) are answered by
 ''' a timer in the order the test queues the answers; any other dialog is cancelled.
@@ -115,7 +115,7 @@ Public Class LocationsTests
         Return dt.DefaultView.Cast(Of DataRowView).Select(Function(r) String.Join(" ", r("Type"), r("Reference"), r("Qty_In") & "/" & r("Qty_Out"))).ToArray
     End Function
 
-    ' J38, J41, J44, J45: a product typed in shows the ERP's totals; a new bin, a correction in and
+    ' A product typed in shows the ERP's totals; a new bin, a correction in and
     ' one out show in its bins and history after Refresh.
     <Fact>
     Public Sub NewBinAndCorrectionsShowInBinsAndHistory()
@@ -140,7 +140,7 @@ Public Class LocationsTests
         Assert.Equal({"ZI  0/0", "ZI  5/0", "ZO  0/1"}, History())
     End Sub
 
-    ' J43: a movement into a transit location, then one larger than the bin holds, which warns
+    ' A movement into a transit location, then one larger than the bin holds, which warns
     ' and on No moves nothing.
     <Fact>
     Public Sub MovementIntoTransitAndBelowZeroWarning()
@@ -162,7 +162,7 @@ Public Class LocationsTests
         Assert.Equal(4, Bins()("TROLLEY1"))
     End Sub
 
-    ' J38 from the product prompt, J39 priorities and J40 the replenishment bin.
+    ' From the product prompt: the priorities and the replenishment bin.
     <Fact>
     Public Sub PrioritiesAndReplenishmentBinAreSaved()
         SQL.WriteStock(SQLAction.StockCorrectionIn, "BOLT-M8", "A2", "", 3, "ZI", 0, 0, "")
@@ -190,7 +190,7 @@ Public Class LocationsTests
         Assert.Equal({"Select Stock Code"}, Dialogs)
     End Sub
 
-    ' J42: an empty bin is deleted; one that still holds stock is refused.
+    ' An empty bin is deleted; one that still holds stock is refused.
     <Fact>
     Public Sub OnlyAnEmptyBinIsDeleted()
         SQL.WriteStock(SQLAction.StockCorrectionIn, "BOLT-M8", "A2", "", 0, "", 0, 0, "")
@@ -208,7 +208,7 @@ Public Class LocationsTests
         Assert.Equal(2, Bins()("B1"))
     End Sub
 
-    ' J41: a new bin named like a transit location is refused.
+    ' A new bin named like a transit location is refused.
     <Fact>
     Public Sub NewBinNamedLikeATransitLocationIsRefused()
         Open("BOLT-M8")
@@ -218,7 +218,7 @@ Public Class LocationsTests
         Assert.Equal(0, SQL.Fetch(SQLFetchTable.SearchLocation, "", -1, "", -1, -1, "TROLLEY1").Rows.Count)
     End Sub
 
-    ' J46 find what a bin holds and jump to the product; J47 a transit location's contents.
+    ' Find what a bin holds and jump to the product; a transit location's contents.
     <Fact>
     Public Sub BinSearchAndTransitLocationShowTheirContents()
         SQL.WriteStock(SQLAction.StockCorrectionIn, "TOOLKIT", "A1", "", 4, "ZI", 0, 0, "")

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The Batches screen (jobs J49-J53) through frmMain.ChangeForm, frmLots' handlers and menu,
+''' The Batches screen through frmMain.ChangeForm, frmLots' handlers and menu,
 ''' ClassLots and its dialogs, on a fresh database with the demo batch items CABLE-2.5
 ''' (LOT-C2401 10, LOT-C2402 5) and SEALANT-CLR (LOT-S0901 48).
 ''' </summary>
@@ -87,7 +87,7 @@ Public Class LotsTests
     End Function
 
     <Fact>
-    Public Sub J49_PickerOffersBatchProductsAndListsTheChosenProductsLots()
+    Public Sub PickerOffersBatchProductsAndListsTheChosenProductsLots()
         WithDialog(Of frmDropDown)(Sub(d)
                                        Dim cm As CurrencyManager = d.BindingContext(d.gridDropDown.DataSource, d.gridDropDown.DataMember)
                                        Dim codes = CType(cm.List, DataView).Cast(Of DataRowView)().Select(Function(r) CStr(r("Stock_Code"))).ToList()
@@ -103,7 +103,7 @@ Public Class LotsTests
     End Sub
 
     <Fact>
-    Public Sub J50_EnteringALotShowsItsMovements()
+    Public Sub EnteringALotShowsItsMovements()
         EnterStockCode("cable-2.5")
         Assert.Equal({"LOT-C2401", "LOT-C2402"}, Lots())
 
@@ -117,7 +117,7 @@ Public Class LotsTests
     End Sub
 
     <Fact>
-    Public Sub J51_NewLotWithOpeningBalanceShowsInTheListAndItsMovements()
+    Public Sub NewLotWithOpeningBalanceShowsInTheListAndItsMovements()
         EnterStockCode("CABLE-2.5")
 
         WithDialog(Of frmNewLot)(Sub(d)
@@ -144,7 +144,7 @@ Public Class LotsTests
     End Sub
 
     <Fact>
-    Public Sub J52_EditedAttributesShowInTheList()
+    Public Sub EditedAttributesShowInTheList()
         EnterStockCode("CABLE-2.5")
         SelectLot("LOT-C2402")
 
@@ -161,7 +161,7 @@ Public Class LotsTests
     End Sub
 
     <Fact>
-    Public Sub J53_RenamedLotShowsInTheListWithItsMovements()
+    Public Sub RenamedLotShowsInTheListWithItsMovements()
         EnterStockCode("CABLE-2.5")
         SelectLot("LOT-C2401")
 

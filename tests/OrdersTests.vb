@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' The orders-to-go screen (J35-J37) on a fresh database with the ERP's demo orders: SO-1001
+''' The orders-to-go screen on a fresh database with the ERP's demo orders: SO-1001
 ''' Active, SO-1002 Part Despatched, SO-1003 Active (nothing allocated), SO-1004 On Stop, SO-1005
 ''' Quote, SO-1006 Awaiting Invoicing, SO-1007 In Progress; demo routes Leeds and DPD.
 ''' </summary>

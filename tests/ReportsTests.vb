@@ -3,7 +3,7 @@ Imports System.IO
 Imports BLControls_2005
 
 ''' <summary>
-''' The Reports screen (J68) on a fresh database with the demo report tree, and the report files
+''' The Reports screen on a fresh database with the demo report tree, and the report files
 ''' as blank placeholders in a shared folder of the test's own.
 ''' </summary>
 Public Class ReportsTests

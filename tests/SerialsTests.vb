@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The Serials screen (jobs J23-J34) on a fresh database, driven through frmSerials, ClassSerials
+''' The Serials screen on a fresh database, driven through frmSerials, ClassSerials
 ''' and their dialogs; the ERP is the SDK stand-in on the same database.
 ''' </summary>
 Public Class SerialsTests

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' The Settings screen's tabs (jobs J69-J93, J97), driven through frmSettings' handlers on a fresh
+''' The Settings screen's tabs, driven through frmSettings' handlers on a fresh
 ''' database. A restart is a new settings form loaded as frmMain_Load loads it.
 ''' </summary>
 Public Class SettingsTests
@@ -125,7 +125,7 @@ Public Class SettingsTests
         End Using
     End Function
 
-    ' ---- General, Advanced POP/SOP, Serial Numbers (J69-J74) ----
+    ' ---- General, Advanced POP/SOP, Serial Numbers ----
 
     <Fact>
     Public Sub GeneralSettingsAndSagePasswordsAreSavedAndShownAtTheNextStart()
@@ -223,7 +223,7 @@ Public Class SettingsTests
         Assert.True(f.txtSerialFormat.Enabled)
     End Sub
 
-    ' ---- Users (J79-J83, J97) ----
+    ' ---- Users ----
 
     Private Shared Function AddUser(ByVal f As frmSettings, ByVal userID As String, ByVal pin As String) As List(Of String)
         Return Answer(Sub() Click(f.btnUserAdd), userID, pin)
@@ -329,7 +329,7 @@ Public Class SettingsTests
         Assert.Empty(Answer(Sub() f.LockOrder_Complete(Nothing)))
     End Sub
 
-    ' ---- E-mails, licences, printing (J84-J91) ----
+    ' ---- E-mails, licences, printing ----
 
     <Fact>
     Public Sub EmailSettingsAndSalesRepsAreSavedAfterARepIsDeleted()
@@ -514,7 +514,7 @@ Public Class SettingsTests
         Assert.Contains("Core Server restarted", seen.Single)
     End Sub
 
-    ' ---- Task scheduler (J92, J93) ----
+    ' ---- Task scheduler ----
 
     <Fact>
     Public Sub TaskIsAddedListedEditedAndDeleted()
@@ -552,7 +552,7 @@ Public Class SettingsTests
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM TaskScheduler"))
     End Sub
 
-    ' ---- Order routes (J75-J78) ----
+    ' ---- Order routes ----
 
     ''' <summary>Picks the dropdown's row of the stock code and presses OK.</summary>
     Private Shared Function Pick(ByVal stockCode As String) As Action(Of Form)

@@ -135,14 +135,14 @@ Public Class StockListsTests
         Dim lb As ClassListBuilder = ffrmStockTake.ClassListBuilder
         ffrmStockTake.TabControl1.SelectedTab = ffrmStockTake.TabListBuilder
 
-        ' J64 New Folder, named as the label edit ends.
+        ' New Folder, named as the label edit ends.
         lb.StockListBuilder_NewFolder(Nothing, EventArgs.Empty)
         Dim folder As TreeNode = ListNode("New Folder")
         folder.EndEdit(True)
         Raise(ffrmStockTake, "TreeViewListBuilder_AfterLabelEdit", New NodeLabelEditEventArgs(folder, "Shop floor"))
         Assert.Equal("Shop floor", Q("SELECT GroupName FROM StockTakeList_Groups"))
 
-        ' J63 New List through frmStockListProperties: a Manager list by categories.
+        ' New List through frmStockListProperties: a Manager list by categories.
         SelectNode(folder)
         Answering(Sub() Raise(ffrmStockTake, "btnStockTakeListNew_Click"),
                   Sub(f)
@@ -154,7 +154,7 @@ Public Class StockListsTests
         Assert.True(CurrentListID > 0)
         Assert.Equal(7, ffrmStockTake.gridStockTakePreview.Rows.Count)
 
-        ' J65 each checked list stands under its heading; a category, a Sage location and one
+        ' Each checked list stands under its heading; a category, a Sage location and one
         ' product, then Save.
         Dim panel As TableLayoutPanel = ffrmStockTake.PanelChooseCategories
         Assert.Equal("Categories Locations Suppliers Departments", String.Join(" ", {ffrmStockTake.CheckedList_Stock_Cat, ffrmStockTake.CheckedList_SageLocation, ffrmStockTake.CheckedList_Purchase_Ref, ffrmStockTake.CheckedList_Dept_Number}.Select(Function(c) panel.GetControlFromPosition(panel.GetPositionFromControl(c).Column, 0).Text)))
@@ -191,7 +191,7 @@ Public Class StockListsTests
         Dim id As Integer = NewList("Fixings", StockTakeListType.Manager, "INDIVIDUAL", "BOLT-M8")
         SelectNode(ListNode("Fixings"))
         ffrmStockTake.ClassListBuilder.StockListBuilder_Edit(New ToolStripMenuItem, EventArgs.Empty)
-        ' J65 BOLT-M8 unticked and TOOLKIT ticked in the preview, then Save.
+        ' BOLT-M8 unticked and TOOLKIT ticked in the preview, then Save.
         ClickTick(ffrmStockTake.gridStockTakePreview, "colSelected", "colStockCode", "BOLT-M8")
         ClickTick(ffrmStockTake.gridStockTakePreview, "colSelected", "colStockCode", "TOOLKIT")
         Click(ffrmStockTake.btnStockTakeListEditClose)
@@ -212,7 +212,7 @@ Public Class StockListsTests
         Dim lb As ClassListBuilder = ffrmStockTake.ClassListBuilder
         Dim id As Integer = NewList("Old name", StockTakeListType.Manager, "ALL")
 
-        ' J63 List Properties: the dialog shows the list, and its changes are saved.
+        ' List Properties: the dialog shows the list, and its changes are saved.
         SelectNode(ListNode("Old name"))
         Dim shown As String = ""
         Answering(Sub() lb.StockListBuilder_ListProperties(New ToolStripMenuItem, EventArgs.Empty),
@@ -227,7 +227,7 @@ Public Class StockListsTests
         Assert.Equal("BLIND", Q("SELECT ListType FROM StockTakeLists WHERE ListID = " & id))
         Assert.Equal("SAGEDESC", Q("SELECT SortOrder FROM StockTakeLists WHERE ListID = " & id))
 
-        ' J64 rename the folder and the list.
+        ' Rename the folder and the list.
         Raise(ffrmStockTake, "TreeViewListBuilder_AfterLabelEdit", New NodeLabelEditEventArgs(ListNode("Folder Old name"), "Stores"))
         Raise(ffrmStockTake, "TreeViewListBuilder_AfterLabelEdit", New NodeLabelEditEventArgs(ListNode("Old name"), "New name"))
         lb.PopulateTreeviewListBuilder()

@@ -69,7 +69,7 @@ Public Class StockTakesTests
         Open()
         NewList("Fixings", StockTakeListType.Manager, "INDIVIDUAL", "SCREW-4X40", "BOLT-M8")
 
-        ' J55 New: the list, a counter and a name.
+        ' New: the list, a counter and a name.
         Answering(Sub() Raise(ffrmStockTake, "btnStockTakeNew_Click"),
                   Sub(f)
                       Dim n As frmStockTakeNew = CType(f, frmStockTakeNew)
@@ -78,14 +78,14 @@ Public Class StockTakesTests
                       dtUsers.Select("UserID = 'ANNE'")(0)("Assign") = 1
                       n.btnOK.PerformClick()
                   End Sub)
-        ' J54 the new stock take is listed, and the counters' progress shows on refresh.
+        ' The new stock take is listed, and the counters' progress shows on refresh.
         Assert.Equal("January count", dtStockTakeHeaders.Rows(0)("StockTakeName"))
         Dim id As Integer = CInt(dtStockTakeHeaders.Rows(0)("StockTakeID"))
         Counted(id, "SCREW-4X40", 150, "BOLT-M8", 200)
         SelectHeader(id)
         Assert.Equal("FINISHED", dtStockTakeHeaders.Rows(0)("StatusCol1"))
 
-        ' J56 Review against the ERP (SCREW-4X40 160, BOLT-M8 200), Select All, Update Sage, Save.
+        ' Review against the ERP (SCREW-4X40 160, BOLT-M8 200), Select All, Update Sage, Save.
         Review(id)
         Assert.Same(ffrmStockTake.tabReview, ffrmStockTake.TabControl1.SelectedTab)
         Assert.Equal("BOLT-M8 200 0 2 | SCREW-4X40 160 -10 1", String.Join(" | ", dvStockTake.Cast(Of DataRowView).Select(Function(r) r("Stock_Code") & " " & r("Qty_In_Stock_Sage") & " " & r("SageAdjustment") & " " & r("Status"))))
@@ -106,7 +106,7 @@ Public Class StockTakesTests
         Assert.Equal("COMPLETE", Q("SELECT ReviewStatus FROM StockTakes WHERE StockTakeID = " & id))
         Assert.Equal(7, ItemStatus(id, "BOLT-M8"))
 
-        ' J59 preview and print the review report.
+        ' Preview and print the review report.
         SelectHeader(id)
         ffrmStockTake.ClassStockTake.StockListHeaders_PrintPreview(Nothing, EventArgs.Empty)
         Assert.Equal("Stock Take Review", ShownReport.Text)
@@ -118,7 +118,7 @@ Public Class StockTakesTests
         Assert.Contains("Sent to printer", Messages.Single)
         Assert.Contains("Report Stock Take Review.rpt" & vbTab & "Spool" & vbTab, File.ReadAllLines(spool).Skip(before).Single)
 
-        ' J60 Delete (confirmed, as the take has been reviewed).
+        ' Delete (confirmed, as the take has been reviewed).
         Answering(Sub() ffrmStockTake.ClassStockTake.StockListHeaders_Delete(Nothing, EventArgs.Empty))
         Assert.Single(Messages)
         Assert.Equal(0, CInt(Q("SELECT COUNT(*) FROM StockTakes")) + CInt(Q("SELECT COUNT(*) FROM StockTake_Items")))
@@ -129,7 +129,7 @@ Public Class StockTakesTests
         Open()
         Q("INSERT INTO Users (UserID, PIN) VALUES ('BOB', '2'); INSERT INTO Users (UserID, PIN) VALUES ('CAROL', '3')")
         NewList("Fixings", StockTakeListType.Manager, "ALL")
-        ' J55 the counters ticked, then the list chosen; those ticked are saved, and only those.
+        ' The counters ticked, then the list chosen; those ticked are saved, and only those.
         For Each counters In {"ANNE BOB", "CAROL"}
             Answering(Sub() Raise(ffrmStockTake, "btnStockTakeNew_Click"),
                       Sub(f)
@@ -189,7 +189,7 @@ Public Class StockTakesTests
         create("Rolling", "Rolling 2")
         Assert.Contains("Only 1 perpetual", Messages.Single)
 
-        ' J61 Finish the perpetual stock take; then a new one may start, and the first one prints.
+        ' Finish the perpetual stock take; then a new one may start, and the first one prints.
         Dim rolling1 As Integer = CInt(Q("SELECT StockTakeID FROM StockTakes WHERE StockTakeName = 'Rolling 1'"))
         SelectHeader(rolling1)
         Answering(Sub() ffrmStockTake.ClassStockTake.StockListHeaders_PerpetualFinish(Nothing, EventArgs.Empty))
