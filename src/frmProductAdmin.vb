@@ -5,7 +5,7 @@
 Public Class frmProductAdmin
     Public ThisStockCode As String
     Private HasBOM As Boolean
-    Private fontStrike As System.Drawing.Font
+    Private fontGrid As System.Drawing.Font
 
     Private Sub frmProductAdmin_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If e.KeyChar = ChrW(Keys.Escape) Then
@@ -20,9 +20,9 @@ Public Class frmProductAdmin
     End Sub
 
     Private Sub frmProductAdmin_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
-        If Not fontStrike Is Nothing Then
-            fontStrike.Dispose()
-            fontStrike = Nothing
+        If Not fontGrid Is Nothing Then
+            fontGrid.Dispose()
+            fontGrid = Nothing
         End If
     End Sub
     ''' <summary>
@@ -522,15 +522,13 @@ Public Class frmProductAdmin
     Private Sub gridPacks_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridPacks.CellFormatting
         Dim bindMgr As CurrencyManager
         Dim dv As System.Data.DataView
-        Dim fontGrid As System.Drawing.Font
 
         bindMgr = DirectCast(Me.BindingContext(gridPacks.DataSource, gridPacks.DataMember), CurrencyManager)
         dv = DirectCast(bindMgr.List, System.Data.DataView)
 
-        If fontStrike Is Nothing Then
-            fontStrike = New System.Drawing.Font("Microsoft Sans Serif", CType(10, Single), FontStyle.Strikeout)
+        If fontGrid Is Nothing Then
+            fontGrid = New System.Drawing.Font("Microsoft Sans Serif", CType(10, Single), FontStyle.Strikeout)
         End If
-        fontGrid = fontStrike
 
         If e.RowIndex > -1 Then
             If Not IsDBNull(dv(e.RowIndex)("FlagToDelete")) Then

@@ -6,7 +6,7 @@ Partial Public Class frmStockTake
 
 #Region "Tab Locations"
 
-    Private Shared ReadOnly fntLocationsItalic As New System.Drawing.Font("Microsoft Sans Serif", 9, System.Drawing.FontStyle.Italic)
+    Private Shared ReadOnly fntItalic As New System.Drawing.Font("Microsoft Sans Serif", 9, System.Drawing.FontStyle.Italic)
 
     Private Sub gridStockTakeLocations_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridStockTakeLocations.CellFormatting
 
@@ -15,9 +15,6 @@ Partial Public Class frmStockTake
         ' screen and e.RowIndex indexes it directly.
         cm = DirectCast(ffrmMain.BindingContext(gridStockTakeLocations.DataSource, gridStockTakeLocations.DataMember), CurrencyManager)
         Dim dv As DataView = DirectCast(cm.List, DataView)
-
-        Dim fntItalic As System.Drawing.Font
-        fntItalic = fntLocationsItalic
 
         If e.RowIndex > -1 Then
             Select Case gridStockTakeLocations.Columns(e.ColumnIndex).Name
