@@ -35,7 +35,6 @@ Partial Public Class frmStockTake
         Dim dvGridView As DataView
         cmMain = ffrmMain.BindingContext(gridStockTakeReview.DataSource, gridStockTakeReview.DataMember)
         dvGridView = cmMain.List
-        Dim fntItalic As Font = New Font("Microsoft Sans Serif", 9, FontStyle.Italic)
 
         If e.RowIndex > -1 Then
             Select Case gridStockTakeReview.Columns.Item(e.ColumnIndex).Name
@@ -392,7 +391,6 @@ Partial Public Class frmStockTake
         Dim dvGridView As DataView
         cmMain = ffrmMain.BindingContext(gridStockTakeSN.DataSource, gridStockTakeSN.DataMember)
         dvGridView = cmMain.List
-        Dim fntItalic As Font = New Font("Microsoft Sans Serif", 9, FontStyle.Italic)
 
         If e.RowIndex > -1 Then
             Select Case gridStockTakeSN.Columns.Item(e.ColumnIndex).Name

@@ -87,11 +87,12 @@ Partial Public Class frmSerials
 
     End Sub
 
+    Private Shared ReadOnly fontIT As Font = New Font("Microsoft Sans Serif", 10, FontStyle.Italic)
+
     Private Sub gridSerials_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridSerials.CellFormatting
 
         Dim currentMember As CurrencyManager = CType(ffrmMain.BindingContext(gridSerials.DataSource, gridSerials.DataMember), CurrencyManager)
         Dim oDV As DataView = currentMember.List()
-        Dim fontIT As Font = New Font("Microsoft Sans Serif", 10, FontStyle.Italic)
 
         If e.RowIndex > -1 Then
             Dim HeaderText As String = gridSerials.Columns(e.ColumnIndex).Name()
