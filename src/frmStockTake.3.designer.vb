@@ -1,4 +1,0 @@
-Partial Class frmStockTake
-    Inherits System.Windows.Forms.Form
-
-End Class
