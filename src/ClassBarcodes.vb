@@ -898,7 +898,6 @@ Public Class ClassBarcodes
                                 & ControlChars.Quote & aRow("Unit_Of_Storage").ToString & ControlChars.Quote)
 
                             Next
-                            strCSVFile.Close()
 
                         Catch ex As Exception
                             MessageBox.Show(ex.Message, "Save Barcodes to File", MessageBoxButtons.OK, MessageBoxIcon.Error)

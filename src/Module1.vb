@@ -231,7 +231,6 @@ Module Module1
             fs.WriteLine("FE," & System.DateTime.Now & ", Time since last PC Reboot:" & CType(Math.Round(SinceLastBoot, 0), String).ToString & " minutes")
             fs.WriteLine("FE," & System.DateTime.Now & ", General Exception Errror")
             fs.WriteLine("FE," & System.DateTime.Now & ", ==> " & strError)
-            fs.Close()
 
         Catch ex2 As Exception
         Finally
