@@ -362,8 +362,7 @@ Public Class frmStockTakeNew
                     ' Groups with no name are gathered under one shared folder.
                     NewGroupingName = "Other Stock-Lists"
                 End If
-                AddGroupingTreeNodeWithoutDuplication(NewGroupingName, NewGroupID)
-                GroupingNodes(NewGroupID) = FindGroupingNode(NewGroupingName)
+                GroupingNodes(NewGroupID) = AddGroupingTreeNodeWithoutDuplication(NewGroupingName, NewGroupID)
             Next
         End If
 
@@ -381,8 +380,7 @@ Public Class frmStockTakeNew
                     End If
                     If GroupingNodes.TryGetValue(NewGroupID, NewListGroupingNode) = False Then
                         'no grouping exists for this list, so it joins the shared folder
-                        AddGroupingTreeNodeWithoutDuplication("Other Stock-Lists", 0)
-                        NewListGroupingNode = FindGroupingNode("Other Stock-Lists")
+                        NewListGroupingNode = AddGroupingTreeNodeWithoutDuplication("Other Stock-Lists", 0)
                         GroupingNodes(NewGroupID) = NewListGroupingNode
                     End If
                     ' Only a repeat of the immediately preceding ListID is skipped, so duplicate
@@ -417,17 +415,11 @@ Public Class frmStockTakeNew
 
         cSQL = Nothing
     End Sub
-    Private Function FindGroupingNode(ByVal inListGrouping As String) As NewStockTake_TreeNode
-        For Each GroupingNode As NewStockTake_TreeNode In TreeViewStockLists.Nodes.Item(0).Nodes
-            If GroupingNode.Text = inListGrouping Then Return GroupingNode
-        Next
-        Return Nothing
-    End Function
     ''' <summary>
     ''' Groupings are matched by name, not by GroupID. Two groups with the same name share one node,
-    ''' which keeps the first GroupID as its Tag.
+    ''' which keeps the first GroupID as its Tag. Returns the grouping's node, found or added.
     ''' </summary>
-    Public Sub AddGroupingTreeNodeWithoutDuplication(ByVal inListGrouping As String, ByVal inGroupID As Integer)
+    Friend Function AddGroupingTreeNodeWithoutDuplication(ByVal inListGrouping As String, ByVal inGroupID As Integer) As NewStockTake_TreeNode
 
         'This function checks that a new Grouping (ListType) hasn't been added already, and only adds it if it hasn't been before
         Dim GroupingFoundInTree As Boolean
@@ -439,6 +431,7 @@ Public Class frmStockTakeNew
         For Each TreeNodeSearch In TreeNodeTopLevel.Nodes
             If TreeNodeSearch.Text = inListGrouping Then
                 GroupingFoundInTree = True
+                TreeNodeSubLevel = TreeNodeSearch
                 Exit For
             End If
         Next
@@ -451,8 +444,9 @@ Public Class frmStockTakeNew
             TreeNodeTopLevel.Nodes.Add(TreeNodeSubLevel)
         End If
         TreeNodeTopLevel.ExpandAll()
+        Return TreeNodeSubLevel
 
-    End Sub
+    End Function
     ''' <summary>
     ''' The check box edit is not yet committed when this event fires, so dtUsers still holds the
     ''' old Assign values and the sum counts users assigned before this click. For example, with
