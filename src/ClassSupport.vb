@@ -1069,19 +1069,16 @@ Public Class ClassSupport
         dtOrderRoutes = oSQL.Fetch(SQLFetchTable.OrderRoutes, "", -1, "", -1, -1, "", "", "")
 
         ' With no routes, the list is bound to the empty view so that it shows nothing.
+        ffrmSettings.listOrderRoutes.DataSource = dtOrderRoutes.DefaultView
+        ffrmSettings.GroupBox_OrderRouteProperties.Visible = False
         If dtOrderRoutes.Rows.Count > 0 Then
-            ffrmSettings.listOrderRoutes.DataSource = dtOrderRoutes.DefaultView
             ffrmSettings.listOrderRoutes.ValueMember = "OrderRouteID"
             ffrmSettings.listOrderRoutes.DisplayMember = "Description"
-            ffrmSettings.GroupBox_OrderRouteProperties.Visible = False
 
             ' The first route is selected, but the product list loads for CurrentOrderRouteID, not
             ' for this selection.
             ffrmSettings.listOrderRoutes.SelectedIndex = 0
             PopulateOrderRoute_Products()
-        Else
-            ffrmSettings.listOrderRoutes.DataSource = dtOrderRoutes.DefaultView
-            ffrmSettings.GroupBox_OrderRouteProperties.Visible = False
         End If
 
         ' The menu is rebuilt on every call, so each refresh replaces the handlers bound to this
