@@ -207,9 +207,10 @@ Public Class TdsConn
 
     ' The environment change for a transaction begun (8), committed (9) or rolled back (10); 0 stands for no descriptor.
     Sub TranEnv(type As Integer, nv As Long, ov As Long)
-        B(&HE3) : U16(3 + If(nv = 0, 0, 8) + If(ov = 0, 0, 8)) : B(type)
-        B(If(nv = 0, 0, 8)) : If nv <> 0 Then W.Write(nv)
-        B(If(ov = 0, 0, 8)) : If ov <> 0 Then W.Write(ov)
+        Dim nl = If(nv = 0, 0, 8), ol = If(ov = 0, 0, 8)
+        B(&HE3) : U16(3 + nl + ol) : B(type)
+        B(nl) : If nl > 0 Then W.Write(nv)
+        B(ol) : If ol > 0 Then W.Write(ov)
     End Sub
 
     Sub Rpc(d As Byte())
