@@ -287,7 +287,7 @@ Public Class ClassListBuilder
         ffrmStockTake.TreeViewListBuilder.HideSelection = False
         ' Sorting is switched on after filling, so nodes show alphabetically.
         ffrmStockTake.TreeViewListBuilder.Sorted = True
-        ffrmStockTake.TreeViewListBuilder.SelectedNode = ffrmStockTake.TreeViewListBuilder.TopNode
+        ffrmStockTake.TreeViewListBuilder.SelectedNode = ffrmStockTake.TreeViewListBuilder.Nodes(0)
         ' The BeginEdit calls in the new-folder and rename-folder handlers need label editing
         ' switched on.
         ffrmStockTake.TreeViewListBuilder.LabelEdit = True
@@ -437,7 +437,7 @@ Public Class ClassListBuilder
 
         Dim TN0 As System.Windows.Forms.TreeNode
         ' Looked up by Tag rather than by the "New Folder" text, which other folders may share.
-        For Each TN0 In ffrmStockTake.TreeViewListBuilder.TopNode.Nodes
+        For Each TN0 In ffrmStockTake.TreeViewListBuilder.Nodes(0).Nodes
             If TN0.Tag = inReturnGroupID Then
                 TN0.BeginEdit()
                 Exit For
@@ -1002,7 +1002,7 @@ Public Class ClassListBuilder
                 ' group is created. If a folder is selected, that folder is used, and if a list is
                 ' selected, its parent. When the root or nothing is selected, the first folder is
                 ' used.
-                If ffrmStockTake.TreeViewListBuilder.TopNode.Nodes.Count = 0 Then
+                If ffrmStockTake.TreeViewListBuilder.Nodes(0).Nodes.Count = 0 Then
                     inGroupID = cls_Stock_Take.WriteListBuilder(SQLAction.InsertGroup, -1, "New Folder")
                 Else
                     If Not IsNothing(ffrmStockTake.TreeViewListBuilder.SelectedNode) Then
@@ -1017,10 +1017,10 @@ Public Class ClassListBuilder
                                 inGroupID = CType(ffrmStockTake.TreeViewListBuilder.SelectedNode.Parent.Tag, Integer)
                             End If
                         Else
-                            inGroupID = CType(ffrmStockTake.TreeViewListBuilder.TopNode.Nodes(0).Tag, Integer)
+                            inGroupID = CType(ffrmStockTake.TreeViewListBuilder.Nodes(0).Nodes(0).Tag, Integer)
                         End If
                     Else
-                        inGroupID = CType(ffrmStockTake.TreeViewListBuilder.TopNode.Nodes(0).Tag, Integer)
+                        inGroupID = CType(ffrmStockTake.TreeViewListBuilder.Nodes(0).Nodes(0).Tag, Integer)
                     End If
                 End If
             Catch ex As Exception

@@ -73,12 +73,20 @@ Public Class classTCPclient
                 'wait for the response
                 Try
                     Do
-                        ' Reads repeat only while more bytes are already waiting, and a read of 0
-                        ' bytes adds nothing.
+                        ' A reply may come in several pieces, so reads repeat until no more bytes
+                        ' wait and the text is a whole XML document; a read of 0 bytes means the
+                        ' link has closed.
                         bytes = networkStrm.Read(BytesToRead, 0, BytesToRead.Length)
                         returnData = returnData & System.Text.Encoding.ASCII.GetString(BytesToRead, 0, bytes)
-                        If Not networkStrm.DataAvailable Or returnData = "ERROR" Then Exit Do
-
+                        If bytes = 0 Or returnData = "ERROR" Then Exit Do
+                        If Not networkStrm.DataAvailable Then
+                            Try
+                                Dim replyDoc As New Xml.XmlDocument
+                                replyDoc.LoadXml(returnData.Replace(vbNullChar, ""))
+                                Exit Do
+                            Catch ex As Xml.XmlException
+                            End Try
+                        End If
                     Loop
                 Catch ex As System.Net.Sockets.SocketException
                     ' Socket and IO failures reach the caller as the text "ERROR".

@@ -194,7 +194,7 @@ Partial Public Class frmStockTake
 
             ' Depth decides the write: a group passes its Tag as the group id with list id -1, and
             ' a list passes its Tag as the list id.
-            If e.Node.Parent Is TreeViewListBuilder.TopNode Then
+            If e.Node.Parent Is TreeViewListBuilder.Nodes(0) Then
                 'Renaming a group
                 CSQL.WriteListBuilder(SQLAction.RenameGroup, e.Node.Tag, e.Label, -1, "", StockTakeListType.Manager, "", "", -1, False, "", "", "", "", False, 0, 0.0, 0, 0, "", -1)
             Else
@@ -220,12 +220,12 @@ Partial Public Class frmStockTake
 
 
     Private Sub TreeViewListBuilder_BeforeLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TreeViewListBuilder.BeforeLabelEdit
-        If e.Node Is TreeViewListBuilder.TopNode Then
+        If e.Node Is TreeViewListBuilder.Nodes(0) Then
             e.CancelEdit = True
         Else
             ' Only the groups directly under the root and the lists inside them can be renamed;
             ' the root and anything deeper are cancelled.
-            If e.Node.Parent Is TreeViewListBuilder.TopNode Or e.Node.Parent.Parent Is TreeViewListBuilder.TopNode Then 'IS a top level group or a stock take list
+            If e.Node.Parent Is TreeViewListBuilder.Nodes(0) Or e.Node.Parent.Parent Is TreeViewListBuilder.Nodes(0) Then 'IS a top level group or a stock take list
             Else
                 e.CancelEdit = True
             End If
@@ -259,11 +259,11 @@ Partial Public Class frmStockTake
 
                 ' The menu depends on depth: root, group, stock take list, and no menu below that.
                 ' Menus are offered only while no list is open for editing.
-                If tn Is ffrmStockTake.TreeViewListBuilder.TopNode Then
+                If tn Is ffrmStockTake.TreeViewListBuilder.Nodes(0) Then
                     TreeViewListBuilder.ContextMenuStrip = ContextMenu_StockListBuilder_Root
-                ElseIf tn.Parent Is TreeViewListBuilder.TopNode Then
+                ElseIf tn.Parent Is TreeViewListBuilder.Nodes(0) Then
                     TreeViewListBuilder.ContextMenuStrip = ContextMenu_StockListBuilder_Folders
-                ElseIf tn.Parent.Parent Is TreeViewListBuilder.TopNode Then
+                ElseIf tn.Parent.Parent Is TreeViewListBuilder.Nodes(0) Then
                     TreeViewListBuilder.ContextMenuStrip = ContextMenu_StockListBuilder_Edit
                 Else
                     TreeViewListBuilder.ContextMenuStrip = Nothing

@@ -142,7 +142,7 @@ Partial Public Class frmStockTake
 
         Try
             ' The user's filter is kept here because the three checks below replace RowFilter; it
-            ' is put back at the end of the Try.
+            ' is put back in the Finally.
             xkeepFilter = dvStockTake.RowFilter
             xfilter = "Status = " & StockTakeStatus.Adjusted
             dvStockTake.RowFilter = xfilter
@@ -207,9 +207,12 @@ Partial Public Class frmStockTake
             If dvStockTake.Count > 0 Then
                 xblindListResult = True
             End If
-
-            dvStockTake.RowFilter = xkeepFilter
         Catch ex As Exception
+            ' A failure here is shown and nothing is saved, so the review stays open.
+            MessageBox.Show(ex.Message, "Stock-Take Review", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        Finally
+            dvStockTake.RowFilter = xkeepFilter
         End Try
 
         ' The save runs when any one of the three conditions holds, even if the others were

@@ -108,6 +108,33 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub CoreServerReplyThatComesInPiecesIsReadWhole()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        SERVERIPADDRESS = "127.0.0.1"
+        SERVERIPPORT = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        Dim server = Threading.Tasks.Task.Run(Sub()
+                                                  Using c As Net.Sockets.TcpClient = listener.AcceptTcpClient(), s As Net.Sockets.NetworkStream = c.GetStream()
+                                                      s.Read(New Byte(1023) {}, 0, 1024)
+                                                      For Each piece As String In {"<VER tcver", "sion=""1.0.0"" />"}
+                                                          s.Write(Text.Encoding.ASCII.GetBytes(piece), 0, piece.Length)
+                                                          Threading.Thread.Sleep(300)
+                                                      Next
+                                                      s.Read(New Byte(1023) {}, 0, 1024)
+                                                  End Using
+                                              End Sub)
+        Dim client As New classTCPclient
+        Try
+            client.WriteMsg("<VER />")
+            Assert.Equal("<VER tcversion=""1.0.0"" />", client.WaitForResponse())
+        Finally
+            client.Disconnect()
+            server.Wait(5000)
+            listener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LogonTakesAKnownPinAndEndsAfterThreeWrongOnes()
         Db.Fresh()
         Dim sql As New ClassSQL

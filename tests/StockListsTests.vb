@@ -227,18 +227,26 @@ Public Class StockListsTests
         Assert.Equal("BLIND", Q("SELECT ListType FROM StockTakeLists WHERE ListID = " & id))
         Assert.Equal("SAGEDESC", Q("SELECT SortOrder FROM StockTakeLists WHERE ListID = " & id))
 
-        ' Rename the folder and the list.
+        ' Rename the folder and the list, with the window so low that the tree scrolls and the root
+        ' is not its first visible node.
+        Dim tree As TreeView = ffrmStockTake.TreeViewListBuilder
+        Dim height As Integer = ffrmStockTake.Height
+        ffrmStockTake.Height -= tree.ClientSize.Height - tree.ItemHeight * 2
+        ListNode("Old name").EnsureVisible()
+        Assert.NotSame(tree.Nodes(0), tree.TopNode)
         Raise(ffrmStockTake, "TreeViewListBuilder_AfterLabelEdit", New NodeLabelEditEventArgs(ListNode("Folder Old name"), "Stores"))
         Raise(ffrmStockTake, "TreeViewListBuilder_AfterLabelEdit", New NodeLabelEditEventArgs(ListNode("Old name"), "New name"))
         lb.PopulateTreeviewListBuilder()
         Assert.Same(ListNode("Stores"), ListNode("New name").Parent)
 
-        ' A right click on the list offers its menu; one on empty space then offers none.
-        Dim tree As TreeView = ffrmStockTake.TreeViewListBuilder
+        ' A right click on the list offers its menu, the tree still scrolled; one on empty space
+        ' then offers none.
         ListNode("New name").EnsureVisible()
+        Assert.NotSame(tree.Nodes(0), tree.TopNode)
         Dim at = ListNode("New name").Bounds
         Raise(ffrmStockTake, "TreeViewListBuilder_MouseDown", New MouseEventArgs(MouseButtons.Right, 1, at.X + 2, at.Y + 2, 0))
         Assert.Same(ffrmStockTake.ContextMenu_StockListBuilder_Edit, tree.ContextMenuStrip)
+        ffrmStockTake.Height = height
         Raise(ffrmStockTake, "TreeViewListBuilder_MouseDown", New MouseEventArgs(MouseButtons.Right, 1, 5, tree.ClientSize.Height - 5, 0))
         Assert.Null(tree.ContextMenuStrip)
 
