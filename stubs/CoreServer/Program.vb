@@ -45,8 +45,8 @@ Module Program
     ''' Serves one client until it sends QUIT or closes. The client writes "!#!" and the message in
     ''' ASCII with no terminator (its Disconnect writes "&lt;QUIT&gt;&lt;/QUIT&gt;" without the
     ''' prefix), so a message ends where its root element closes. Each reply is one ASCII write
-    ''' with no terminator and no XML declaration, since the client reads until no more bytes wait
-    ''' and parses the reply's first node.
+    ''' with no terminator and no XML declaration, since the client reads until the reply is a whole
+    ''' XML document and parses its first node.
     ''' </summary>
     Sub Serve(ByVal state As Object)
         Dim client As TcpClient = CType(state, TcpClient)
