@@ -111,6 +111,7 @@ Public Class StartTests
     Public Sub CoreServerReplyThatComesInPiecesIsReadWhole()
         Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         listener.Start()
+        Dim address As String = SERVERIPADDRESS, port As Integer = SERVERIPPORT
         SERVERIPADDRESS = "127.0.0.1"
         SERVERIPPORT = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
         Dim server = Threading.Tasks.Task.Run(Sub()
@@ -131,6 +132,8 @@ Public Class StartTests
             client.Disconnect()
             server.Wait(5000)
             listener.Stop()
+            SERVERIPADDRESS = address
+            SERVERIPPORT = port
         End Try
     End Sub
 
